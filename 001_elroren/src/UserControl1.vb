@@ -1,0 +1,651 @@
+Imports System.Drawing.Drawing2D
+Imports System.DirectoryServices
+Imports System.Data.SqlClient
+Imports System.Object
+Imports System.Windows.Forms
+Imports System.Drawing
+Partial Public Class UserControl1
+    Private mNWRect As Rectangle
+    Private mNERect As Rectangle
+    Private mSWRect As Rectangle
+    Private mSERect As Rectangle
+    Private nRect As Rectangle
+    Private sRect As Rectangle
+    Private eRect As Rectangle
+    Private wRect As Rectangle
+    Private mNWSelected As Boolean
+    Private mNESelected As Boolean
+    Private mSWSelected As Boolean
+    Private mSESelected As Boolean
+    Private nSelected As Boolean
+    Private sSelected As Boolean
+    Private eSelected As Boolean
+    Private wSelected As Boolean
+    Private mNWxOffset As Integer
+    Private mNWyOffset As Integer
+    Private mNExOffset As Integer
+    Private mNEyOffset As Integer
+    Private mSExOffset As Integer
+    Private mSEyOffset As Integer
+    Private mSWxOffset As Integer
+    Private mSWyOffset As Integer
+    Private mCenteralXOffset As Integer
+    Private mCentralYOffset As Integer
+    Private nxOffset As Integer
+    Private nyOffset As Integer
+    Private sxOffset As Integer
+    Private syOffset As Integer
+    Private exOffset As Integer
+    Private eyOffset As Integer
+    Private wxOffset As Integer
+    Private wyOffset As Integer
+    ''' <summary>
+    ''' This is the fixed corner or edge during a resize, in parent client coordinates. Example:
+    ''' location (100,50) and size 93 x 37 give (193,87) for an NW drag.
+    ''' </summary>
+    Private storedOposite As Point
+    Private pObject As System.Windows.Forms.PaintEventArgs
+    Private gtFocus As Boolean = False
+    Private frmdesLoad As Boolean = False
+    Private noOflines As Integer = 0
+    Private noOflinesPrev As Integer = 0
+
+
+    Private Sub UserControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click
+        Try
+
+            eraseInactiveBorder()
+        Catch ex As Exception
+
+
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Reads the starting size from a "WxH" string. For example, "200x40" gives width 200 and
+    ''' height 40. A string with no "x", or a part that is not a number, throws. The exception is
+    ''' caught, so the remaining lines are skipped and the context menu is not attached.
+    ''' </summary>
+    Private Sub UserControl1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+
+            Me.Control.AutoSize = True
+            Dim arr As System.Array
+            Me.noOflines = 2
+            ' The text box sits at (1,1) inside a FixedSingle border. Taking 4 pixels off each
+            ' side keeps it inside, so a 93 x 37 control holds an 89 x 33 box.
+            Me.Control.Size = Me.Size
+            Dim text As String
+            Me.Control.Height = Me.Control.Height - 4
+            Me.Control.Width = Me.Control.Width - 4
+            text = frmDesigner.textsize
+            arr = text.Split("x")
+            Me.Width = arr(0)
+            Me.Height = arr(1)
+          
+            Me.Control.ContextMenuStrip = frmDesigner.designerContextMenuTxt
+
+
+        Catch ex As Exception
+
+        End Try
+      
+    End Sub
+
+
+    ''' <summary>
+    ''' Keeps the inner box matched on every resize, including the ones made while dragging handles.
+    ''' </summary>
+    Private Sub UserControl1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+        Try
+
+
+        
+            Me.Control.Size = Me.Size
+            Me.Control.Height = Me.Control.Height - 4
+            Me.Control.Width = Me.Control.Width - 4
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Corners are tested before edges, so a point inside both picks the corner. Only one flag is
+    ''' set per press because of the ElseIf chain. SuspendLayout here is paired with ResumeLayout in
+    ''' MouseUp.
+    ''' </summary>
+    Private Sub UserControl1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+        Try
+            Me.Parent.SuspendLayout()
+            If mNWRect.Contains(e.Location) Then
+                mNWSelected = True
+                mNWxOffset = e.X
+                mNWyOffset = e.Y
+                storedOposite.X = Me.Location.X + Me.Width
+                storedOposite.Y = Me.Location.Y + Me.Height
+            ElseIf mNERect.Contains(e.Location) Then
+                mNESelected = True
+                ' This stores the distance from the right edge, not from the left, because the
+                ' right edge is the one that follows the cursor.
+                mNExOffset = Me.Width - e.X
+                mNEyOffset = e.Y
+                storedOposite.X = Me.Location.X
+                storedOposite.Y = Me.Location.Y + Me.Height
+            ElseIf mSWRect.Contains(e.Location) Then
+                mSWSelected = True
+                mSWxOffset = e.X
+                mSWyOffset = Me.Height - e.Y
+                storedOposite.X = Me.Location.X + Me.Width
+                storedOposite.Y = Me.Location.Y
+            ElseIf mSERect.Contains(e.Location) Then
+                ' No opposite point is stored here, because the SE branch in MouseMove works from
+                ' e and the current Location.
+                mSESelected = True
+                mSExOffset = Me.Width - e.X
+                mSEyOffset = Me.Height - e.Y
+            ElseIf nRect.Contains(e.Location) Then
+                nSelected = True
+                ' The north handle shares the NW offset fields. MouseMove's nSelected branch reads
+                ' them, so both places must change together.
+                mNWxOffset = e.X
+                mNWyOffset = e.Y
+                storedOposite.X = Me.Location.X + Me.Width
+                storedOposite.Y = Me.Location.Y + Me.Height
+            ElseIf sRect.Contains(e.Location) Or sRect.Contains(New Point(e.X - 4, e.Y - 4)) Or sRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
+                sSelected = True
+                sxOffset = e.X
+                syOffset = Me.Height - e.Y
+                storedOposite.X = Me.Location.X + Me.Width
+                storedOposite.Y = Me.Location.Y
+            ElseIf eRect.Contains(e.Location) Or eRect.Contains(New Point(e.X - 4, e.Y - 4)) Or eRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
+                eSelected = True
+                exOffset = Me.Width - e.X
+                eyOffset = e.Y
+                storedOposite.X = Me.Location.X
+                storedOposite.Y = Me.Location.Y + Me.Height
+            ElseIf wRect.Contains(e.Location) Or wRect.Contains(New Point(e.X - 4, e.Y - 4)) Or wRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
+                wSelected = True
+                wxOffset = e.X
+                wyOffset = e.Y
+                storedOposite.X = Me.Location.X + Me.Width
+                storedOposite.Y = Me.Location.Y + Me.Height
+            Else
+                mCenteralXOffset = e.X
+                mCentralYOffset = e.Y
+            End If
+
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+    ''' <summary>
+    ''' Clears every handle flag. A later left-button move with no flag set falls through to the
+    ''' plain-move branch.
+    ''' </summary>
+    Private Sub UserControl1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+        Me.mNWSelected = False
+        Me.mNESelected = False
+        Me.mSWSelected = False
+        Me.mSESelected = False
+        Me.nSelected = False
+        Me.sSelected = False
+        Me.eSelected = False
+        Me.wSelected = False
+        Me.Parent.ResumeLayout()
+
+    End Sub
+    ''' <summary>
+    ''' The cursor shape is updated on every move, pressed or not. The hit tests must stay in the
+    ''' same order as in MouseDown, so the cursor matches the handle a press would pick.
+    ''' </summary>
+    Private Sub UserControl1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+        Try
+            Dim newLocation As Point
+            Dim absLocation As Point
+            Dim newWidth As Integer
+            Dim newHeight As Integer
+            Dim absNewWidth As Integer
+            Dim absNewHeight As Integer
+            Dim ttlyOffset As Integer
+            Dim ttlxOffset As Integer
+            Dim absNewLocation As Point
+            Dim absTtlYOffset As Integer
+            Dim absTtlXOffset As Point
+            If mNWRect.Contains(e.Location) Then
+                Me.Cursor = Cursors.PanNW
+            ElseIf mNERect.Contains(e.Location) Then
+                Me.Cursor = Cursors.PanNE
+            ElseIf mSWRect.Contains(e.Location) Then
+                Me.Cursor = Cursors.PanSW
+            ElseIf mSERect.Contains(e.Location) Then
+                Me.Cursor = Cursors.PanSE
+            ElseIf nRect.Contains(e.Location) Then
+                Me.Cursor = Cursors.PanNorth
+            ElseIf sRect.Contains(e.Location) Or sRect.Contains(New Point(e.X - 4, e.Y - 4)) Or sRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
+                Me.Cursor = Cursors.PanSouth
+            ElseIf eRect.Contains(e.Location) Or eRect.Contains(New Point(e.X - 4, e.Y - 4)) Or eRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
+                Me.Cursor = Cursors.PanEast
+            ElseIf wRect.Contains(e.Location) Or wRect.Contains(New Point(e.X - 4, e.Y - 4)) Or wRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
+                Me.Cursor = Cursors.PanWest
+            Else
+                Me.Cursor = Cursors.SizeAll
+            End If
+
+            If e.Button = System.Windows.Forms.MouseButtons.Left Then
+                If mNWSelected Then
+                    ' Cursor.Position is in screen coordinates. PointToClient on the parent puts
+                    ' it in the same space as Location. e.Location is not used, because it is
+                    ' relative to this control, which moves during the drag.
+                    absLocation = Me.Parent.PointToClient(Cursor.Position)
+                    ' The grab offsets keep the pressed point under the cursor. Example: opposite
+                    ' corner (193,87), cursor (80,40), offsets (3,2) give location (77,38) and
+                    ' size 116 x 49.
+                    newLocation = New Point(absLocation.X - mNWxOffset, absLocation.Y - mNWyOffset)
+                    newWidth = storedOposite.X - newLocation.X
+                    newHeight = storedOposite.Y - newLocation.Y
+                    ' If either side would be 25 pixels or less, the whole step is dropped rather
+                    ' than clamped, so the control keeps its last valid size.
+                    If newWidth > 25 And newHeight > 25 Then
+                        If newLocation.X < Me.Parent.Location.X Then
+                            newLocation.X = Me.Parent.Location.X
+                        End If
+                        If newLocation.Y < Me.Parent.Location.Y Then
+                            newLocation.Y = Me.Parent.Location.Y
+                        End If
+
+                        Me.Location = newLocation
+                        Me.Width = newWidth
+                        Me.Height = newHeight
+
+                        Me.Invalidate()
+                    End If
+
+                ElseIf mNESelected Then
+                    absNewLocation = Me.Parent.PointToClient(Cursor.Position)
+                    newLocation = New Point(Me.Location.X, absNewLocation.Y - mNEyOffset)
+                    ' New width is the cursor X plus the grab distance from the right edge, minus
+                    ' the fixed left edge. Example: left 100, cursor 210, offset 4 gives 114.
+                    newWidth = absNewLocation.X + mNExOffset - Me.Location.X
+                    newHeight = storedOposite.Y - newLocation.Y
+                    If newWidth > 25 And newHeight > 25 Then
+                        If newLocation.X + newWidth > Me.Parent.Location.X + Me.Parent.Size.Width Then
+                            newLocation.X = Me.Parent.Location.X + Me.Parent.Size.Width - newWidth
+                        End If
+                        If newLocation.Y < Me.Parent.Location.Y Then
+                            newLocation.Y = Me.Parent.Location.Y
+                        End If
+                        Me.Location = newLocation
+                        Me.Width = newWidth
+                        Me.Height = newHeight
+
+
+                        
+                        Me.Invalidate()
+                    End If
+                ElseIf mSWSelected Then
+                    absTtlXOffset = Me.Parent.PointToClient(Cursor.Position)
+                    ttlxOffset = absTtlXOffset.X - mSWxOffset
+                    newLocation = New Point(ttlxOffset, Me.Location.Y)
+                    ' absTtlXOffset holds the whole cursor point, not just an X offset. Width
+                    ' grows as the cursor moves left of the stored right edge.
+                    newWidth = storedOposite.X + mSWxOffset - absTtlXOffset.X
+                    absTtlYOffset = absTtlXOffset.Y + mSWyOffset
+                    newHeight = absTtlYOffset - Me.Location.Y
+                    If newWidth > 25 And newHeight > 25 Then
+                        If newLocation.X < Me.Parent.Location.X Then
+                            newLocation.X = Me.Parent.Location.X
+                        End If
+                        Me.Location = newLocation
+                        Me.Width = newWidth
+                        Me.Height = newHeight
+
+
+                        Me.Invalidate()
+                    End If
+                ElseIf mSESelected Then
+
+                    ' The SE corner keeps Location fixed, so e can be used directly. e.X is
+                    ' measured from the left edge. Example: e.X 120 plus offset 3 gives width 123.
+                    newWidth = e.X + mSExOffset
+                    newHeight = e.Y + mSEyOffset
+                    If newWidth > 25 And newHeight > 25 Then
+                        Me.Width = newWidth
+                        Me.Height = newHeight
+                        Me.Invalidate()
+                    End If
+                ElseIf nSelected Then
+
+                    ' This branch reads the mNW offsets, which the n press also fills. Only
+                    ' Location and Height are applied, and Width is left as it is.
+                    absLocation = Me.Parent.PointToClient(Cursor.Position)
+                    newLocation = New Point(absLocation.X - mNWxOffset, absLocation.Y - mNWyOffset)
+                    newWidth = storedOposite.X - newLocation.X
+                    newHeight = storedOposite.Y - newLocation.Y
+                    If newWidth > 25 And newHeight > 25 Then
+                        If newLocation.X < Me.Parent.Location.X Then
+                            newLocation.X = Me.Parent.Location.X
+                        End If
+                        If newLocation.Y < Me.Parent.Location.Y Then
+                            newLocation.Y = Me.Parent.Location.Y
+                        End If
+
+                        Me.Location = newLocation
+                        Me.Height = newHeight
+
+                        Me.Invalidate()
+                    End If
+                ElseIf sSelected Then
+
+                    ' Location and Height are applied here; Width is not.
+                    absTtlXOffset = Me.Parent.PointToClient(Cursor.Position)
+                    ttlxOffset = absTtlXOffset.X - sxOffset
+                    newLocation = New Point(ttlxOffset, Me.Location.Y)
+                    newWidth = storedOposite.X + sxOffset - absTtlXOffset.X
+                    absTtlYOffset = absTtlXOffset.Y + syOffset
+                    newHeight = absTtlYOffset - Me.Location.Y
+                    If newWidth > 25 And newHeight > 25 Then
+                        If newLocation.X < Me.Parent.Location.X Then
+                            newLocation.X = Me.Parent.Location.X
+                        End If
+                        Me.Location = newLocation
+                        Me.Height = newHeight
+
+
+                        Me.Invalidate()
+                    End If
+                ElseIf eSelected Then
+
+                    ' Location and Width are applied here; Height is not.
+                    absNewLocation = Me.Parent.PointToClient(Cursor.Position)
+                    newLocation = New Point(Me.Location.X, absNewLocation.Y - eyOffset)
+                    newWidth = absNewLocation.X + exOffset - Me.Location.X
+                    newHeight = storedOposite.Y - newLocation.Y
+                    If newWidth > 25 And newHeight > 25 Then
+                        If newLocation.X + newWidth > Me.Parent.Location.X + Me.Parent.Size.Width Then
+                            newLocation.X = Me.Parent.Location.X + Me.Parent.Size.Width - newWidth
+                        End If
+                        If newLocation.Y < Me.Parent.Location.Y Then
+                            newLocation.Y = Me.Parent.Location.Y
+                        End If
+                        Me.Location = newLocation
+                        Me.Width = newWidth
+
+                        Me.Invalidate()
+                    End If
+                ElseIf wSelected Then
+                    absNewLocation = Me.Parent.PointToClient(Cursor.Position)
+                    newLocation = New Point(absNewLocation.X - wxOffset, absNewLocation.Y - wyOffset)
+                    newWidth = storedOposite.X - newLocation.X
+                    newHeight = storedOposite.Y - newLocation.Y
+                    If newWidth > 25 And newHeight > 25 Then
+
+                        If newLocation.X < Me.Parent.Location.X Then
+                            newLocation.X = Me.Parent.Location.X
+                        End If
+                        If newLocation.Y < Me.Parent.Location.Y Then
+                            newLocation.Y = Me.Parent.Location.Y
+                        End If
+
+
+                        Me.Location = newLocation
+                        Me.Width = newWidth
+
+                        Me.Invalidate()
+                    End If
+
+                Else
+                    ' A plain drag moves the control without resizing it. Example: offset (20,10)
+                    ' and cursor (150,60) give location (130,50). LocationChanged then clamps it.
+                    absNewLocation = Me.Parent.PointToClient(Cursor.Position)
+                    newLocation = New Point(absNewLocation.X - mCenteralXOffset, absNewLocation.Y - mCentralYOffset)
+
+
+                    Me.Location = newLocation
+                   
+                End If
+
+            End If
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+
+    Private Sub Control_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Control.Click
+        ' currentPanel must be set before eraseInactiveBorder runs, because every loop there walks
+        ' currentPanel.Controls.
+        elroren.frmDesigner.currentPanel = Me.Parent
+        frmDesigner.currentControl = Me
+        ' An element named "date" shows the date options; every other name shows the text options.
+        If Me.Name = "date" Then
+            frmDesigner.PanelVisibility(frmDesigner.pnlDate.Name)
+        Else
+            frmDesigner.PanelVisibility(frmDesigner.pnlText.Name)
+        End If
+        Me.eraseInactiveBorder()
+    End Sub
+    ''' <summary>
+    ''' Repaints sibling elements of known types in the current panel. Unfocused ones are refreshed.
+    ''' On the focused one, and on this control, 8-pixel black rectangles are drawn over the handle
+    ''' areas. Types are matched by full name string, so renaming a class or the elroren namespace
+    ''' silently drops it from these loops.
+    ''' </summary>
+    Public Sub eraseInactiveBorder()
+        Try
+            Dim grfxForEraseFrame As System.Drawing.Graphics
+            Dim p As Pen
+            grfxForEraseFrame = Me.CreateGraphics
+            p = New Pen(Color.Black, 8)
+            For Each myControl As System.Windows.Forms.Control In frmDesigner.currentPanel.Controls
+                ' The cast below exists only to reach the handle rectangles of that type. Drawing
+                ' through CreateGraphics is not kept, so the next paint of that control replaces
+                ' it.
+                If myControl.GetType.FullName = "elroren.imageUserControl" Then
+                    Dim new1 As New imageUserControl
+                    new1 = myControl
+                    If Not myControl.Focused Then
+                        myControl.Refresh()
+                    Else
+
+                        Dim grfxForErase As System.Drawing.Graphics
+
+                        grfxForErase = myControl.CreateGraphics
+                        grfxForErase.DrawRectangle(p, new1.mNWRect)
+                        grfxForErase.DrawRectangle(p, new1.mNERect)
+
+                        grfxForErase.DrawRectangle(p, new1.mSWRect)
+                        grfxForErase.DrawRectangle(p, new1.mSERect)
+
+                        grfxForErase.DrawRectangle(p, nRect)
+                        grfxForErase.DrawRectangle(p, sRect)
+
+                        grfxForErase.DrawRectangle(p, eRect)
+                        grfxForErase.DrawRectangle(p, wRect)
+                    End If
+                End If
+
+            Next
+            For Each myControl As System.Windows.Forms.Control In frmDesigner.currentPanel.Controls
+                If myControl.GetType.FullName = "elroren.HeaderUserControl" Then
+                    Dim new2 As New HeaderUserControl
+                    new2 = myControl
+                    If Not myControl.Focused Then
+                        myControl.Refresh()
+                    Else
+
+                        Dim grfxForErase As System.Drawing.Graphics
+
+                        grfxForErase = myControl.CreateGraphics
+                        grfxForErase.DrawRectangle(p, 0, 0, 10, 10)
+                        grfxForErase.DrawRectangle(p, 500, 0, 10, 10)
+
+                        grfxForErase.DrawRectangle(p, 0, 40, 10, 10)
+                        grfxForErase.DrawRectangle(p, 596 - 1, 39, 10, 10)
+
+                        grfxForErase.DrawRectangle(p, nRect)
+                        grfxForErase.DrawRectangle(p, sRect)
+
+                        grfxForErase.DrawRectangle(p, eRect)
+                        grfxForErase.DrawRectangle(p, wRect)
+                    End If
+                End If
+
+            Next
+
+            For Each myControl As System.Windows.Forms.Control In frmDesigner.currentPanel.Controls
+                If myControl.GetType.FullName = "elroren.lineControl" Then
+                    Dim new3 As New lineControl
+                    new3 = myControl
+                    If Not myControl.Focused Then
+                        myControl.Refresh()
+                    Else
+
+                        Dim grfxForErase As System.Drawing.Graphics
+
+                        grfxForErase = myControl.CreateGraphics
+                        grfxForErase.DrawRectangle(p, new3.mNWRect)
+                        grfxForErase.DrawRectangle(p, new3.mNERect)
+
+                        grfxForErase.DrawRectangle(p, new3.mSWRect)
+                        grfxForErase.DrawRectangle(p, new3.mSERect)
+
+                        grfxForErase.DrawRectangle(p, new3.nRect)
+                        grfxForErase.DrawRectangle(p, new3.wRect)
+
+                        grfxForErase.DrawRectangle(p, new3.sRect)
+                        grfxForErase.DrawRectangle(p, new3.eRect)
+                    End If
+                End If
+            Next
+            For Each myControl As System.Windows.Forms.Control In frmDesigner.currentPanel.Controls
+                If myControl.GetType.FullName = "elroren.controlTable" Then
+                    Dim new4 As New controlTable
+                    new4 = myControl
+                    If Not myControl.Focused Then
+                        myControl.Refresh()
+                    Else
+
+                        Dim grfxForErase As System.Drawing.Graphics
+
+                        grfxForErase = myControl.CreateGraphics
+                        grfxForErase.DrawRectangle(p, new4.mNWRect)
+                        grfxForErase.DrawRectangle(p, new4.mNERect)
+
+                        grfxForErase.DrawRectangle(p, new4.mSWRect)
+                        grfxForErase.DrawRectangle(p, new4.mSERect)
+
+                        grfxForErase.DrawRectangle(p, nRect)
+                        grfxForErase.DrawRectangle(p, sRect)
+
+                        grfxForErase.DrawRectangle(p, eRect)
+                        grfxForErase.DrawRectangle(p, wRect)
+                    End If
+                End If
+            Next
+            grfxForEraseFrame.DrawRectangle(p, mNWRect)
+            grfxForEraseFrame.DrawRectangle(p, mNERect)
+
+            grfxForEraseFrame.DrawRectangle(p, mSWRect)
+            grfxForEraseFrame.DrawRectangle(p, mSERect)
+
+            grfxForEraseFrame.DrawRectangle(p, nRect)
+            grfxForEraseFrame.DrawRectangle(p, sRect)
+
+            grfxForEraseFrame.DrawRectangle(p, eRect)
+            grfxForEraseFrame.DrawRectangle(p, wRect)
+
+
+            ' Refresh is called once for each unfocused child of every UserControl1 in the panel,
+            ' this one included.
+            For Each myControl As System.Windows.Forms.Control In frmDesigner.currentPanel.Controls
+                If myControl.GetType.FullName = "elroren.UserControl1" Then
+                    For Each myChildControl As System.Windows.Forms.Control In myControl.Controls
+                        If Not myChildControl.Focused Then
+                            myControl.Refresh()
+                        End If
+                    Next
+                End If
+            Next
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub Control_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Control.KeyPress
+        
+    End Sub
+
+    ''' <summary>
+    ''' KeyValue 46 is Keys.Delete.
+    ''' </summary>
+    Private Sub Control_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Control.KeyUp
+        Try
+            If e.KeyValue = 46 Then
+                frm_mdides.deleteControl()
+            End If
+
+
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Setting Location inside this handler raises LocationChanged again. Each clamp leaves the
+    ''' edge inside its limit, so the second pass changes nothing. Example: panel Right 600, width
+    ''' 93 gives X 499, so Right is 592.
+    ''' </summary>
+    Private Sub UserControl1_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LocationChanged
+        Try
+            If Me.Right > elroren.frmDesigner.currentPanel.Right Then
+                Me.Location = New Point(elroren.frmDesigner.currentPanel.Right - Me.Width - 8, Me.Location.Y)
+            End If
+
+            If Me.Left < elroren.frmDesigner.currentPanel.Left - 12 Then
+
+                Me.Location = New Point(elroren.frmDesigner.currentPanel.Left - 14, Me.Location.Y)
+            End If
+
+            If Me.Top < elroren.frmDesigner.currentPanel.Top Then
+                Me.Location = New Point(Me.Location.X, elroren.frmDesigner.currentPanel.Top)
+            End If
+
+            If Me.Bottom > elroren.frmDesigner.currentPanel.Bottom Then
+                Me.Location = New Point(Me.Location.X, elroren.frmDesigner.currentPanel.Bottom - (Me.Height + 6))
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub Control_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Control.MouseUp
+
+    End Sub
+
+    ''' <summary>
+    ''' Caps the outer size. Setting Width or Height fires UserControl1_Resize, which resizes the
+    ''' text box and re-enters here. The capped value is below the limit, so the chain stops after
+    ''' one more pass. A drag to width 580 lands on 539.
+    ''' </summary>
+    Private Sub Control_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Control.Resize
+        If Me.Width > 559 Then
+            Me.Width = 539
+        End If
+        If Me.Height > 704 Then
+            Me.Height = 684
+        End If
+    End Sub
+
+    Private Sub UserControl1_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Leave
+
+    End Sub
+
+    ''' <summary>
+    ''' Update repaints the box's invalidated area at once as the text changes.
+    ''' </summary>
+    Private Sub Control_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Control.TextChanged
+        Me.Control.Update()
+    End Sub
+End Class

@@ -1,0 +1,26 @@
+Partial Class PercentProgressBar
+    Inherits System.Windows.Forms.Control
+
+    ' Dispose any unmanaged resources associated with this class.
+    ' There should be nothing here
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub 'Dispose
+
+    ' Required by the Control Designer
+    Private components As System.ComponentModel.IContainer
+
+    ' NOTE: The following procedure is required by the Component Designer.
+    ' It can be modified using the Component Designer.
+    ' Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container
+    End Sub
+
+End Class
