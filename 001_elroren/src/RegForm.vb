@@ -43,7 +43,7 @@ Public Class RegForm
                 Me.Hide()
                 ' Registers under both keys so the two stores stay in agreement.
                 WARegistry.RegisterProduct("ELROREN")
-                WARegistry.RegisterProduct("WA\\ELROREN")
+                WARegistry.RegisterProduct("WA\ELROREN")
                 ' Clearing exitMe lets the form close without ending the process.
                 exitMe = False
             Else
@@ -99,7 +99,7 @@ Public Class RegForm
         Try
             ' Errors are ignored so the expiry message is still shown.
             WARegistry.Expired("ELROREN")
-            WARegistry.Expired("WA\\ELROREN")
+            WARegistry.Expired("WA\ELROREN")
         Catch ex As Exception
         End Try
         Me.btnEvaluate.Enabled = False
@@ -151,13 +151,13 @@ Public Class RegForm
                 Catch ex As Exception
                 End Try
                 'comparing permanent file entries with values from the registry 
-                If WARegistry.compareFileValues("WA\\ELROREN") Then
+                If WARegistry.compareFileValues("WA\ELROREN") Then
 
 
                     If WARegistry.IsRegistryCreated("ELROREN") Then
 
 
-                        If WARegistry.compareRegValues("ELROREN", "WA\\ELROREN") Then
+                        If WARegistry.compareRegValues("ELROREN", "WA\ELROREN") Then
 
                             'checking if the the product is registered
                             If Not WARegistry.IsRegistered("ELROREN") Then
@@ -174,23 +174,23 @@ Public Class RegForm
                                 End If
                             End If
                         Else
-                            ' Registry values under ELROREN differ from those under WA\\ELROREN. Each
-                            ' regVal entry is copied from WA\\ELROREN over ELROREN, so WA\\ELROREN wins.
+                            ' Registry values under ELROREN differ from those under WA\ELROREN. Each
+                            ' regVal entry is copied from WA\ELROREN over ELROREN, so WA\ELROREN wins.
                             Dim entry As String
                             For Each entry In WARegistry.regVal
-                                WARegistry.setKeyValue("ELROREN", entry, WARegistry.getKeyValue("WA\\ELROREN", entry))
+                                WARegistry.setKeyValue("ELROREN", entry, WARegistry.getKeyValue("WA\ELROREN", entry))
                             Next
                             Dim count As Integer = WARegistry.ExpiryPeriod("WA", "ELROREN")
                             Me.displayEvalMsg(count)
                         End If
                     Else
                         WARegistry.CreateRegistryKey("ELROREN")
-                        Dim reg As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\\ELROREN", True)
+                        Dim reg As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\ELROREN", True)
                         reg.SetValue("InstallPath", WARegistry.Encrypt(Application.StartupPath & "\" & Me.ProductName & ".exe"))
                         WARegistry.CreateExpirySetting("ELROREN", Date.Now.Date, evaluationDays)
                         Dim entry As String
                         For Each entry In WARegistry.regVal
-                            WARegistry.setKeyValue("ELROREN", entry, WARegistry.getKeyValue("WA\\ELROREN", entry))
+                            WARegistry.setKeyValue("ELROREN", entry, WARegistry.getKeyValue("WA\ELROREN", entry))
                         Next
                         If Not WARegistry.IsRegistered("ELROREN") Then
                             Dim count, useDays As Integer
@@ -209,29 +209,29 @@ Public Class RegForm
                         End If
                     End If
                 Else
-                    ' The hidden file does not match the WA\\ELROREN values, so the trial is treated
+                    ' The hidden file does not match the WA\ELROREN values, so the trial is treated
                     ' as expired.
                     Me.displayExpiryMsg()
                 End If
             Else 'when permanent key has not been created
                 ' Only one of the permanent key and the hidden file exists. Both are rebuilt using
-                ' the start date stored as t1 under Software\\ELROREN, not today's date.
+                ' the start date stored as t1 under Software\ELROREN, not today's date.
                 If WARegistry.IsPermanentKeyCreated("WA", "ELROREN") Or File.Exists(WARegistry.XML_File) Then 'case where the registry ELROREN deleted without system unistall 
                     WARegistry.CreatePermanentKey("WA", "ELROREN", WARegistry.XML_File)
-                    Dim reg As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\\WA\\ELROREN", True)
-                    Dim WA_reg As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\\ELROREN", True)
+                    Dim reg As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\WA\ELROREN", True)
+                    Dim WA_reg As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\ELROREN", True)
                     reg.SetValue("InstallPath", WARegistry.Encrypt(Application.StartupPath & "\" & Me.ProductName & ".exe"))
                     WARegistry.addNewNode("InstallPath", WARegistry.Encrypt(Application.StartupPath & "\" & Me.ProductName & ".exe"))
                     WARegistry.CreatePermanentSetting("WA", "ELROREN", CDate(WARegistry.Decrypt(WA_reg.GetValue("t1"))), evaluationDays)
                 Else  'case where the filesystem is completely cleaned
                     ' Neither store exists, so both are created with today as the start date.
                     WARegistry.CreateRegistryKey("ELROREN")
-                    Dim reg As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\\ELROREN", True)
+                    Dim reg As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\ELROREN", True)
                     reg.SetValue("InstallPath", WARegistry.Encrypt(Application.StartupPath & "\" & Me.ProductName & ".exe"))
                     WARegistry.CreateExpirySetting("ELROREN", Date.Now.Date, evaluationDays)
 
                     WARegistry.CreatePermanentKey("WA", "ELROREN", WARegistry.XML_File)
-                    reg = Registry.LocalMachine.OpenSubKey("Software\\WA\\ELROREN", True)
+                    reg = Registry.LocalMachine.OpenSubKey("Software\WA\ELROREN", True)
                     reg.SetValue("InstallPath", WARegistry.Encrypt(Application.StartupPath & "\" & Me.ProductName & ".exe"))
                     WARegistry.addNewNode("InstallPath", WARegistry.Encrypt(Application.StartupPath & "\" & Me.ProductName & ".exe"))
                     WARegistry.CreatePermanentSetting("WA", "ELROREN", Date.Now.Date, evaluationDays)
@@ -265,9 +265,9 @@ Public Class RegForm
         Dim runKey As RegistryKey
         Dim appPath As String
         LMkey = Registry.LocalMachine
-        runKey = LMkey.OpenSubKey("Software\\Microsoft\\Windows\\CurrentVersion\\Run", True)
+        runKey = LMkey.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
         If start = True Then
-            appPath = WARegistry.Decrypt(LMkey.OpenSubKey("Software\\ELROREN").GetValue("InstallPath"))
+            appPath = WARegistry.Decrypt(LMkey.OpenSubKey("Software\ELROREN").GetValue("InstallPath"))
             ' An existing ELROREN entry is left untouched, even if it points to a different path.
             If runKey.GetValue("ELROREN") Is Nothing Then
                 runKey.SetValue("ELROREN", appPath)
@@ -297,7 +297,7 @@ Public Class RegForm
     ''' </summary>
     Public Function startupEnabled() As Boolean
         Dim runKey As RegistryKey
-        runKey = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Windows\\CurrentVersion\\Run", True)
+        runKey = Registry.LocalMachine.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
         Dim entry As String = runKey.GetValue("ELROREN")
         Return Not (entry Is Nothing)
     End Function

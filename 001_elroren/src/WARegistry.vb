@@ -60,7 +60,7 @@ Module WARegistry
         'Post Condition: Returns if registry has been created
         Dim newRKey As RegistryKey
 
-        newRKey = Registry.LocalMachine.OpenSubKey("Software\\" & applicationName, True)
+        newRKey = Registry.LocalMachine.OpenSubKey("Software\" & applicationName, True)
 
         If Not newRKey Is Nothing Then
             'registry has been created
@@ -97,7 +97,7 @@ Module WARegistry
         'Pre Condition: Registry is not present for the program
         'Post Condition: Registry key is created on the windows system
         Dim programKey As RegistryKey
-        programKey = Registry.LocalMachine.OpenSubKey("Software\\" & ApplicationName, True)
+        programKey = Registry.LocalMachine.OpenSubKey("Software\" & ApplicationName, True)
         programKey.SetValue("t1", Encrypt(startDate.ToString))
         programKey.SetValue("P", Encrypt(evaluationPeriod.ToString))
         programKey.SetValue("t2", Encrypt("Not Registered"))
@@ -111,7 +111,7 @@ Module WARegistry
         'Expires the program on request used for password override.
         Dim programKey As RegistryKey
         Try
-            programKey = Registry.LocalMachine.OpenSubKey("Software\\" & ApplicationName, True)
+            programKey = Registry.LocalMachine.OpenSubKey("Software\" & ApplicationName, True)
             programKey.SetValue("P", Encrypt("0"))
         Catch ex As Exception
 
@@ -131,11 +131,11 @@ Module WARegistry
         Dim permRKey As RegistryKey
         Dim prodStatus As String
 
-        newRKey = Registry.LocalMachine.OpenSubKey("Software\\" & applicationName, True)
-        permRKey = Registry.LocalMachine.OpenSubKey("Software\\" & permanentKey & "\\" & applicationName, True)
+        newRKey = Registry.LocalMachine.OpenSubKey("Software\" & applicationName, True)
+        permRKey = Registry.LocalMachine.OpenSubKey("Software\" & permanentKey & "\" & applicationName, True)
 
         If Not newRKey Is Nothing And Not permRKey Is Nothing And _
-        System.IO.File.Exists(XML_File) And compareFileValues(permanentKey & "\\" & appKey) Then
+        System.IO.File.Exists(XML_File) And compareFileValues(permanentKey & "\" & appKey) Then
             prodStatus = Decrypt(newRKey.GetValue("t2"))
             If prodStatus = "Not Registered" Then
                 'registry has been created
@@ -205,10 +205,10 @@ Module WARegistry
         Try
             Dim rootKey As RegistryKey
 
-            rootKey = Registry.LocalMachine.OpenSubKey("Software\\" & ApplicationName, True)
+            rootKey = Registry.LocalMachine.OpenSubKey("Software\" & ApplicationName, True)
             If rootKey Is Nothing Then
-                rootKey = Registry.LocalMachine.OpenSubKey("Software\\" & permanentKey & _
-                                    "\\" & ApplicationName, True)
+                rootKey = Registry.LocalMachine.OpenSubKey("Software\" & permanentKey & _
+                                    "\" & ApplicationName, True)
                 If rootKey Is Nothing Then
                     GetRegistrationKey = getNodeValue("key")
                 Else
@@ -238,12 +238,12 @@ Module WARegistry
 
         Dim programKey As RegistryKey
         If parentKey = Nothing Then
-            programKey = Registry.LocalMachine.OpenSubKey("Software\\" & ApplicationName, True)
+            programKey = Registry.LocalMachine.OpenSubKey("Software\" & ApplicationName, True)
         Else
-            programKey = Registry.LocalMachine.OpenSubKey("Software\\" & parentKey & "\\" & ApplicationName, True)
+            programKey = Registry.LocalMachine.OpenSubKey("Software\" & parentKey & "\" & ApplicationName, True)
         End If
         startDate = Decrypt(programKey.GetValue("t1"))
-        evalPeriod = Decrypt(programKey.GetValue("p"))
+        evalPeriod = Decrypt(programKey.GetValue("P"))
         expDate = startDate.AddDays(evalPeriod)
         If DateDiff(DateInterval.Second, Now.Date, expDate) > 0 Then
             'Mean still have remaining days
@@ -260,7 +260,7 @@ Module WARegistry
         'Pre Condition: Product registration matches the generated code
         'Post Condition: Modifies the regsitry values of "t2" to Registered
         Dim programKey As RegistryKey
-        programKey = Registry.LocalMachine.OpenSubKey("Software\\" & applicationName, True)
+        programKey = Registry.LocalMachine.OpenSubKey("Software\" & applicationName, True)
         programKey.SetValue("t2", Encrypt("Registered"))
         updateNode("t2", Encrypt("Registered"))
         Return True
@@ -332,7 +332,7 @@ L0:     Return (1)
         rootKey = Registry.LocalMachine.OpenSubKey("Software", True)
         appKey = rootKey.CreateSubKey(parentKey)
         XML_File = fileName
-        rootKey = Registry.LocalMachine.OpenSubKey("Software\\" & parentKey & "\\", True)
+        rootKey = Registry.LocalMachine.OpenSubKey("Software\" & parentKey & "\", True)
 
         appKey = rootKey.CreateSubKey(ApplicationName)
         SetRegistrationKey(ApplicationName)
@@ -348,7 +348,7 @@ L0:     Return (1)
         'Pre Condition: Registry is not present for the program
         'Post Condition: Registry key is created on the windows system
         Dim programKey As RegistryKey
-        programKey = Registry.LocalMachine.OpenSubKey("Software\\" & parentKey & "\\" & ApplicationName, True)
+        programKey = Registry.LocalMachine.OpenSubKey("Software\" & parentKey & "\" & ApplicationName, True)
         programKey.SetValue("t1", Encrypt(startDate.ToString))
         addNewNode("t1", Encrypt(startDate.ToString))
         programKey.SetValue("P", Encrypt(evaluationPeriod.ToString))
@@ -364,9 +364,9 @@ L0:     Return (1)
                                     ByVal days As Integer)
         Dim programKey As RegistryKey
         If parentKey = Nothing Then
-            programKey = Registry.LocalMachine.OpenSubKey("Software\\" & ApplicationName, True)
+            programKey = Registry.LocalMachine.OpenSubKey("Software\" & ApplicationName, True)
         Else
-            programKey = Registry.LocalMachine.OpenSubKey("Software\\" & parentKey & "\\" & ApplicationName, True)
+            programKey = Registry.LocalMachine.OpenSubKey("Software\" & parentKey & "\" & ApplicationName, True)
             updateNode("G", Encrypt(days.ToString))
         End If
 
@@ -376,9 +376,9 @@ L0:     Return (1)
     Public Function getNoOfDaysUsed(ByVal parentKey As String, ByVal ApplicationName As String) As Integer
         Dim programKey As RegistryKey
         If parentKey = Nothing Then
-            programKey = Registry.LocalMachine.OpenSubKey("Software\\" & ApplicationName, True)
+            programKey = Registry.LocalMachine.OpenSubKey("Software\" & ApplicationName, True)
         Else
-            programKey = Registry.LocalMachine.OpenSubKey("Software\\" & parentKey & "\\" & ApplicationName, True)
+            programKey = Registry.LocalMachine.OpenSubKey("Software\" & parentKey & "\" & ApplicationName, True)
         End If
 
         Return Integer.Parse(Decrypt(programKey.GetValue("G")))
@@ -390,12 +390,12 @@ L0:     Return (1)
         'Post Condition: Returns if registry has been created
         Dim newRKey As RegistryKey
         Dim appKey As RegistryKey
-        newRKey = Registry.LocalMachine.OpenSubKey("Software\\" & parentKey, True)
+        newRKey = Registry.LocalMachine.OpenSubKey("Software\" & parentKey, True)
 
 
         If Not newRKey Is Nothing Then
             'registry has been created WA
-            appKey = Registry.LocalMachine.OpenSubKey("Software\\" & parentKey & "\\" & applicationName, True)
+            appKey = Registry.LocalMachine.OpenSubKey("Software\" & parentKey & "\" & applicationName, True)
             If appKey Is Nothing Then
                 'registry has not been created
                 Return False
@@ -487,8 +487,8 @@ L0:     Return (1)
     Public Function compareRegValues(ByVal appKey As String, ByVal permKey As String) As Boolean
         Dim appRegistry, permRegistry As RegistryKey
         Dim s As String
-        appRegistry = Registry.LocalMachine.OpenSubKey("Software\\" & appKey, True)
-        permRegistry = Registry.LocalMachine.OpenSubKey("Software\\" & permKey, True)
+        appRegistry = Registry.LocalMachine.OpenSubKey("Software\" & appKey, True)
+        permRegistry = Registry.LocalMachine.OpenSubKey("Software\" & permKey, True)
         For Each s In regVal
             If appRegistry.GetValue(s) = permRegistry.GetValue(s) Then
 
@@ -502,7 +502,7 @@ L0:     Return (1)
     Public Function compareFileValues(ByVal permKey As String) As Boolean
         Dim permRegistry As RegistryKey
         Dim s As String
-        permRegistry = Registry.LocalMachine.OpenSubKey("Software\\" & permKey, True)
+        permRegistry = Registry.LocalMachine.OpenSubKey("Software\" & permKey, True)
         For Each s In regVal
             Try
                 If permRegistry.GetValue(s) = getNodeValue(s) Then
@@ -520,13 +520,13 @@ L0:     Return (1)
 
     Public Sub setKeyValue(ByVal rKey As String, ByVal skey As String, ByVal value As String)
         Dim appRegistry, permRegistry As RegistryKey
-        appRegistry = Registry.LocalMachine.OpenSubKey("Software\\" & rKey, True)
+        appRegistry = Registry.LocalMachine.OpenSubKey("Software\" & rKey, True)
         appRegistry.SetValue(skey, value)
     End Sub
 
     Public Function getKeyValue(ByVal rKey As String, ByVal skey As String) As String
         Dim appRegistry, permRegistry As RegistryKey
-        appRegistry = Registry.LocalMachine.OpenSubKey("Software\\" & rKey, True)
+        appRegistry = Registry.LocalMachine.OpenSubKey("Software\" & rKey, True)
         Return appRegistry.GetValue(skey)
     End Function
 
