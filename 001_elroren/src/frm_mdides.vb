@@ -145,6 +145,8 @@ Public Class frm_mdides
             Dim CDGtest As New frmOpenTemplate()
             MakeChild(CDGtest)
             regFrm.ShowDialog(Me)
+            ' Under Mono a modal dialog that is hidden rather than closed leaves its owner disabled.
+            Me.Enabled = True
 
         Else
             MakeChild(frmOpenTemplate)
@@ -303,8 +305,8 @@ Public Class frm_mdides
             If (strDirpath.EndsWith("\")) Then
                 strDirpath = strDirpath.Replace("\", "")
             End If
-            ' Opens the ELRORENPdf subfolder of the chosen output folder.
-            System.Diagnostics.Process.Start("explorer.exe", strDirpath & "\ELRORENPdf")
+            ' Opens the CDGPDF subfolder of the chosen output folder, where MakePdf writes the files.
+            System.Diagnostics.Process.Start("explorer.exe", """" & strDirpath & "\CDGPDF""")
         End If
 
 

@@ -1,25 +1,24 @@
 Imports Microsoft.Win32
-Imports CommonUtilities
 
 Public Class LibraryTests
 
     <Theory>
-    <InlineData("2", "5", "1", "", "1", "0", Util.WindowsVersion.Windows_XP_Pro)>
-    <InlineData("2", "5", "1", "", "1", "512", Util.WindowsVersion.Windows_XP_HomeEdition)>
-    <InlineData("2", "5", "0", "", "3", "0", Util.WindowsVersion.Windows_2000_Server)>
-    <InlineData("2", "4", "0", "", "2", "0", Util.WindowsVersion.Windows_NT4_Server)>
-    <InlineData("1", "4", "10", " a ", "0", "0", Util.WindowsVersion.Windows_98_SE)>
-    <InlineData("1", "4", "90", "", "0", "0", Util.WindowsVersion.Windows_Me)>
-    <InlineData("0", "3", "0", "", "0", "0", Util.WindowsVersion.Obsolete_OS)>
-    <InlineData("2", "6", "0", "", "1", "0", Util.WindowsVersion.Undetermined_OS)>
-    Public Sub GetOSVerFollowsTheVersionFields(platform As String, major As String, minor As String, csd As String, product As String, suite As String, expected As Util.WindowsVersion)
+    <InlineData("2", "5", "1", "", "1", "0", CommonUtilities.Util.WindowsVersion.Windows_XP_Pro)>
+    <InlineData("2", "5", "1", "", "1", "512", CommonUtilities.Util.WindowsVersion.Windows_XP_HomeEdition)>
+    <InlineData("2", "5", "0", "", "3", "0", CommonUtilities.Util.WindowsVersion.Windows_2000_Server)>
+    <InlineData("2", "4", "0", "", "2", "0", CommonUtilities.Util.WindowsVersion.Windows_NT4_Server)>
+    <InlineData("1", "4", "10", " a ", "0", "0", CommonUtilities.Util.WindowsVersion.Windows_98_SE)>
+    <InlineData("1", "4", "90", "", "0", "0", CommonUtilities.Util.WindowsVersion.Windows_Me)>
+    <InlineData("0", "3", "0", "", "0", "0", CommonUtilities.Util.WindowsVersion.Obsolete_OS)>
+    <InlineData("2", "6", "0", "", "1", "0", CommonUtilities.Util.WindowsVersion.Undetermined_OS)>
+    Public Sub GetOSVerFollowsTheVersionFields(platform As String, major As String, minor As String, csd As String, product As String, suite As String, expected As CommonUtilities.Util.WindowsVersion)
         Dim names() As String = {"WINVER_PLATFORM", "WINVER_MAJOR", "WINVER_MINOR", "WINVER_CSD", "WINVER_PRODUCTTYPE", "WINVER_SUITEMASK"}
         Dim values() As String = {platform, major, minor, csd, product, suite}
         Try
             For i As Integer = 0 To names.Length - 1
                 Environment.SetEnvironmentVariable(names(i), values(i))
             Next
-            Assert.Equal(expected, Util.getOSVer())
+            Assert.Equal(expected, CommonUtilities.Util.getOSVer())
         Finally
             For Each n As String In names
                 Environment.SetEnvironmentVariable(n, Nothing)
@@ -31,9 +30,9 @@ Public Class LibraryTests
     Public Sub RegValueReadsAValueOrSaysNoneWasFound()
         Registry.LocalMachine.CreateSubKey("SOFTWARE\ElrorenTest").SetValue("Colour", "blue")
         Dim err As String = ""
-        Assert.Equal("blue", Util.RegValue(RegistryHive.LocalMachine, "SOFTWARE\ElrorenTest", "Colour", err))
+        Assert.Equal("blue", CommonUtilities.Util.RegValue(RegistryHive.LocalMachine, "SOFTWARE\ElrorenTest", "Colour", err))
         Assert.Equal("", err)
-        Assert.Equal("", Util.RegValue(RegistryHive.LocalMachine, "SOFTWARE\ElrorenTest", "Size", err) & "")
+        Assert.Equal("", CommonUtilities.Util.RegValue(RegistryHive.LocalMachine, "SOFTWARE\ElrorenTest", "Size", err) & "")
         Assert.Equal("No value found for requested registry key", err)
     End Sub
 
@@ -41,13 +40,13 @@ Public Class LibraryTests
     Public Sub FindFontTriesTheTrueTypeName()
         ' Windows fills the Fonts key; the default version fields are the NT family (XP).
         Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts").SetValue("Elroren Sans (TrueType)", "elrsans.ttf")
-        Assert.Equal("elrsans.ttf", Util.findFont("Elroren Sans"))
-        Assert.Null(Util.findFont("No Such Font"))
+        Assert.Equal("elrsans.ttf", CommonUtilities.Util.findFont("Elroren Sans"))
+        Assert.Null(CommonUtilities.Util.findFont("No Such Font"))
     End Sub
 
     <Fact>
     Public Sub GetWindowsDirectoryNamesTheWindowsFolder()
-        Assert.Equal(Environment.GetEnvironmentVariable("WINDIR"), Util.GetWindowsDirectory())
+        Assert.Equal(Environment.GetEnvironmentVariable("WINDIR"), CommonUtilities.Util.GetWindowsDirectory())
     End Sub
 
     Private Class PaintedBar

@@ -3,13 +3,47 @@
 ''' that it shows is answered with Evaluate inside the trial.
 ''' </summary>
 Public Module Program
+    ''' <summary>What the trial dialog said at the last start: its message and registration key.</summary>
+    Public TrialMessage, TrialKey As String
+
     ''' <summary>The main window, shown behind the trial check.</summary>
     Public Function Start() As elroren.frm_mdides
+        ' Under the test host the app folder (BaseDirectory) lacks the closing "/" that the
+        ' program's paths (BaseDirectory & "Temp\") expect; set before the program reads it.
+        Dim setup As Object = GetType(AppDomain).GetProperty("SetupInformationNoCopy", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(AppDomain.CurrentDomain)
+        If Not setup.ApplicationBase.EndsWith("/") Then setup.ApplicationBase &= "/"
         Dim main As elroren.frm_mdides = elroren.My.MyProject.Forms.frm_mdides
         If Not main.Visible Then
-            Ui.OnForm = Sub(f) If TypeOf f Is elroren.RegForm Then CType(f, elroren.RegForm).btnEvaluate.PerformClick()
+            Ui.OnForm = Sub(f)
+                            Dim reg As elroren.RegForm = TryCast(f, elroren.RegForm)
+                            If reg Is Nothing Then Return
+                            TrialMessage = reg.lblMessage.Text
+                            TrialKey = reg.txtKey.Text
+                            reg.btnEvaluate.PerformClick()
+                        End Sub
             Ui.Drive(Sub() main.Show())
         End If
         Return main
+    End Function
+
+    ''' <summary>
+    ''' Runs the program's own start command in another process (for what ends the process), on a
+    ''' clean registry of its own, and gives the X window id of its trial dialog.
+    ''' </summary>
+    Public Function StartProcess(ByRef window As String, ByVal ParamArray args() As String) As Process
+        Dim info As New ProcessStartInfo("mono", "elroren.exe " & String.Join(" ", args)) With {.UseShellExecute = False, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory}
+        info.EnvironmentVariables("MONO_REGISTRY_PATH") = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        info.EnvironmentVariables("WINDIR") = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Dim p As Process = Process.Start(info)
+        window = Xdotool("search --sync --onlyvisible --name ""ELROREN Registration Form""").Split(ControlChars.Lf)(0)
+        Threading.Thread.Sleep(3000)
+        Return p
+    End Function
+
+    Public Function Xdotool(ByVal args As String) As String
+        Dim p As Process = Process.Start(New ProcessStartInfo("timeout", "30 xdotool " & args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim out As String = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return out.Trim()
     End Function
 End Module
