@@ -135,6 +135,65 @@ Public Class dlgNewPage
         Next j
     End Sub
 
+    ''' <summary>
+    ''' Adds a new page, a Panel like pnlPageDes, and makes it the current page. "Cover" fills slot 0
+    ''' of pagePanels, or goes in front of a cover already there; "Before" and "After" go before or
+    ''' after the current page; "" (OK) goes where the radio buttons say, Main Page being the cover.
+    ''' </summary>
+    Public Sub addPAge(ByVal str As String)
+        Try
+            If str = "" Then
+                If rdBefore.Checked Then
+                    str = "Before"
+                ElseIf rdMain.Checked Then
+                    str = "Cover"
+                Else
+                    str = "After"
+                End If
+            End If
+            pnlPAge = New Panel
+            pnlPAge.AllowDrop = True
+            pnlPAge.BackColor = frmDesigner.pnlPageDes.BackColor
+            pnlPAge.BorderStyle = BorderStyle.FixedSingle
+            pnlPAge.Left = frmDesigner.pnlPageDes.Left
+            pnlPAge.Size = frmDesigner.pnlPageDes.Size
+            AddHandler pnlPAge.DragEnter, AddressOf frmDesigner.pnlPageDes_DragEnter
+            AddHandler pnlPAge.DragDrop, AddressOf frmDesigner.pnlPageDes_DragDrop
+            AddHandler pnlPAge.MouseClick, AddressOf frmDesigner.pnlPageDes_MouseClick
+            AddHandler pnlPAge.Click, AddressOf frmDesigner.pnlPageDes_Click
+            AddHandler pnlPAge.GotFocus, AddressOf frmDesigner.pnlPageDes_GotFocus
+            AddHandler pnlPAge.Paint, AddressOf frmDesigner.pnlPageDes_Paint
+            AddHandler pnlPAge.MouseUp, AddressOf PageMouseUp1
+            AddHandler pnlPAge.MouseDown, AddressOf PageMouseDw
+            AddHandler pnlPAge.MouseClick, AddressOf pnlClick
+
+            Dim index As Integer = getCurPanelIndex()
+            If str = "Cover" Then
+                If frmDesigner.pagePanels(0) Is Nothing Then
+                    frmDesigner.pagePanels(0) = pnlPAge
+                Else
+                    frmDesigner.pagePanels.Insert(0, pnlPAge)
+                End If
+                index = 0
+            ElseIf str = "Before" Then
+                frmDesigner.pagePanels.Insert(index, pnlPAge)
+            Else
+                index = index + 1
+                frmDesigner.pagePanels.Insert(index, pnlPAge)
+            End If
+            frmDesigner.pnlContainer.Controls.Add(pnlPAge)
+            resumeLocation()
+            ' As in addHeaderAndFooter, slot 0 never gets a header or footer.
+            If index > 0 Then
+                If frmDesigner.setHeader Then frmDesigner.addHeaderFooterForPanel(index, "Header")
+                If frmDesigner.setFooter Then frmDesigner.addHeaderFooterForPanel(index, "Footer")
+            End If
+            pnlClick(pnlPAge, Nothing)
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
     Private Sub dlgNewPage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         rdAfter.Checked = True
         If (conMenu.Items.Count <= 0) Then

@@ -161,7 +161,7 @@ Partial Public Class frmDesigner
     Private Sub lblText_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblText.MouseHover
         Dim imgs3 As Image
         Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_56.jpg"
+        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoh_56.jpg"
         imgs3 = Image.FromFile(img3)
 
         lblText.Image = imgs3
@@ -170,7 +170,7 @@ Partial Public Class frmDesigner
     Private Sub lblText_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblText.MouseLeave
         Dim imgs3 As Image
         Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_56.jpg"
+        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_56.jpg"
         imgs3 = Image.FromFile(img3)
 
         lblText.Image = imgs3
@@ -179,7 +179,7 @@ Partial Public Class frmDesigner
     Private Sub lblText_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblText.MouseClick
         Dim imgs3 As Image
         Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoo_56.jpg"
+        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoo_56.jpg"
         imgs3 = Image.FromFile(img3)
 
         lblText.Image = imgs3
@@ -191,7 +191,7 @@ Partial Public Class frmDesigner
     Private Sub lblLine_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblLine.MouseClick
         Dim imgs3 As Image
         Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoo_57.jpg"
+        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoo_57.jpg"
         imgs3 = Image.FromFile(img3)
         lblLine.Image = imgs3
 
@@ -200,7 +200,7 @@ Partial Public Class frmDesigner
     Private Sub lblLine_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblLine.MouseHover
         Dim imgs3 As Image
         Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_57.jpg"
+        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoh_57.jpg"
         imgs3 = Image.FromFile(img3)
 
         lblLine.Image = imgs3
@@ -209,7 +209,7 @@ Partial Public Class frmDesigner
     Private Sub lblLine_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblLine.MouseLeave
         Dim imgs3 As Image
         Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_57.jpg"
+        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_57.jpg"
         imgs3 = Image.FromFile(img3)
 
         lblLine.Image = imgs3
@@ -245,7 +245,7 @@ Partial Public Class frmDesigner
     Private Sub lblTable_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblTable.MouseLeave
         Dim imgs3 As Image
         Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_67.jpg"
+        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_67.jpg"
         imgs3 = Image.FromFile(img3)
 
         lblTable.Image = imgs3
@@ -254,7 +254,7 @@ Partial Public Class frmDesigner
     Private Sub lblTable_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblTable.MouseHover
         Dim imgs3 As Image
         Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_67.jpg"
+        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoh_67.jpg"
         imgs3 = Image.FromFile(img3)
 
         lblTable.Image = imgs3
@@ -263,7 +263,7 @@ Partial Public Class frmDesigner
     Private Sub lblTable_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblTable.MouseClick
         Dim imgs3 As Image
         Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoo_67.jpg"
+        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoo_67.jpg"
         imgs3 = Image.FromFile(img3)
 
         lblTable.Image = imgs3
@@ -359,7 +359,7 @@ Partial Public Class frmDesigner
     Private Sub lblDate_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblDate.MouseHover
         Dim imgs3 As Image
         Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_86.jpg"
+        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoh_86.jpg"
         imgs3 = Image.FromFile(img3)
 
         lblDate.Image = imgs3
@@ -368,7 +368,7 @@ Partial Public Class frmDesigner
     Private Sub lblDate_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblDate.MouseLeave
         Dim imgs3 As Image
         Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_86.jpg"
+        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_86.jpg"
         imgs3 = Image.FromFile(img3)
 
         lblDate.Image = imgs3
@@ -377,7 +377,7 @@ Partial Public Class frmDesigner
     Private Sub lblDate_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblDate.MouseClick
         Dim imgs3 As Image
         Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoo_86.jpg"
+        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoo_86.jpg"
         imgs3 = Image.FromFile(img3)
 
         lblDate.Image = imgs3
@@ -401,7 +401,7 @@ Partial Public Class frmDesigner
         imgs3 = Image.FromFile(img3)
     End Sub
 
-    Private Sub pnlPageDes_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlPageDes.Paint
+    Public Sub pnlPageDes_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlPageDes.Paint
         ' Runs on every repaint of pnlPageDes, so txtPage follows pageCount each time the panel is
         ' redrawn.
         txtPage.Text = pageCount.ToString()
@@ -569,7 +569,7 @@ Partial Public Class frmDesigner
     Private Sub lblBeforeP_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblBeforeP.MouseHover
         Dim imgs2 As Image
         Dim img2 As String
-        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_gui_finaloh_73.jpg"
+        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_gui_finaloh_73.jpg"
         imgs2 = Image.FromFile(img2)
 
         lblBeforeP.Image = imgs2
@@ -579,7 +579,7 @@ Partial Public Class frmDesigner
     Private Sub lblBeforeP_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblBeforeP.MouseLeave
         Dim imgs2 As Image
         Dim img2 As String
-        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_gui_final_73.jpg"
+        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_gui_final_73.jpg"
         imgs2 = Image.FromFile(img2)
 
         lblBeforeP.Image = imgs2
@@ -588,7 +588,7 @@ Partial Public Class frmDesigner
     Private Sub lblAfterP_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblAfterP.MouseHover
         Dim imgs2 As Image
         Dim img2 As String
-        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_gui_finaloh_74.jpg"
+        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_gui_finaloh_74.jpg"
         imgs2 = Image.FromFile(img2)
 
         lblAfterP.Image = imgs2
@@ -597,7 +597,7 @@ Partial Public Class frmDesigner
     Private Sub lblAfterP_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblAfterP.MouseLeave
         Dim imgs2 As Image
         Dim img2 As String
-        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_gui_final_74.jpg"
+        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_gui_final_74.jpg"
         imgs2 = Image.FromFile(img2)
 
         lblAfterP.Image = imgs2

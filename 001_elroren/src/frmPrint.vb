@@ -89,8 +89,9 @@ Public Class frmPrint
             frmOpenTemplate.SetPrinter(ComboBox1.SelectedItem)
             Dim indexValue As Boolean = False
             For i As Integer = 0 To dgvCSVData.Rows.Count - 1
-                ' A ticked box stores 1, matching the TrueValue set in CreateGrid.
-                If dgvCSVData.Rows(i).Cells(0).Value = 1 Then
+                ' A ticked box stores 1, matching the TrueValue set in CreateGrid; Mono's grid stores
+                ' a click's tick as True.
+                If CBool(dgvCSVData.Rows(i).Cells(0).Value) Then
                     indexValue = True
                     Exit For
                 End If
@@ -282,7 +283,7 @@ Public Class frmPrint
             Dim selected = 0
             util.UpdateLogFile("*** Printing Started ***", "", "")
             For j As Integer = 0 To dgvCSVData.Rows.Count - 1
-                If dgvCSVData.Rows(j).Cells(0).Value = 1 Then
+                If CBool(dgvCSVData.Rows(j).Cells(0).Value) Then
                     selected = selected + 1
                 End If
 
@@ -297,7 +298,7 @@ Public Class frmPrint
             Me.pnlProcess.Refresh()
             Me.pbar.Refresh()
             For i As Integer = 0 To dgvCSVData.Rows.Count - 1
-                If dgvCSVData.Rows(i).Cells(0).Value = 1 Then
+                If CBool(dgvCSVData.Rows(i).Cells(0).Value) Then
                     ' Grid row i and XML row i are in the same order, because CreateGrid adds one
                     ' grid row per XML row in sequence. That is why i is passed as the row index.
                     Dim file_to_upload As String = folderPath + "\" + GetFilename(folderPath, util.get_mail(util.defaultDataPath + System.IO.Path.GetFileNameWithoutExtension(csvPath) + ".xml", i))
@@ -336,17 +337,17 @@ Public Class frmPrint
         For index = 0 To dirInfo.GetFiles.Length - 1
             ' Only the part before the first underscore is compared. A file named "abc_x.pdf"
             ' matches any value that "abc" contains.
-            If dirInfo.GetFiles.GetValue(index).ToString().Contains("_") Then
-                sMatchValue = dirInfo.GetFiles.GetValue(index).ToString().Split("_").GetValue(0)
+            If dirInfo.GetFiles.GetValue(index).Name.Contains("_") Then
+                sMatchValue = dirInfo.GetFiles.GetValue(index).Name.Split("_").GetValue(0)
 
             Else
-                sMatchValue = dirInfo.GetFiles.GetValue(index).ToString()
+                sMatchValue = dirInfo.GetFiles.GetValue(index).Name
 
             End If
             ' Returns the first match in directory order. If nothing matches, the result is
             ' Nothing, so the caller's path ends in "\" and fails its File.Exists check.
             If sMatchValue.Contains(match) Then
-                sMatchFilename = dirInfo.GetFiles.GetValue(index).ToString()
+                sMatchFilename = dirInfo.GetFiles.GetValue(index).Name
                 Return sMatchFilename
             End If
         Next
@@ -385,10 +386,10 @@ Public Class frmPrint
             Dim documentPrint As New System.Diagnostics.Process()
             documentPrint.StartInfo.FileName = "AcroRd32.exe"
             documentPrint.StartInfo.CreateNoWindow = True
-            ' The "Print" verb hands the file to whatever application Windows associates with it.
-            ' The FileName set last is the one used.
+            ' The reader named above is handed the file to print (Mono's shell execution of a
+            ' document reaches no application). Mono's argument parsing takes "\" as an escape.
             documentPrint.StartInfo.Verb = "Print"
-            documentPrint.StartInfo.FileName = documet_name
+            documentPrint.StartInfo.Arguments = """" & documet_name.Replace("\", "/") & """"
             documentPrint.Start()
             ' Waits four seconds so the associated viewer can spool the file before its window is
             ' asked to close. Each printed recipient blocks the UI for about that long.

@@ -426,14 +426,14 @@ Public Class frm_action
 
                         If temp1 = temp2 Then
                             UpdateStatus("Sending mail to " & dgvCSVData.Rows(j).Cells(1).Value)
-                            send_mail(dgvCSVData.Rows(j).Cells(1).Value, dgvCSVData.Rows(j).Cells(3).Value, fileDir.GetFiles.GetValue(k).ToString, txtFrom.Text, _
+                            send_mail(dgvCSVData.Rows(j).Cells(1).Value, dgvCSVData.Rows(j).Cells(3).Value, fileDir.GetFiles.GetValue(k).Name, txtFrom.Text, _
                             txtSubject.Text, _
                             txtMailContent.Text, dgvCSVData.Rows(j).Cells(2).Value)
                             temp = True
 
                             ' The history entry depends only on the file existing. send_mail
                             ' catches its own errors, so a failed send is still recorded here.
-                            If IO.File.Exists(folderPath & "\" & fileDir.GetFiles.GetValue(k).ToString) Then
+                            If IO.File.Exists(folderPath & "\" & fileDir.GetFiles.GetValue(k).Name) Then
                                 write_childnodes(mailsNode, temp2, report_docs, dgvCSVData.Rows(j).Cells(3).Value)
                             End If
 

@@ -29,7 +29,8 @@ Public Class frm_select
         frm_mdides.selectRecipientList.Clear()
         isCancel = False
         For i As Integer = 0 To dgvCSVData.Rows.Count - 1
-            If dgvCSVData.Rows(i).Cells(3).Value = 1 Then
+            ' A box ticked by hand holds True on Mono (it ignores TrueValue), one ticked by All holds 1.
+            If CBool(dgvCSVData.Rows(i).Cells(3).Value) Then
                 frm_mdides.selectRecipientList.Add(dgvCSVData.Rows(i).Cells(2).Value.ToString)
             End If
         Next
@@ -40,9 +41,10 @@ Public Class frm_select
             MsgBox("Select atleast a recipient")
 
         Else
-            ' Hidden rather than closed so the instance can be shown again. If All was ticked,
-            ' clearing it unticks every row, but the list has already been copied.
-            Hide()
+            ' Closing a dialog only hides it, so the instance can be shown again; Mono enables
+            ' the main window again only on close. If All was ticked, clearing it unticks every
+            ' row, but the list has already been copied.
+            Close()
             chkSelectAll.Checked = False
         End If
 

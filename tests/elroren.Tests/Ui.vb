@@ -43,6 +43,8 @@ Public Module Ui
                 CType(owner, FolderBrowserDialog).SelectedPath = p
             Else
                 owner.GetType().BaseType.GetField("fileNames", flags).SetValue(owner, New String() {p})
+                ' As its Open/Save button does; else closing the form counts as Cancel.
+                owner.GetType().BaseType.GetField("disable_form_closed_event", flags).SetValue(owner, True)
             End If
             f.DialogResult = DialogResult.OK
         ElseIf OnForm IsNot Nothing Then

@@ -1,0 +1,108 @@
+''' <summary>
+''' CSV Data > Create and Open (JOBS.md P9, P10): the editor frm_createcsv as the main window's
+''' menus show it, row 0 of its grid holding the headers.
+''' </summary>
+Public Class CsvTests
+    Private ReadOnly dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "csvtests-" & Guid.NewGuid().ToString("N"))).FullName
+
+    ''' <summary>Clicks the menu item and runs the steps on the editor it shows, then closes it.</summary>
+    Private Sub InEditor(ByVal menu As ToolStripMenuItem, ByVal steps As Action(Of elroren.frm_createcsv))
+        Dim failure As Exception = Nothing
+        Ui.OnForm = Sub(f)
+                        Try
+                            steps(CType(f, elroren.frm_createcsv))
+                        Catch ex As Exception
+                            failure = ex
+                        End Try
+                        f.Close()
+                    End Sub
+        Ui.Drive(Sub() menu.PerformClick())
+        If failure IsNot Nothing Then Throw failure
+    End Sub
+
+    ''' <summary>Adds columns and rows with the editor's buttons until the grid fits, then types in the cells.</summary>
+    Private Sub Type(ByVal editor As elroren.frm_createcsv, ByVal ParamArray lines As String()())
+        Dim grid As DataGridView = editor.DataGridView1
+        While grid.Columns.Count < lines(0).Length
+            Ui.Fire(editor, "lblAddColumn_Click")
+        End While
+        While grid.Rows.Count < lines.Length
+            Ui.Fire(editor, "lblAddRow_Click")
+        End While
+        For r As Integer = 0 To lines.Length - 1
+            For c As Integer = 0 To lines(r).Length - 1
+                ' As a user types: into the cell's editing box, then Enter.
+                grid.CurrentCell = grid.Rows(r).Cells(c)
+                grid.BeginEdit(True)
+                grid.EditingControl.Text = lines(r)(c)
+                grid.EndEdit()
+            Next
+        Next
+    End Sub
+
+    Private Function Shown(ByVal editor As elroren.frm_createcsv) As String()
+        Return editor.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join(",", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub CreateSavesThenOpenEditsAndSavesAgain()
+        Dim main As elroren.frm_mdides = Program.Start()
+        Dim csv As String = Path.Combine(dir, "people.csv")
+        InEditor(main.CreateToolStripMenuItem, Sub(editor)
+                                                   Type(editor, {"Name", "Email", "City"}, {"Ann", "ann@example.org", "Oslo"}, {"Bob", "bob@example.org", "Rome"})
+                                                   Ui.Paths.Enqueue(csv)
+                                                   AddHandler editor.SaveFileDialog1.FileOk, Sub(o, e) File.AppendAllText("/tmp/csvh/dbg.txt", "ok " & editor.SaveFileDialog1.FileName & vbLf)
+                                                   Ui.Fire(editor, "lblSaveCSv_Click")
+                                                   File.AppendAllText("/tmp/csvh/dbg.txt", "fn " & editor.SaveFileDialog1.FileName & " " & editor.SaveFileDialog1.FileNames.Length & vbLf)
+                                               End Sub)
+        Dim typed As String() = {"Name,Email,City", "Ann,ann@example.org,Oslo", "Bob,bob@example.org,Rome"}
+        Assert.Equal(typed, File.ReadAllLines(csv))
+
+        Ui.Paths.Enqueue(csv)
+        InEditor(main.OpenToolStripMenuItem1, Sub(editor)
+                                                  Assert.Equal(typed, Shown(editor))
+                                                  Type(editor, {"Name", "Email", "City"}, {"Ann", "ann@example.org", "Oslo"}, {"Bob", "bob@example.org", "Paris"})
+                                                  Ui.Paths.Enqueue(csv)
+                                                  Ui.Fire(editor, "lblSaveCSv_Click")
+                                              End Sub)
+        Assert.Equal("Bob,bob@example.org,Paris", File.ReadAllLines(csv)(2))
+    End Sub
+
+    <Fact>
+    Public Sub SaveRefusesBadHeadersAndEmails()
+        Dim main As elroren.frm_mdides = Program.Start()
+        Dim csv As String = Path.Combine(dir, "bad.csv")
+        Ui.Messages.Clear()
+        InEditor(main.CreateToolStripMenuItem, Sub(editor)
+                                                   ' Each case: the headers, then the e-mail of the one row.
+                                                   For Each c As String In {"Name,,City ann@example.org", "Name,City,City ann@example.org", "Person,Email,City ann@example.org", "Name,Email,City ann.example.org"}
+                                                       Type(editor, c.Split(" "c)(0).Split(","c), {"Ann", c.Split(" "c)(1), "Oslo"})
+                                                       Ui.Paths.Enqueue(csv)
+                                                       Ui.Fire(editor, "lblSaveCSv_Click")
+                                                       Ui.Paths.Clear()
+                                                   Next
+                                               End Sub)
+        Assert.Equal({"Column text can not be empty", "Duplicate column text is not allowed", "Please enter a column with  text 'Name'", "Invalid value for the Email Field"}, Ui.Messages)
+        Assert.False(File.Exists(csv))
+    End Sub
+
+    <Fact>
+    Public Sub RemovingKeepsColumnZeroAndTheHeaderRow()
+        Dim main As elroren.frm_mdides = Program.Start()
+        Ui.Messages.Clear()
+        InEditor(main.CreateToolStripMenuItem, Sub(editor)
+                                                   Dim grid As DataGridView = editor.DataGridView1
+                                                   Type(editor, {"Name", "Email", "City"}, {"Ann", "ann@example.org", "Oslo"})
+                                                   grid.Rows(0).Cells(0).Selected = True
+                                                   Ui.Fire(editor, "lblRemoveColumn_Click")
+                                                   grid.ClearSelection()
+                                                   grid.Rows(0).Cells(2).Selected = True
+                                                   Ui.Fire(editor, "lblRemoveColumn_Click")
+                                                   grid.ClearSelection()
+                                                   grid.Rows(1).Cells(0).Selected = True
+                                                   Ui.Fire(editor, "lblRemoveRow_Click")
+                                                   Assert.Equal({"Name,Email"}, Shown(editor))
+                                               End Sub)
+        Assert.Equal({"Can't Delete This Column"}, Ui.Messages)
+    End Sub
+End Class

@@ -1,0 +1,98 @@
+Imports System.Reflection
+Imports elroren
+
+Public Class DesignerTests
+    Private ReadOnly des As frmDesigner
+
+    ''' <summary>Opens the designer as File > New does: a new MDI child of the main window.</summary>
+    Public Sub New()
+        Dim main As frm_mdides = Program.Start()
+        Ui.Drive(Sub() Ui.Fire(main, "ShowNewForm"))
+        des = elroren.My.MyProject.Forms.frmDesigner
+        Assert.Same(main, des.MdiParent)
+    End Sub
+
+    ''' <summary>Drags a tool of the designer with the mouse onto the first page, at (x, y).</summary>
+    Private Sub Drag(ByVal tool As Control, ByVal x As Integer, ByVal y As Integer, ByVal done As Func(Of Boolean))
+        Dim a As Drawing.Point = tool.PointToScreen(New Drawing.Point(20, 20))
+        Dim b As Drawing.Point = des.pnlPageDes.PointToScreen(New Drawing.Point(x, y))
+        Ui.Drive(Sub() Process.Start("xdotool", String.Format("mousemove {0} {1} mousedown 1 sleep 0.3 mousemove {2} {3} sleep 0.5 mousemove {4} {5} sleep 0.5 mouseup 1", a.X, a.Y, b.X, b.Y, b.X + 2, b.Y + 2)), done, 10)
+    End Sub
+
+    ''' <summary>Raises a control's own mouse event, as a click on it does.</summary>
+    Private Shared Sub Mouse(ByVal c As Control, ByVal onEvent As String, ByVal button As MouseButtons)
+        c.GetType().GetMethod(onEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, New Object() {New MouseEventArgs(button, 1, 10, 10, 0)})
+    End Sub
+
+    Private Sub ClickFirstPage()
+        des.pnlPageDes_MouseClick(des.pnlPageDes, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+    End Sub
+
+    Private Function OnPage(Of T As Control)() As List(Of T)
+        Return des.pnlPageDes.Controls.OfType(Of T)().ToList()
+    End Function
+
+    <Fact>
+    Public Sub TheDesignerAddsElementsAndPages()
+        Assert.Equal(New Object() {Nothing, des.pnlPageDes}, frmDesigner.pagePanels.ToArray())
+        Assert.Equal("Page   1     Of 1", des.lblPageNo.Text)
+
+        Drag(des.lblText, 60, 40, Function() OnPage(Of UserControl1)().Count = 1)
+        Drag(des.lblDate, 60, 120, Function() OnPage(Of UserControl1)().Count = 2)
+        Assert.Equal(Format(Today, "dd/MM/yyyy"), OnPage(Of UserControl1)().Single(Function(c) c.Name = "date").Control.Text)
+        Drag(des.lblLine, 60, 500, Function() OnPage(Of lineControl)().Count = 1)
+        Dim line As lineControl = OnPage(Of lineControl)().Single()
+        Assert.True(line.Width > line.Height)
+        Mouse(line.Control, "OnClick", MouseButtons.Left)
+        Assert.Same(line, des.currentControl)
+        Assert.True(des.pnlLine.Visible)
+        des.chkVer.PerformClick()
+        Assert.True(line.Height > line.Width)
+        ' The table tool marks the next click on the page.
+        Drag(des.lblTable, 300, 300, Function() des.pnlTable.Visible)
+        Ui.Drive(Sub() Process.Start("xdotool", "click 1"), Function() OnPage(Of controlTable)().Count = 1, 10)
+
+        Ui.Fire(des, "lblCoverP_Click")
+        Dim cover As Panel = frmDesigner.currentPanel
+        Assert.Equal("Page   1   Of 2", des.lblPageNo.Text)
+        ClickFirstPage()
+        Ui.Fire(des, "lblBeforeP_Click")
+        Dim before As Panel = frmDesigner.currentPanel
+        ClickFirstPage()
+        Ui.Fire(des, "lblAfterP_Click")
+        Dim after As Panel = frmDesigner.currentPanel
+        Assert.Equal(New Object() {cover, before, des.pnlPageDes, after}, frmDesigner.pagePanels.ToArray())
+        Assert.Equal("Page   4   Of 4", des.lblPageNo.Text)
+
+        ' The page's own Delete menu, confirmed with Yes.
+        Mouse(before, "OnMouseUp", MouseButtons.Right)
+        Dim menu As ContextMenuStrip = GetType(dlgNewPage).GetField("conMenu", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(elroren.My.MyProject.Forms.dlgNewPage)
+        Ui.Drive(Sub() menu.Items(0).PerformClick(), Function() Ui.Messages.Count > 0)
+        Assert.Equal("Are you sure to delete selected Page", Ui.Messages.Last())
+        Assert.Equal(New Object() {cover, des.pnlPageDes, after}, frmDesigner.pagePanels.ToArray())
+        Assert.Equal(cover.Bottom + 10, des.pnlPageDes.Top)
+        Assert.Equal(des.pnlPageDes.Bottom + 10, after.Top)
+        Assert.Equal("Page   1     Of 3", des.lblPageNo.Text)
+    End Sub
+
+    <Fact>
+    Public Sub TheNewPageDialogPlacesThePageAndTheFirstPageIsNeverDeleted()
+        Dim dlg As dlgNewPage = elroren.My.MyProject.Forms.dlgNewPage
+        For Each choice As RadioButton In {dlg.rdMain, dlg.rdBefore}
+            Ui.OnForm = Sub(f)
+                            choice.Checked = True
+                            dlg.OK_Button.PerformClick()
+                        End Sub
+            Ui.Drive(Sub() dlg.ShowDialog())
+            ClickFirstPage()
+        Next
+        Dim pages As Object() = frmDesigner.pagePanels.ToArray()
+        Assert.Equal(3, pages.Length)
+        Assert.Same(des.pnlPageDes, pages(2))
+
+        Mouse(des.pnlPageDes, "OnMouseUp", MouseButtons.Right)
+        Dim menu As ContextMenuStrip = GetType(frmDesigner).GetField("conMenu", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(des)
+        menu.Items(0).PerformClick()
+        Assert.Equal(pages, frmDesigner.pagePanels.ToArray())
+    End Sub
+End Class

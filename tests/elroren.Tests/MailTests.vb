@@ -1,0 +1,151 @@
+''' <summary>
+''' Mail > Create/Edit Mail Template, Mail > Send Mails and Report > Mail Sending Report (JOBS.md
+''' P7, P8, P12) through the main window's menus. Mails go to the local SMTP server that
+''' stubs/services.sh starts, which keeps them in the Maildir $ELROREN_MAILDIR.
+''' </summary>
+Public Class MailTests
+    Private ReadOnly mailDir As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Mail") & "/"
+
+    ''' <summary>
+    ''' Under the test host, Application.StartupPath (where the program keeps Logs\ and the report's
+    ''' Mail\Report\Temp.txt) is the test host's folder: there they name the app folder's.
+    ''' </summary>
+    Public Sub New()
+        For Each dir As String In {"Logs", "Mail"}
+            Process.Start("ln", "-sfn " & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, dir) & " " & Path.Combine(Application.StartupPath, dir)).WaitForExit()
+        Next
+    End Sub
+
+    ''' <summary>Opens the form through the menu item, runs the steps on it, then closes it.</summary>
+    Private Sub OnForm(Of T As Form)(ByVal menu As ToolStripMenuItem, ByVal steps As Action(Of T))
+        Dim main As elroren.frm_mdides = Program.Start()
+        Dim failure As Exception = Nothing
+        Ui.OnForm = Sub(f)
+                        Try
+                            steps(CType(f, T))
+                        Catch ex As Exception
+                            failure = ex
+                        End Try
+                        f.Close()
+                    End Sub
+        Ui.Drive(Sub() menu.PerformClick())
+        If failure IsNot Nothing Then Throw failure
+    End Sub
+
+    ''' <summary>Send Mails with a folder of ann.pdf, bob.pdf, cid.pdf and a CSV of these three chosen.</summary>
+    Private Sub SendMails(ByVal steps As Action(Of elroren.frm_action))
+        Dim pdfs As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "mailtests-" & Guid.NewGuid().ToString("N"), "CDGPDF")).FullName
+        For Each who As String In {"ann", "bob", "cid"}
+            File.WriteAllText(Path.Combine(pdfs, who & ".pdf"), "%PDF-1.4" & vbLf & "% " & who & vbLf & "%%EOF" & vbLf)
+        Next
+        Dim csv As String = Path.Combine(Path.GetDirectoryName(pdfs), "People.csv")
+        File.WriteAllText(csv, "Name,Email,City" & vbCrLf & "Ann,ann@localhost,Paris" & vbCrLf & "Bob,bob@localhost,Rome" & vbCrLf & "Cid,cid@localhost,Oslo" & vbCrLf)
+        Ui.Paths.Enqueue(pdfs)
+        Ui.Paths.Enqueue(csv)
+        OnForm(Of elroren.frm_action)(Program.Start().SendMailsToolStripMenuItem,
+                                      Sub(a)
+                                          a.btn_select.PerformClick()
+                                          a.btn_import.PerformClick()
+                                          steps(a)
+                                      End Sub)
+    End Sub
+
+    Private Function Listed(ByVal t As elroren.frm_ManageMailTemplates) As String
+        Return String.Join(",", t.cmbMailTemplates.Items.Cast(Of String)().OrderBy(Function(s) s))
+    End Function
+
+    <Fact>
+    Public Sub TemplatesAreCreatedEditedRenamedAndDeleted()
+        Dim text As String = "Dear $Name$, your $Month$ $Year$ invoice from $Sender$ for $City$."
+        For Each old As String In Directory.GetFiles(mailDir)
+            File.Delete(old)
+        Next
+        Dim seen As New List(Of String)
+        Ui.Messages.Clear()
+        OnForm(Of elroren.frm_ManageMailTemplates)(Program.Start().CreateEditMailTemplateToolStripMenuItem,
+            Sub(t)
+                t.txtNewTemplate.Text = "Invoice"
+                t.cmdSave.PerformClick()
+                seen.Add(Listed(t))
+                t.cmbMailTemplates.SelectedItem = "Invoice"
+                t.txtTemplateContent.Text = text
+                t.cmdUpdateChanges.PerformClick()
+                t.cmbMailTemplates.SelectedItem = "Invoice"
+                t.cmdRename.PerformClick()
+                t.txtRenameTemplate.Text = "Invoices"
+                t.cmdRename.PerformClick()
+                t.txtNewTemplate.Text = "Note"
+                t.cmdSave.PerformClick()
+                seen.Add(Listed(t))
+                t.cmbMailTemplates.SelectedItem = "Note"
+                t.cmdDelete.PerformClick()
+                seen.Add(Listed(t))
+            End Sub)
+        Assert.Equal({"Invoice", "Invoices,Note", "Invoices"}, seen)
+        Assert.Equal({mailDir & "Invoices.txt"}, Directory.GetFiles(mailDir))
+        Assert.Equal(text, File.ReadAllText(mailDir & "Invoices.txt"))
+        Assert.Equal({"New Template Named Invoice.txt  Successfully Created", "File Successfully Updated.............",
+                      "File Successfully Renamed..........", "New Template Named Note.txt  Successfully Created",
+                      "Do you wants to Delete selected file!!!!!!!!!!!!!!!!!!!!", "File Successfully Deleted"}, Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub SendMailsMailsTheTickedPeopleAndTheReportListsTheRun()
+        File.WriteAllText(mailDir & "Invoice.txt", "Dear $Name$, your $Month$ $Year$ invoice from $Sender$ for $City$.")
+        Dim sender As String = "eve" & Guid.NewGuid().ToString("N").Substring(0, 8) & "@localhost"
+        SendMails(Sub(a)
+                      For Each row As Integer In {0, 1}
+                          a.dgvCSVData.Rows(row).Cells(0).Value = 1
+                          a.dgvCSVData.Rows(row).Cells(2).Value = 1
+                      Next
+                      a.cmbFileNames.SelectedItem = "Invoice"
+                      a.txtFromName.Text = "Eve"
+                      a.txtFrom.Text = sender
+                      a.txtSubject.Text = "Your invoice"
+                      a.btnOK.PerformClick()
+                      Dim deadline As Date = Now.AddSeconds(30)
+                      While a.lblStatus.Text <> "Mail sending finished" AndAlso Now < deadline
+                          Application.DoEvents()
+                      End While
+                  End Sub)
+
+        Dim box As String = Path.Combine(If(Environment.GetEnvironmentVariable("ELROREN_MAILDIR"), Environment.GetEnvironmentVariable("HOME") & "/elroren-mail"), "new")
+        Dim mails As String() = Directory.GetFiles(box).Select(Function(p) File.ReadAllText(p)).Where(Function(m) m.Contains("X-MailFrom: " & sender)).ToArray()
+        Assert.Equal(3, mails.Length)
+        For Each who As String() In {New String() {"Ann", "ann", "Paris"}, New String() {"Bob", "bob", "Rome"}}
+            Dim m As String = mails.Single(Function(s) s.Contains("X-RcptTo: " & who(1) & "@localhost"))
+            Assert.Contains("Dear " & who(0) & ", your " & MonthName(Now.Month, True) & " " & Now.Year & " invoice from Eve for " & who(2) & ".", m)
+            Assert.Contains("filename=" & who(1) & ".pdf", m)
+            Assert.Contains(Convert.ToBase64String(Text.Encoding.ASCII.GetBytes("%PDF-1.4" & vbLf & "% " & who(1) & vbLf & "%%EOF" & vbLf)), m)
+        Next
+        Assert.Matches("X-RcptTo: " & sender & "[\s\S]*Ann</td><td align='center'>ann@localhost[\s\S]*Bob</td><td align='center'>bob@localhost</td></tr>\s*</tbody>",
+                       mails.Single(Function(s) s.Contains("Subject: ELROREN: Sent Mail Report for Invoice")))
+
+        Dim shown As New List(Of String)
+        OnForm(Of elroren.frm_mailreport)(Program.Start().MailSendingReportToolStripMenuItem,
+            Sub(r)
+                Dim run As DataGridViewRow = r.dgvReport.Rows(r.dgvReport.Rows.Count - 1)
+                shown.Add(run.Cells(1).Value & " " & run.Cells(2).Value)
+                ' Details opens frm_details modally: the running Drive hands it here.
+                Ui.OnForm = Sub(d)
+                                For Each row As DataGridViewRow In CType(d, elroren.frm_details).gridDetails.Rows
+                                    shown.Add(row.Cells(0).Value & " " & row.Cells(1).Value)
+                                Next
+                                d.Close()
+                            End Sub
+                Ui.Fire(r, "dgvReport_CellContentClick", New DataGridViewCellEventArgs(5, run.Index))
+            End Sub)
+        Assert.Equal({"Eve Invoice", "ann ann@localhost", "bob bob@localhost"}, shown)
+    End Sub
+
+    <Fact>
+    Public Sub SendMailsAsksForARecipientAndTheSenderName()
+        Ui.Messages.Clear()
+        SendMails(Sub(a)
+                      a.btnOK.PerformClick()
+                      a.dgvCSVData.Rows(0).Cells(0).Value = 1
+                      a.btnOK.PerformClick()
+                  End Sub)
+        Assert.Equal({"Select atleast a recipient", "Please fill the From (Name) field"}, Ui.Messages)
+    End Sub
+End Class

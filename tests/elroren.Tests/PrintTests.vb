@@ -1,0 +1,97 @@
+''' <summary>
+''' Print (JOBS.md P6): frmPrint as the main window's Print menu shows it, printing on the PDF
+''' printer of the printing system (cups-pdf, started by stubs/services.sh), which writes each
+''' job it prints into the printing user's ~/PDF folder.
+''' </summary>
+Public Class PrintTests
+    Private ReadOnly dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "printtests-" & Guid.NewGuid().ToString("N"))).FullName
+    Private ReadOnly printed As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+
+    ''' <summary>Clicks the Print menu and runs the steps on the form it shows, then closes it.</summary>
+    Private Sub InPrint(ByVal steps As Action(Of elroren.frmPrint))
+        Dim main As elroren.frm_mdides = Program.Start()
+        Dim failure As Exception = Nothing
+        Ui.OnForm = Sub(f)
+                        Try
+                            steps(CType(f, elroren.frmPrint))
+                        Catch ex As Exception
+                            failure = ex
+                        End Try
+                        f.Close()
+                    End Sub
+        Ui.Drive(Sub() main.PrintToolStripMenuItem1.PerformClick())
+        If failure IsNot Nothing Then Throw failure
+    End Sub
+
+    ''' <summary>A one-page PDF with its cross-reference table.</summary>
+    Private Sub WritePdf(ByVal target As String)
+        Dim objects As String() = {"<</Type/Catalog/Pages 2 0 R>>", "<</Type/Pages/Kids[3 0 R]/Count 1>>", "<</Type/Page/Parent 2 0 R/MediaBox[0 0 200 200]>>"}
+        Dim pdf As New Text.StringBuilder("%PDF-1.4" & vbLf)
+        Dim xref As String = "xref" & vbLf & "0 4" & vbLf & "0000000000 65535 f " & vbLf
+        For i As Integer = 0 To objects.Length - 1
+            xref &= pdf.Length.ToString("D10") & " 00000 n " & vbLf
+            pdf.Append((i + 1) & " 0 obj" & vbLf & objects(i) & vbLf & "endobj" & vbLf)
+        Next
+        File.WriteAllText(target, pdf.ToString() & xref & "trailer" & vbLf & "<</Size 4/Root 1 0 R>>" & vbLf & "startxref" & vbLf & pdf.Length & vbLf & "%%EOF" & vbLf)
+    End Sub
+
+    ''' <summary>Ticks the row's check box as a click on it does, then leaves the cell.</summary>
+    Private Sub Tick(ByVal grid As DataGridView, ByVal row As Integer)
+        Dim cell As DataGridViewCell = grid.Rows(row).Cells(0)
+        grid.CurrentCell = cell
+        cell.GetType().GetMethod("OnContentClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(cell, New Object() {New DataGridViewCellEventArgs(0, row)})
+        grid.EndEdit()
+    End Sub
+
+    Private Function PrintedFiles() As String()
+        Return If(Directory.Exists(printed), Directory.GetFiles(printed), New String() {})
+    End Function
+
+    <Fact>
+    Public Sub PrintsEachTickedPersonsPdfOnTheChosenPrinter()
+        Dim pdfs As String = Directory.CreateDirectory(Path.Combine(dir, "CDGPDF")).FullName
+        For Each person As String In {"ann", "bob", "cid"}
+            WritePdf(Path.Combine(pdfs, person & ".pdf"))
+        Next
+        Dim csv As String = Path.Combine(dir, "people.csv")
+        File.WriteAllLines(csv, {"Name,Email", "Ann,ann@example.org", "Bob,bob@example.org", "Cid,cid@example.org"})
+        Dim before As String() = PrintedFiles()
+
+        InPrint(Sub(form)
+                    Ui.Paths.Enqueue(pdfs)
+                    form.btn_select.PerformClick()
+                    Ui.Paths.Enqueue(csv)
+                    form.btn_import.PerformClick()
+                    form.ComboBox1.SelectedItem = "PDF"
+                    Tick(form.dgvCSVData, 0)
+                    Tick(form.dgvCSVData, 2)
+                    form.btnOK.PerformClick()
+                End Sub)
+
+        ' cups-pdf names each file after the job's title (the printed file's name) and job number.
+        Dim deadline As Date = Now.AddSeconds(30)
+        While PrintedFiles().Except(before).Count() < 2 AndAlso Now < deadline
+            Threading.Thread.Sleep(200)
+        End While
+        Threading.Thread.Sleep(2000)
+        Dim people As String() = PrintedFiles().Except(before).Select(Function(p) Path.GetFileName(p).Split("-"c)(0)).OrderBy(Function(p) p).ToArray()
+        Assert.Equal({"ann", "cid"}, people)
+    End Sub
+
+    <Fact>
+    Public Sub RefusesADesktopFolderOneWithoutPdfsAndPrintingWithoutAFolder()
+        Dim desktop As String = Directory.CreateDirectory(Path.Combine(dir, "Desktop")).FullName
+        Dim empty As String = Directory.CreateDirectory(Path.Combine(dir, "empty")).FullName
+        File.WriteAllText(Path.Combine(empty, "note.txt"), "not a pdf")
+        WritePdf(Path.Combine(desktop, "ann.pdf"))
+        Ui.Messages.Clear()
+        InPrint(Sub(form)
+                    Ui.Paths.Enqueue(desktop)
+                    form.btn_select.PerformClick()
+                    Ui.Paths.Enqueue(empty)
+                    form.btn_select.PerformClick()
+                    form.btnOK.PerformClick()
+                End Sub)
+        Assert.Equal({"Please select proper folder", "Folder doesn't contain any pdf files", "Select file folder first"}, Ui.Messages)
+    End Sub
+End Class
