@@ -120,7 +120,7 @@ Public Class frm_action
 
             'If atleast one recipient is selected
             For i = 0 To dgvCSVData.Rows.Count - 1
-                If dgvCSVData.Rows(i).Cells(0).Value = 1 Then
+                If CBool(dgvCSVData.Rows(i).Cells(0).Value) Then
                     flag = True
                     Exit For
                 End If
@@ -402,7 +402,7 @@ Public Class frm_action
             Dim mailsNode As Xml.XmlElement = report_docs.CreateElement("Mails")
             max = dgvCSVData.Rows.Count
             For i = 0 To dgvCSVData.Rows.Count - 1
-                If dgvCSVData.Rows(i).Cells(0).Value = 1 Then
+                If CBool(dgvCSVData.Rows(i).Cells(0).Value) Then
                     selCnt = selCnt + 1
                 End If
             Next
@@ -414,7 +414,7 @@ Public Class frm_action
                 ' row count, so the bar fills after the last row.
                 playeProgressbar(dgvCSVData.Rows.Count)
                 For k = 0 To fileDir.GetFiles.Length - 1
-                    If dgvCSVData.Rows(j).Cells(0).Value = 1 Then
+                    If CBool(dgvCSVData.Rows(j).Cells(0).Value) Then
                         Dim temp1 As String = (dgvCSVData.Rows(j).Cells(3).Value.ToString.Split("@").GetValue(0))
                         Dim temp2 As String
                         If fileDir.GetFiles.GetValue(k).ToString.Contains("_") Then
@@ -577,8 +577,8 @@ Public Class frm_action
             Dim m As New System.Net.Mail.MailMessage(from, toWhom, subject, content)
             m.Priority = System.Net.Mail.MailPriority.High
             ' An Attachment cell that was never clicked holds Nothing, which converts to 0 here,
-            ' so the document is not attached.
-            If isAttach = 1 Then
+            ' so the document is not attached. One ticked by hand holds True on Mono (-1 here).
+            If CBool(isAttach) Then
                 Dim attach As New System.Net.Mail.Attachment(folderPath & "\" & documet_name)
                 m.Attachments.Add(attach)
                 attach = Nothing
