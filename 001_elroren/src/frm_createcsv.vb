@@ -345,6 +345,8 @@ Public Class frm_createcsv
         Try
             ds.ReadXml(util.controlManipulation.defaultDataPath & Path.GetFileNameWithoutExtension(Me.csvPath) & ".xml")
             ' Clearing the columns also empties the rows, so the rows added below start from 0.
+            ' No current cell is left for Mono to leave on a row already gone.
+            DataGridView1.CurrentCell = Nothing
             DataGridView1.Columns.Clear()
             ' Count - 2 leaves out the table's last column.
             For i As Integer = 0 To ds.Tables.Item(0).Columns.Count - 2

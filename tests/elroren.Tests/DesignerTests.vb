@@ -2,6 +2,7 @@ Imports System.Reflection
 Imports elroren
 
 Public Class DesignerTests
+    Implements IDisposable
     Private ReadOnly des As frmDesigner
 
     ''' <summary>Opens the designer as File > New does: a new MDI child of the main window.</summary>
@@ -10,6 +11,11 @@ Public Class DesignerTests
         Ui.Drive(Sub() Ui.Fire(main, "ShowNewForm"))
         des = elroren.My.MyProject.Forms.frmDesigner
         Assert.Same(main, des.MdiParent)
+    End Sub
+
+    ''' <summary>Closes the designer, so the template form is the main window's child again.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ui.Drive(Sub() des.Close())
     End Sub
 
     ''' <summary>Drags a tool of the designer with the mouse onto the first page, at (x, y).</summary>
