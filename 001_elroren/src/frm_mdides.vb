@@ -157,7 +157,7 @@ Public Class frm_mdides
     Private Sub OpenToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OpenToolStripMenuItem1.Click
         Try
             Dim ofd As New OpenFileDialog
-            ofd.Filter = "CSV Files (*.CSV,*.csv)|*.CSV;*.csv)"
+            ofd.Filter = "CSV Files (*.CSV,*.csv)|*.CSV;*.csv"
             ofd.InitialDirectory = "C:\"
             If (ofd.ShowDialog = Windows.Forms.DialogResult.OK) Then
                 frm_createcsv.Close()

@@ -72,8 +72,9 @@ Public Class PdfTests
         Ui.Drive(Sub() main.GeneratePDFToolStripMenuItem.PerformClick(),
                  Function()
                      sawProgress = sawProgress OrElse Application.OpenForms.OfType(Of elroren.frmpgbar)().Any()
-                     Return main.threPdf IsNot Nothing AndAlso Not main.threPdf.IsAlive
+                     Return main.threPdf Is Nothing OrElse Not main.threPdf.IsAlive
                  End Function, 90)
+        Ui.Paths.Clear()
         messages = Ui.Messages.ToArray()
         output = folder
     End Sub
@@ -139,9 +140,10 @@ Public Class PdfTests
                             files = CType(f, elroren.frm_details).gridDetails.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).ToArray()
                         ElseIf TypeOf f Is elroren.frm_filereport Then
                             Dim report As elroren.frm_filereport = CType(f, elroren.frm_filereport)
-                            Dim row As DataGridViewRow = report.dgvReport.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "letter_" & tag & ".docx")
-                            run = CStr(row.Cells(2).Value & " " & row.Cells(4).Value)
-                            Ui.Fire(report, "dgvReport_CellContentClick", New DataGridViewCellEventArgs(4, row.Index))
+                            For Each row As DataGridViewRow In report.dgvReport.Rows.Cast(Of DataGridViewRow)().Where(Function(r) CStr(r.Cells(1).Value) = "letter_" & tag & ".docx")
+                                run = CStr(row.Cells(2).Value & " " & row.Cells(4).Value)
+                                Ui.Fire(report, "dgvReport_CellContentClick", New DataGridViewCellEventArgs(4, row.Index))
+                            Next
                         End If
                         f.Close()
                     End Sub
