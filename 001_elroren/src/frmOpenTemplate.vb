@@ -526,7 +526,7 @@ Public Class frmOpenTemplate
     Private Sub lblSelectData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblSelectData.Click
         Dim ofd As New OpenFileDialog()
         Dim csvOpened As Boolean = False
-        ofd.Filter = "CSV Files (*.CSV,*.csv)|*.CSV;*.csv)"
+        ofd.Filter = "CSV Files (*.CSV,*.csv)|*.CSV;*.csv"
         ofd.InitialDirectory = "C:\"
         If ofd.ShowDialog() = DialogResult.OK Then
             If ofd.FileName <> "" Then

@@ -88,7 +88,7 @@ Public Class frm_createcsv
         Try
             ' Reset drops the filter and file name left from an earlier use of the dialog.
             OpenFileDialog1.Reset()
-            OpenFileDialog1.Filter = "CSV Files (*.CSV,*.csv)|*.CSV;*.csv)"
+            OpenFileDialog1.Filter = "CSV Files (*.CSV,*.csv)|*.CSV;*.csv"
             OpenFileDialog1.InitialDirectory = "C:\"
             If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
                 csvPath = OpenFileDialog1.FileName
@@ -372,6 +372,8 @@ Public Class frm_createcsv
                     Me.DataGridView1.Rows(i + 1).Cells(j).Value = ds.Tables.Item(0).Rows.Item(i).Item(j).ToString
                 Next
             Next
+            ' The cell Mono put in edit mode as the rows were added shows its value, not "".
+            DataGridView1.RefreshEdit()
 
         Catch ex As Exception
             MsgBox("CSV File Is Not In Correct Format")

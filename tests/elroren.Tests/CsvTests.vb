@@ -31,13 +31,17 @@ Public Class CsvTests
         End While
         For r As Integer = 0 To lines.Length - 1
             For c As Integer = 0 To lines(r).Length - 1
-                ' As a user types: into the cell's editing box, then Enter.
-                grid.CurrentCell = grid.Rows(r).Cells(c)
-                grid.BeginEdit(True)
-                grid.EditingControl.Text = lines(r)(c)
-                grid.EndEdit()
+                Enter(grid, r, c, lines(r)(c))
             Next
         Next
+    End Sub
+
+    ''' <summary>Types into a cell as a user does: into its editing box, then Enter.</summary>
+    Private Sub Enter(ByVal grid As DataGridView, ByVal row As Integer, ByVal column As Integer, ByVal text As String)
+        grid.CurrentCell = grid.Rows(row).Cells(column)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = text
+        grid.EndEdit()
     End Sub
 
     Private Function Shown(ByVal editor As elroren.frm_createcsv) As String()
@@ -51,9 +55,7 @@ Public Class CsvTests
         InEditor(main.CreateToolStripMenuItem, Sub(editor)
                                                    Type(editor, {"Name", "Email", "City"}, {"Ann", "ann@example.org", "Oslo"}, {"Bob", "bob@example.org", "Rome"})
                                                    Ui.Paths.Enqueue(csv)
-                                                   AddHandler editor.SaveFileDialog1.FileOk, Sub(o, e) File.AppendAllText("/tmp/csvh/dbg.txt", "ok " & editor.SaveFileDialog1.FileName & vbLf)
                                                    Ui.Fire(editor, "lblSaveCSv_Click")
-                                                   File.AppendAllText("/tmp/csvh/dbg.txt", "fn " & editor.SaveFileDialog1.FileName & " " & editor.SaveFileDialog1.FileNames.Length & vbLf)
                                                End Sub)
         Dim typed As String() = {"Name,Email,City", "Ann,ann@example.org,Oslo", "Bob,bob@example.org,Rome"}
         Assert.Equal(typed, File.ReadAllLines(csv))
@@ -61,7 +63,7 @@ Public Class CsvTests
         Ui.Paths.Enqueue(csv)
         InEditor(main.OpenToolStripMenuItem1, Sub(editor)
                                                   Assert.Equal(typed, Shown(editor))
-                                                  Type(editor, {"Name", "Email", "City"}, {"Ann", "ann@example.org", "Oslo"}, {"Bob", "bob@example.org", "Paris"})
+                                                  Enter(editor.DataGridView1, 2, 2, "Paris")
                                                   Ui.Paths.Enqueue(csv)
                                                   Ui.Fire(editor, "lblSaveCSv_Click")
                                               End Sub)
