@@ -5,21 +5,6 @@
 Public Class CsvTests
     Private ReadOnly dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "csvtests-" & Guid.NewGuid().ToString("N"))).FullName
 
-    ''' <summary>Clicks the menu item and runs the steps on the editor it shows, then closes it.</summary>
-    Private Sub InEditor(ByVal menu As ToolStripMenuItem, ByVal steps As Action(Of elroren.frm_createcsv))
-        Dim failure As Exception = Nothing
-        Ui.OnForm = Sub(f)
-                        Try
-                            steps(CType(f, elroren.frm_createcsv))
-                        Catch ex As Exception
-                            failure = ex
-                        End Try
-                        f.Close()
-                    End Sub
-        Ui.Drive(Sub() menu.PerformClick())
-        If failure IsNot Nothing Then Throw failure
-    End Sub
-
     ''' <summary>Adds columns and rows with the editor's buttons until the grid fits, then types in the cells.</summary>
     Private Sub Type(ByVal editor As elroren.frm_createcsv, ByVal ParamArray lines As String()())
         Dim grid As DataGridView = editor.DataGridView1
@@ -52,7 +37,7 @@ Public Class CsvTests
     Public Sub CreateSavesThenOpenEditsAndSavesAgain()
         Dim main As elroren.frm_mdides = Program.Start()
         Dim csv As String = Path.Combine(dir, "people.csv")
-        InEditor(main.CreateToolStripMenuItem, Sub(editor)
+        Ui.InForm(Of elroren.frm_createcsv)(main.CreateToolStripMenuItem, Sub(editor)
                                                    Type(editor, {"Name", "Email", "City"}, {"Ann", "ann@example.org", "Oslo"}, {"Bob", "bob@example.org", "Rome"})
                                                    Ui.Paths.Enqueue(csv)
                                                    Ui.Fire(editor, "lblSaveCSv_Click")
@@ -61,7 +46,7 @@ Public Class CsvTests
         Assert.Equal(typed, File.ReadAllLines(csv))
 
         Ui.Paths.Enqueue(csv)
-        InEditor(main.OpenToolStripMenuItem1, Sub(editor)
+        Ui.InForm(Of elroren.frm_createcsv)(main.OpenToolStripMenuItem1, Sub(editor)
                                                   Assert.Equal(typed, Shown(editor))
                                                   Enter(editor.DataGridView1, 2, 2, "Paris")
                                                   Ui.Paths.Enqueue(csv)
@@ -75,7 +60,7 @@ Public Class CsvTests
         Dim main As elroren.frm_mdides = Program.Start()
         Dim csv As String = Path.Combine(dir, "bad.csv")
         Ui.Messages.Clear()
-        InEditor(main.CreateToolStripMenuItem, Sub(editor)
+        Ui.InForm(Of elroren.frm_createcsv)(main.CreateToolStripMenuItem, Sub(editor)
                                                    ' Each case: the headers, then the e-mail of the one row.
                                                    For Each c As String In {"Name,,City ann@example.org", "Name,City,City ann@example.org", "Person,Email,City ann@example.org", "Name,Email,City ann.example.org"}
                                                        Type(editor, c.Split(" "c)(0).Split(","c), {"Ann", c.Split(" "c)(1), "Oslo"})
@@ -92,7 +77,7 @@ Public Class CsvTests
     Public Sub RemovingKeepsColumnZeroAndTheHeaderRow()
         Dim main As elroren.frm_mdides = Program.Start()
         Ui.Messages.Clear()
-        InEditor(main.CreateToolStripMenuItem, Sub(editor)
+        Ui.InForm(Of elroren.frm_createcsv)(main.CreateToolStripMenuItem, Sub(editor)
                                                    Dim grid As DataGridView = editor.DataGridView1
                                                    Type(editor, {"Name", "Email", "City"}, {"Ann", "ann@example.org", "Oslo"})
                                                    grid.Rows(0).Cells(0).Selected = True

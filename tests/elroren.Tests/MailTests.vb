@@ -16,22 +16,6 @@ Public Class MailTests
         Next
     End Sub
 
-    ''' <summary>Opens the form through the menu item, runs the steps on it, then closes it.</summary>
-    Private Sub OnForm(Of T As Form)(ByVal menu As ToolStripMenuItem, ByVal steps As Action(Of T))
-        Dim main As elroren.frm_mdides = Program.Start()
-        Dim failure As Exception = Nothing
-        Ui.OnForm = Sub(f)
-                        Try
-                            steps(CType(f, T))
-                        Catch ex As Exception
-                            failure = ex
-                        End Try
-                        f.Close()
-                    End Sub
-        Ui.Drive(Sub() menu.PerformClick())
-        If failure IsNot Nothing Then Throw failure
-    End Sub
-
     ''' <summary>Send Mails with a folder of ann.pdf, bob.pdf, cid.pdf and a CSV of these three chosen.</summary>
     Private Sub SendMails(ByVal steps As Action(Of elroren.frm_action))
         Dim pdfs As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "mailtests-" & Guid.NewGuid().ToString("N"), "CDGPDF")).FullName
@@ -42,7 +26,7 @@ Public Class MailTests
         File.WriteAllText(csv, "Name,Email,City" & vbCrLf & "Ann,ann@localhost,Paris" & vbCrLf & "Bob,bob@localhost,Rome" & vbCrLf & "Cid,cid@localhost,Oslo" & vbCrLf)
         Ui.Paths.Enqueue(pdfs)
         Ui.Paths.Enqueue(csv)
-        OnForm(Of elroren.frm_action)(Program.Start().SendMailsToolStripMenuItem,
+        Ui.InForm(Of elroren.frm_action)(Program.Start().SendMailsToolStripMenuItem,
                                       Sub(a)
                                           a.btn_select.PerformClick()
                                           a.btn_import.PerformClick()
@@ -62,7 +46,7 @@ Public Class MailTests
         Next
         Dim seen As New List(Of String)
         Ui.Messages.Clear()
-        OnForm(Of elroren.frm_ManageMailTemplates)(Program.Start().CreateEditMailTemplateToolStripMenuItem,
+        Ui.InForm(Of elroren.frm_ManageMailTemplates)(Program.Start().CreateEditMailTemplateToolStripMenuItem,
             Sub(t)
                 t.txtNewTemplate.Text = "Invoice"
                 t.cmdSave.PerformClick()
@@ -122,7 +106,7 @@ Public Class MailTests
                        mails.Single(Function(s) s.Contains("Subject: ELROREN: Sent Mail Report for Invoice")))
 
         Dim shown As New List(Of String)
-        OnForm(Of elroren.frm_mailreport)(Program.Start().MailSendingReportToolStripMenuItem,
+        Ui.InForm(Of elroren.frm_mailreport)(Program.Start().MailSendingReportToolStripMenuItem,
             Sub(r)
                 Dim run As DataGridViewRow = r.dgvReport.Rows(r.dgvReport.Rows.Count - 1)
                 shown.Add(run.Cells(1).Value & " " & run.Cells(2).Value)

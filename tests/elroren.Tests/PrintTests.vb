@@ -7,22 +7,6 @@ Public Class PrintTests
     Private ReadOnly dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "printtests-" & Guid.NewGuid().ToString("N"))).FullName
     Private ReadOnly printed As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
 
-    ''' <summary>Clicks the Print menu and runs the steps on the form it shows, then closes it.</summary>
-    Private Sub InPrint(ByVal steps As Action(Of elroren.frmPrint))
-        Dim main As elroren.frm_mdides = Program.Start()
-        Dim failure As Exception = Nothing
-        Ui.OnForm = Sub(f)
-                        Try
-                            steps(CType(f, elroren.frmPrint))
-                        Catch ex As Exception
-                            failure = ex
-                        End Try
-                        f.Close()
-                    End Sub
-        Ui.Drive(Sub() main.PrintToolStripMenuItem1.PerformClick())
-        If failure IsNot Nothing Then Throw failure
-    End Sub
-
     ''' <summary>A one-page PDF with its cross-reference table.</summary>
     Private Sub WritePdf(ByVal target As String)
         Dim objects As String() = {"<</Type/Catalog/Pages 2 0 R>>", "<</Type/Pages/Kids[3 0 R]/Count 1>>", "<</Type/Page/Parent 2 0 R/MediaBox[0 0 200 200]>>"}
@@ -57,7 +41,7 @@ Public Class PrintTests
         File.WriteAllLines(csv, {"Name,Email", "Ann,ann@example.org", "Bob,bob@example.org", "Cid,cid@example.org"})
         Dim before As String() = PrintedFiles()
 
-        InPrint(Sub(form)
+        Ui.InForm(Of elroren.frmPrint)(Program.Start().PrintToolStripMenuItem1, Sub(form)
                     Ui.Paths.Enqueue(pdfs)
                     form.btn_select.PerformClick()
                     Ui.Paths.Enqueue(csv)
@@ -85,7 +69,7 @@ Public Class PrintTests
         File.WriteAllText(Path.Combine(empty, "note.txt"), "not a pdf")
         WritePdf(Path.Combine(desktop, "ann.pdf"))
         Ui.Messages.Clear()
-        InPrint(Sub(form)
+        Ui.InForm(Of elroren.frmPrint)(Program.Start().PrintToolStripMenuItem1, Sub(form)
                     Ui.Paths.Enqueue(desktop)
                     form.btn_select.PerformClick()
                     Ui.Paths.Enqueue(empty)

@@ -85,6 +85,21 @@ Public Module Ui
         End Try
     End Sub
 
+    ''' <summary>Clicks the menu item and runs the steps on the form it shows, then closes it.</summary>
+    Public Sub InForm(Of T As Form)(ByVal menu As ToolStripMenuItem, ByVal steps As Action(Of T))
+        Dim failure As Exception = Nothing
+        OnForm = Sub(f)
+                     Try
+                         steps(CType(f, T))
+                     Catch ex As Exception
+                         failure = ex
+                     End Try
+                     f.Close()
+                 End Sub
+        Drive(Sub() menu.PerformClick())
+        If failure IsNot Nothing Then Throw failure
+    End Sub
+
     ''' <summary>Calls a private or friend handler of a form, as its control's event would.</summary>
     Public Sub Fire(ByVal target As Object, ByVal handler As String, Optional ByVal args As EventArgs = Nothing)
         target.GetType().GetMethod(handler, flags).Invoke(target, New Object() {target, If(args, EventArgs.Empty)})
