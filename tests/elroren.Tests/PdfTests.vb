@@ -41,13 +41,6 @@ Public Class PdfTests
         Return file
     End Function
 
-    Private Shared Function PdfText(ByVal pdf As String) As String
-        Dim p As Process = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim text As String = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
-        Return text
-    End Function
-
     ''' <summary>Template and data chosen, GeneratePDF with two of three ticked, suffix inv, a folder chosen.</summary>
     Private Shared Sub Generate()
         If output IsNot Nothing Then Return
@@ -115,8 +108,8 @@ Public Class PdfTests
         Assert.True(sawProgress)
         Dim folder As String = Path.Combine(output, "CDGPDF")
         Assert.Equal({"ann_inv.pdf", "cid_inv.pdf"}, Directory.GetFiles(folder).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray())
-        Dim ann As String = PdfText(Path.Combine(folder, "ann_inv.pdf"))
-        Dim cid As String = PdfText(Path.Combine(folder, "cid_inv.pdf"))
+        Dim ann As String = Program.Output("pdftotext", """" & Path.Combine(folder, "ann_inv.pdf") & """ -")
+        Dim cid As String = Program.Output("pdftotext", """" & Path.Combine(folder, "cid_inv.pdf") & """ -")
         Assert.Contains("Dear Ann Lee,", ann)
         Assert.Contains("Your invoice goes to Oslo.", ann)
         Assert.Contains("Dear Cid Roy,", cid)

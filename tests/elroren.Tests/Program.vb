@@ -41,9 +41,14 @@ Public Module Program
     End Function
 
     Public Function Xdotool(ByVal args As String) As String
-        Dim p As Process = Process.Start(New ProcessStartInfo("timeout", "30 xdotool " & args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Return Output("timeout", "30 xdotool " & args).Trim()
+    End Function
+
+    ''' <summary>Runs a command of this machine and gives what it printed.</summary>
+    Public Function Output(ByVal command As String, ByVal args As String) As String
+        Dim p As Process = Process.Start(New ProcessStartInfo(command, args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Dim out As String = p.StandardOutput.ReadToEnd()
         p.WaitForExit()
-        Return out.Trim()
+        Return out
     End Function
 End Module
