@@ -303,6 +303,7 @@ Public Class RegForm
     End Function
 
     Private Sub btnPurchase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPurchase.Click
-        Process.Start("https://www.paypal.com/cgi-bin/webscr?cmd=_xclick&business=payments%40sampleshop%2eexample&item_name=ELROREN%20%2d%20Customized%20Document%20Generator&no_shipping=0&no_note=1&currency_code=USD&lc=US&bn=PP%2dBuyNowBF&charset=UTF%2d8")
+        ' Explorer hands the address to the default browser (Mono's shell execution runs programs only).
+        Process.Start("explorer.exe", "https://www.paypal.com/cgi-bin/webscr?cmd=_xclick&business=payments%40sampleshop%2eexample&item_name=ELROREN%20%2d%20Customized%20Document%20Generator&no_shipping=0&no_note=1&currency_code=USD&lc=US&bn=PP%2dBuyNowBF&charset=UTF%2d8")
     End Sub
 End Class

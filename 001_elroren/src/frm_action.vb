@@ -357,6 +357,8 @@ Public Class frm_action
         txtSubject.Text = ""
         txtFrom.Text = ""
         txtFromName.Text = ""
+        ' Refilling the list clears the chosen template too, so the next batch loads its body anew.
+        fillCmbFileNames()
 
     End Sub
     Public Sub check_selected()

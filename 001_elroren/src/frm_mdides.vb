@@ -145,8 +145,10 @@ Public Class frm_mdides
             Dim CDGtest As New frmOpenTemplate()
             MakeChild(CDGtest)
             regFrm.ShowDialog(Me)
-            ' Under Mono a modal dialog that is hidden rather than closed leaves its owner disabled.
+            ' Under Mono a modal dialog that is hidden rather than closed leaves its owner and the
+            ' other open forms disabled.
             Me.Enabled = True
+            CDGtest.Enabled = True
 
         Else
             MakeChild(frmOpenTemplate)

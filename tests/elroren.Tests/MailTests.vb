@@ -6,32 +6,46 @@
 Public Class MailTests
     Private ReadOnly mailDir As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Mail") & "/"
 
-    ''' <summary>
-    ''' Under the test host, Application.StartupPath (where the program keeps Logs\ and the report's
-    ''' Mail\Report\Temp.txt) is the test host's folder: there they name the app folder's.
-    ''' </summary>
-    Public Sub New()
-        For Each dir As String In {"Logs", "Mail"}
-            Process.Start("ln", "-sfn " & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, dir) & " " & Path.Combine(Application.StartupPath, dir)).WaitForExit()
-        Next
-    End Sub
+    Private pdfs, csv As String
 
     ''' <summary>Send Mails with a folder of ann.pdf, bob.pdf, cid.pdf and a CSV of these three chosen.</summary>
     Private Sub SendMails(ByVal steps As Action(Of elroren.frm_action))
-        Dim pdfs As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "mailtests-" & Guid.NewGuid().ToString("N"), "CDGPDF")).FullName
+        pdfs = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "mailtests-" & Guid.NewGuid().ToString("N"), "CDGPDF")).FullName
         For Each who As String In {"ann", "bob", "cid"}
             File.WriteAllText(Path.Combine(pdfs, who & ".pdf"), "%PDF-1.4" & vbLf & "% " & who & vbLf & "%%EOF" & vbLf)
         Next
-        Dim csv As String = Path.Combine(Path.GetDirectoryName(pdfs), "People.csv")
+        csv = Path.Combine(Path.GetDirectoryName(pdfs), "People.csv")
         File.WriteAllText(csv, "Name,Email,City" & vbCrLf & "Ann,ann@localhost,Paris" & vbCrLf & "Bob,bob@localhost,Rome" & vbCrLf & "Cid,cid@localhost,Oslo" & vbCrLf)
-        Ui.Paths.Enqueue(pdfs)
-        Ui.Paths.Enqueue(csv)
         Ui.InForm(Of elroren.frm_action)(Program.Start().SendMailsToolStripMenuItem,
                                       Sub(a)
-                                          a.btn_select.PerformClick()
-                                          a.btn_import.PerformClick()
+                                          ChooseFolderAndData(a)
                                           steps(a)
                                       End Sub)
+    End Sub
+
+    Private Sub ChooseFolderAndData(ByVal a As elroren.frm_action)
+        Ui.Paths.Enqueue(pdfs)
+        Ui.Paths.Enqueue(csv)
+        a.btn_select.PerformClick()
+        a.btn_import.PerformClick()
+    End Sub
+
+    ''' <summary>Ann and Bob ticked with their PDFs, the Invoice template chosen, sent from Eve.</summary>
+    Private Sub SendBatch(ByVal a As elroren.frm_action, ByVal sender As String)
+        For Each row As Integer In {0, 1}
+            a.dgvCSVData.Rows(row).Cells(0).Value = 1
+            a.dgvCSVData.Rows(row).Cells(2).Value = 1
+        Next
+        a.cmbFileNames.SelectedItem = "Invoice"
+        a.txtFromName.Text = "Eve"
+        a.txtFrom.Text = sender
+        a.txtSubject.Text = "Your invoice"
+        a.lblStatus.Text = ""
+        a.btnOK.PerformClick()
+        Dim deadline As Date = Now.AddSeconds(30)
+        While a.lblStatus.Text <> "Mail sending finished" AndAlso Now < deadline
+            Application.DoEvents()
+        End While
     End Sub
 
     Private Function Listed(ByVal t As elroren.frm_ManageMailTemplates) As String
@@ -76,34 +90,29 @@ Public Class MailTests
     <Fact>
     Public Sub SendMailsMailsTheTickedPeopleAndTheReportListsTheRun()
         File.WriteAllText(mailDir & "Invoice.txt", "Dear $Name$, your $Month$ $Year$ invoice from $Sender$ for $City$.")
-        Dim sender As String = "eve" & Guid.NewGuid().ToString("N").Substring(0, 8) & "@localhost"
+        Dim senders As String() = {"eve", "eva"}.Select(Function(n) n & Guid.NewGuid().ToString("N").Substring(0, 8) & "@localhost").ToArray()
+        Ui.Messages.Clear()
         SendMails(Sub(a)
-                      For Each row As Integer In {0, 1}
-                          a.dgvCSVData.Rows(row).Cells(0).Value = 1
-                          a.dgvCSVData.Rows(row).Cells(2).Value = 1
-                      Next
-                      a.cmbFileNames.SelectedItem = "Invoice"
-                      a.txtFromName.Text = "Eve"
-                      a.txtFrom.Text = sender
-                      a.txtSubject.Text = "Your invoice"
-                      a.btnOK.PerformClick()
-                      Dim deadline As Date = Now.AddSeconds(30)
-                      While a.lblStatus.Text <> "Mail sending finished" AndAlso Now < deadline
-                          Application.DoEvents()
-                      End While
+                      SendBatch(a, senders(0))
+                      ' A second batch from the same window, each field filled again.
+                      ChooseFolderAndData(a)
+                      SendBatch(a, senders(1))
                   End Sub)
+        Assert.Empty(Ui.Messages)
 
         Dim box As String = Path.Combine(If(Environment.GetEnvironmentVariable("ELROREN_MAILDIR"), Environment.GetEnvironmentVariable("HOME") & "/elroren-mail"), "new")
-        Dim mails As String() = Directory.GetFiles(box).Select(Function(p) File.ReadAllText(p)).Where(Function(m) m.Contains("X-MailFrom: " & sender)).ToArray()
-        Assert.Equal(3, mails.Length)
-        For Each who As String() In {New String() {"Ann", "ann", "Paris"}, New String() {"Bob", "bob", "Rome"}}
-            Dim m As String = mails.Single(Function(s) s.Contains("X-RcptTo: " & who(1) & "@localhost"))
-            Assert.Contains("Dear " & who(0) & ", your " & MonthName(Now.Month, True) & " " & Now.Year & " invoice from Eve for " & who(2) & ".", m)
-            Assert.Contains("filename=" & who(1) & ".pdf", m)
-            Assert.Contains(Convert.ToBase64String(Text.Encoding.ASCII.GetBytes("%PDF-1.4" & vbLf & "% " & who(1) & vbLf & "%%EOF" & vbLf)), m)
+        For Each sender As String In senders
+            Dim mails As String() = Directory.GetFiles(box).Select(Function(p) File.ReadAllText(p)).Where(Function(m) m.Contains("X-MailFrom: " & sender)).ToArray()
+            Assert.Equal(3, mails.Length)
+            For Each who As String() In {New String() {"Ann", "ann", "Paris"}, New String() {"Bob", "bob", "Rome"}}
+                Dim m As String = mails.Single(Function(s) s.Contains("X-RcptTo: " & who(1) & "@localhost"))
+                Assert.Contains("Dear " & who(0) & ", your " & MonthName(Now.Month, True) & " " & Now.Year & " invoice from Eve for " & who(2) & ".", m)
+                Assert.Contains("filename=" & who(1) & ".pdf", m)
+                Assert.Contains(Convert.ToBase64String(Text.Encoding.ASCII.GetBytes("%PDF-1.4" & vbLf & "% " & who(1) & vbLf & "%%EOF" & vbLf)), m)
+            Next
+            Assert.Matches("X-RcptTo: " & sender & "[\s\S]*Ann</td><td align='center'>ann@localhost[\s\S]*Bob</td><td align='center'>bob@localhost</td></tr>\s*</tbody>",
+                           mails.Single(Function(s) s.Contains("Subject: ELROREN: Sent Mail Report for Invoice")))
         Next
-        Assert.Matches("X-RcptTo: " & sender & "[\s\S]*Ann</td><td align='center'>ann@localhost[\s\S]*Bob</td><td align='center'>bob@localhost</td></tr>\s*</tbody>",
-                       mails.Single(Function(s) s.Contains("Subject: ELROREN: Sent Mail Report for Invoice")))
 
         Dim shown As New List(Of String)
         Ui.InForm(Of elroren.frm_mailreport)(Program.Start().MailSendingReportToolStripMenuItem,

@@ -40,6 +40,8 @@ Public Class PrintTests
         Dim csv As String = Path.Combine(dir, "people.csv")
         File.WriteAllLines(csv, {"Name,Email", "Ann,ann@example.org", "Bob,bob@example.org", "Cid,cid@example.org"})
         Dim before As String() = PrintedFiles()
+        Dim log As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Logs", Now.ToString("ddMMMyyy") & ".txt")
+        Dim logged As Integer = If(File.Exists(log), File.ReadAllText(log).Length, 0)
 
         Ui.InForm(Of elroren.frmPrint)(Program.Start().PrintToolStripMenuItem1, Sub(form)
                     Ui.Paths.Enqueue(pdfs)
@@ -60,6 +62,9 @@ Public Class PrintTests
         Threading.Thread.Sleep(2000)
         Dim people As String() = PrintedFiles().Except(before).Select(Function(p) Path.GetFileName(p).Split("-"c)(0)).OrderBy(Function(p) p).ToArray()
         Assert.Equal({"ann", "cid"}, people)
+        Dim written As String = File.ReadAllText(log).Substring(logged)
+        Assert.Equal({"Ann", "Cid"}, Text.RegularExpressions.Regex.Matches(written, "Printing Completed For (\w+)").Cast(Of Text.RegularExpressions.Match)().Select(Function(m) m.Groups(1).Value))
+        Assert.DoesNotContain("Exception", written)
     End Sub
 
     <Fact>

@@ -14,6 +14,11 @@ Public Module Program
         If Not setup.ApplicationBase.EndsWith("/") Then setup.ApplicationBase &= "/"
         Dim main As elroren.frm_mdides = elroren.My.MyProject.Forms.frm_mdides
         If Not main.Visible Then
+            ' Application.StartupPath (where the program keeps Logs\ and the mail report's
+            ' Mail\Report\Temp.txt) is the test host's folder: there they name the app folder's.
+            For Each dir As String In {"Logs", "Mail"}
+                Process.Start("ln", "-sfn " & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, dir) & " " & Path.Combine(Application.StartupPath, dir)).WaitForExit()
+            Next
             Ui.OnForm = Sub(f)
                             Dim reg As elroren.RegForm = TryCast(f, elroren.RegForm)
                             If reg Is Nothing Then Return
@@ -26,15 +31,20 @@ Public Module Program
         Return main
     End Function
 
-    ''' <summary>
-    ''' Runs the program's own start command in another process (for what ends the process), on a
-    ''' clean registry of its own, and gives the X window id of its trial dialog.
-    ''' </summary>
-    Public Function StartProcess(ByRef window As String, ByVal ParamArray args() As String) As Process
+    ''' <summary>Runs the program's own start command in another process, on the given registry folder.</summary>
+    Public Function Launch(ByVal registry As String, ByVal ParamArray args() As String) As Process
         Dim info As New ProcessStartInfo("mono", "elroren.exe " & String.Join(" ", args)) With {.UseShellExecute = False, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory}
-        info.EnvironmentVariables("MONO_REGISTRY_PATH") = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        info.EnvironmentVariables("MONO_REGISTRY_PATH") = registry
         info.EnvironmentVariables("WINDIR") = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
-        Dim p As Process = Process.Start(info)
+        Return Process.Start(info)
+    End Function
+
+    ''' <summary>
+    ''' Starts the program in another process (for what ends the process), on a clean registry of
+    ''' its own unless one is given, and gives the X window id of its trial dialog.
+    ''' </summary>
+    Public Function StartProcess(ByRef window As String, Optional ByVal registry As String = Nothing) As Process
+        Dim p As Process = Launch(If(registry, Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())))
         window = Xdotool("search --sync --onlyvisible --name ""ELROREN Registration Form""").Split(ControlChars.Lf)(0)
         Threading.Thread.Sleep(3000)
         Return p

@@ -8,7 +8,9 @@ Public Class StartTests
         Dim main As frm_mdides = Program.Start()
         Assert.True(main.Visible)
         Assert.True(main.Enabled)
-        Assert.IsType(Of frmOpenTemplate)(main.ActiveMdiChild)
+        Dim shown As frmOpenTemplate = Assert.IsType(Of frmOpenTemplate)(main.ActiveMdiChild)
+        ' After Evaluate the template form takes clicks and typing.
+        Assert.True(shown.lblOpentemplate.Enabled AndAlso shown.lblSelectData.Enabled AndAlso shown.txtAddtoFile.Enabled)
         Assert.Equal("This is day 1 of 30 days evaluation period", Program.TrialMessage)
         Assert.Equal(WARegistry.GetRegistrationKey("WA", "ELROREN"), Program.TrialKey)
         Assert.NotEqual("", Program.TrialKey)
@@ -70,6 +72,21 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub PurchaseHandsThePaymentAddressToTheOpenerAndTheDialogStillAnswers()
+        Program.Start()
+        Dim log As String = Environment.GetEnvironmentVariable("XDG_OPEN_LOG")
+        Dim before As Integer = If(File.Exists(log), File.ReadAllLines(log).Length, 0)
+        Dim reg As New RegForm()
+        reg.registered()
+        reg.Show()
+        Ui.Drive(Sub() reg.btnPurchase.PerformClick(), Function() File.Exists(log) AndAlso File.ReadAllLines(log).Length > before)
+        Assert.StartsWith("https://www.paypal.com/cgi-bin/webscr?cmd=_xclick&", File.ReadAllLines(log).Last())
+        reg.btnEvaluate.PerformClick()
+        Assert.False(reg.Visible)
+        Assert.False(WARegistry.IsRegistered("ELROREN"))
+    End Sub
+
+    <Fact>
     Public Sub HelpAboutShowsTheAboutBox()
         Dim main As frm_mdides = Program.Start()
         main.AboutUsToolStripMenuItem.PerformClick()
@@ -111,12 +128,18 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub AnUninstallArgumentStillStartsTheProgramWithoutTheInstaller()
+    Public Sub AnUninstallArgumentHandsThePackageToTheInstallerAndRemovesTheKey()
+        Dim registry As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Dim key As String = Path.Combine(registry, "LocalMachine", "software", "elroren")
+        ' A first start makes the program's key, as on the machine it was installed on.
         Dim window As String = Nothing
-        Dim p As Process = Program.StartProcess(window, "/u=elroren.msi")
-        Assert.False(p.HasExited)
-        Dim design As New RegForm()
-        ClickTrialDialog(window, design.btnCancel)
+        Dim p As Process = Program.StartProcess(window, registry)
+        ClickTrialDialog(window, New RegForm().btnCancel)
         Assert.True(p.WaitForExit(20000))
+        Assert.True(Directory.Exists(key))
+        p = Program.Launch(registry, "/u=elroren.msi")
+        Assert.True(p.WaitForExit(20000))
+        Assert.Equal("/x elroren.msi", File.ReadAllLines(Environment.GetEnvironmentVariable("MSIEXEC_LOG")).Last())
+        Assert.False(Directory.Exists(key))
     End Sub
 End Class

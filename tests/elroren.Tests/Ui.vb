@@ -63,6 +63,8 @@ Public Module Ui
         Next
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
+                                   ' A dialog shown again (the same form) is answered again.
+                                   seen.RemoveWhere(Function(f) Not f.Visible)
                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                        If f.Visible AndAlso seen.Add(f) Then
                                            Dim form As Form = f
