@@ -359,6 +359,7 @@ Public Class frm_action
         txtFromName.Text = ""
         ' Refilling the list clears the chosen template too, so the next batch loads its body anew.
         fillCmbFileNames()
+        cmbFileNames.Text = ""
 
     End Sub
     Public Sub check_selected()
