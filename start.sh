@@ -7,8 +7,6 @@ export MONO_IOMAP=all
 export WINDIR="${WINDIR:-$HOME/.elroren-windows}"
 mkdir -p "$WINDIR"
 export PATH="$here/stubs/bin:$PATH"
-# Mono looks for the Windows system folder's msiexec.exe at /msiexec.exe (that folder is "").
-ln -sf "$here/stubs/bin/msiexec.exe" /msiexec.exe 2>/dev/null
 source "$here/stubs/services.sh"
 cd "$here/001_elroren/src/bin/Debug/net48" || exit 1
 if [ -n "$DISPLAY" ]; then

@@ -2,6 +2,10 @@
 # Starts, when not running yet, the local services that stand in for what the program talks to
 # on Windows. Sourced by start.sh and tests/run.sh.
 
+# Windows Installer: Mono looks for the Windows system folder's msiexec.exe at /msiexec.exe (that
+# folder is "" under Mono), so the stand-in is linked there.
+ln -sf "$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)/bin/msiexec.exe" /msiexec.exe 2>/dev/null
+
 # SMTP: the program sends through SmtpClient(<domain of the sender's address>) on port 25, so a
 # sender address at localhost reaches this server (Debian's python3-aiosmtpd). It keeps each mail
 # it receives as a file in the Maildir $ELROREN_MAILDIR (its new/ folder).

@@ -7,7 +7,6 @@ export MONO_REGISTRY_PATH="$(mktemp -d /tmp/elroren-reg.XXXXXX)"
 export WINDIR="$(mktemp -d /tmp/win.XXXXXX)"
 export XDG_OPEN_LOG="$WINDIR/opened.log" MSIEXEC_LOG="$WINDIR/msiexec.log"
 export PATH="$PWD/stubs/bin:$PATH"
-ln -sf "$PWD/stubs/bin/msiexec.exe" /msiexec.exe
 source stubs/services.sh
 dotnet build elroren.slnx -v q -nologo || { echo "0 passed, 1 failed"; exit 1; }
 out="$(mktemp)"
