@@ -78,6 +78,19 @@ Module controlManipulation
     End Function
 
     ''' <summary>
+    ''' Splits one CSV line into its fields: a field in double quotes may hold commas, and loses
+    ''' its quotes. Values keep their spaces.
+    ''' </summary>
+    Public Function splitCsvLine(ByVal line As String) As String()
+        Using parser As New FileIO.TextFieldParser(New StringReader(line))
+            parser.SetDelimiters(",")
+            parser.HasFieldsEnclosedInQuotes = True
+            parser.TrimWhiteSpace = False
+            Return If(parser.ReadFields(), New String() {""})
+        End Using
+    End Function
+
+    ''' <summary>
     ''' checks headers mismatches between data file and template
     ''' </summary>
     ''' <param name="data_path">data file path</param>
