@@ -223,9 +223,10 @@ Public Module Util
 
         loc1 = FontName
 
-        ' Values above Windows_Me (4) are the NT family and use the NT key. Undetermined_OS (0),
-        ' which includes any version not matched in getOSVer, and Obsolete_OS use the Windows key.
-        If 4 < getOSVer() Then
+        ' Values above Windows_Me (4) are the NT family and use the NT key, and so does
+        ' Undetermined_OS (0), which includes the NT versions after those getOSVer names.
+        ' Obsolete_OS and the 98 and Me family use the Windows key.
+        If 4 < getOSVer() OrElse getOSVer() = WindowsVersion.Undetermined_OS Then
             keyName = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts"
         Else
             keyName = "SOFTWARE\Microsoft\Windows\CurrentVersion\Fonts"

@@ -67,15 +67,15 @@ Public Class PercentProgressBar
         Dim colorBackground As SolidBrush = New SolidBrush(Me.barColor)
         ' Fraction of the range that is filled. "/" on Integers gives a Double in Visual
         ' Basic, so the fraction is not truncated. With Minimum 0, Maximum 200, Value 50 and
-        ' width 256, ratio is 0.25 and the bar is 64 pixels wide.
-        Dim ratio As Decimal = CDec((val - min) / (max - min))
+        ' width 256, ratio is 0.25 and the bar is 64 pixels wide. An empty range fills nothing.
+        Dim ratio As Decimal = CDec(If(max = min, 0, (val - min) / (max - min)))
         Dim rectBackground As Rectangle = ClientRectangle
         Dim p As SolidBrush = New SolidBrush(ftcolor)
         rectBackground.Width = Convert.ToInt32(rectBackground.Width * ratio)
         pt.FillRectangle(colorBackground, rectBackground)
 
         'Paint the % Progress
-        intper = Convert.ToInt32((CDec(Value) / max) * 100)
+        intper = Convert.ToInt32(ratio * 100)
         ' The text's top-left corner sits at the control's centre point, so the text is not
         ' centred. The Value setter repaints a 35 by 12 area at this same point.
         pt.DrawString(intper.ToString() + "%", ft, p, _
@@ -86,7 +86,7 @@ Public Class PercentProgressBar
 
         colorBackground.Dispose()
         'Try and put breakpoints in and see whats going on 
-        pt.Dispose()
+        p.Dispose()
     End Sub 'OnPaint
 
     Private min As Integer = 0
@@ -236,10 +236,10 @@ Public Class PercentProgressBar
 
             ' rcInvalidateBefore takes the width for the new value and rcInvalidateAfter takes
             ' the width for the old value.
-            angle = CDec((val - min) / (max - min))
+            angle = CDec(If(max = min, 0, (val - min) / (max - min)))
             rcInvalidateBefore.Width = _
             Convert.ToInt32(rcInvalidateBefore.Width * angle)
-            angle = CDec((oldValue - min) / (max - min))
+            angle = CDec(If(max = min, 0, (oldValue - min) / (max - min)))
             rcInvalidateAfter.Width = _
             Convert.ToInt32(rcInvalidateAfter.Width * angle)
 

@@ -42,6 +42,13 @@ Public Class LibraryTests
         Registry.LocalMachine.CreateSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts").SetValue("Elroren Sans (TrueType)", "elrsans.ttf")
         Assert.Equal("elrsans.ttf", CommonUtilities.Util.findFont("Elroren Sans"))
         Assert.Null(CommonUtilities.Util.findFont("No Such Font"))
+        ' A later NT version, which getOSVer doesn't name, reads the same key.
+        Environment.SetEnvironmentVariable("WINVER_MAJOR", "6")
+        Try
+            Assert.Equal("elrsans.ttf", CommonUtilities.Util.findFont("Elroren Sans"))
+        Finally
+            Environment.SetEnvironmentVariable("WINVER_MAJOR", Nothing)
+        End Try
     End Sub
 
     <Fact>
@@ -65,9 +72,15 @@ Public Class LibraryTests
         Dim bmp As Drawing.Bitmap = bar.Paint()
         Assert.Equal(Drawing.Color.Blue.ToArgb(), bmp.GetPixel(90, 3).ToArgb())
         Assert.NotEqual(Drawing.Color.Blue.ToArgb(), bmp.GetPixel(110, 3).ToArgb())
+        ' The percent drawn counts from Minimum, as the bar does.
+        Assert.Equal(50, CInt(GetType(Progress_Bar_Trial.PercentProgressBar).GetField("intper", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(bar)))
         bar.Value = 500
         Assert.Equal(200, bar.Value)
         bar.Value = 5
         Assert.Equal(100, bar.Value)
+        ' An empty range, 100 to 100, takes its value and paints.
+        bar.Maximum = 100
+        bar.Value = 100
+        bar.Paint()
     End Sub
 End Class
