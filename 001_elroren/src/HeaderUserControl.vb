@@ -241,8 +241,8 @@ Public Class HeaderUserControl
 
                     ' Both sides must exceed 25 px. Otherwise this mouse move changes nothing.
                     If newWidth > 25 And newHeight > 25 Then
-                        If newTopLeft.X < Me.Parent.Location.X Then newTopLeft.X = Me.Parent.Location.X
-                        If newTopLeft.Y < Me.Parent.Location.Y Then newTopLeft.Y = Me.Parent.Location.Y
+                        If newTopLeft.X < 0 Then newTopLeft.X = 0
+                        If newTopLeft.Y < 0 Then newTopLeft.Y = 0
 
 
                         Me.Location = newTopLeft
@@ -266,10 +266,10 @@ Public Class HeaderUserControl
                     Dim newHeight As Integer = storedOposite.Y - newTopRight.Y
 
                     If newWidth > 25 And newHeight > 25 Then
-                        ' When the right edge would pass the parent's right, the control shifts
-                        ' left rather than shrinking.
-                        If newTopRight.X + newWidth > Me.Parent.Location.X + Me.Parent.Size.Width Then newTopRight.X = Me.Parent.Location.X + Me.Parent.Size.Width - newWidth
-                        If newTopRight.Y < Me.Parent.Location.Y Then newTopRight.Y = Me.Parent.Location.Y
+                        ' When the right edge would pass the parent's right, the width is cut to
+                        ' end there.
+                        If newTopRight.X + newWidth > Me.Parent.ClientSize.Width Then newWidth = Me.Parent.ClientSize.Width - newTopRight.X
+                        If newTopRight.Y < 0 Then newTopRight.Y = 0
 
 
                         Me.Location = newTopRight
@@ -286,7 +286,7 @@ Public Class HeaderUserControl
                     Dim newHeight As Integer = cursorPoint.Y + mSWyOffset - Me.Location.Y
 
                     If newWidth > 25 And newHeight > 25 Then
-                        If newLowerLeft.X < Me.Parent.Location.X Then newLowerLeft.X = Me.Parent.Location.X
+                        If newLowerLeft.X < 0 Then newLowerLeft.X = 0
 
                         Me.Location = newLowerLeft
                         Me.Width = newWidth
@@ -309,30 +309,30 @@ Public Class HeaderUserControl
 
                 ElseIf nSelected = True Then
                     Dim newTopLeft As Point = Me.Parent.PointToClient(Cursor.Position)
-                    newTopLeft = New Point(newTopLeft.X - mNWxOffset, newTopLeft.Y - mNWyOffset)
+                    newTopLeft = New Point(Me.Location.X, newTopLeft.Y - mNWyOffset)
 
                     Dim newWidth As Integer = storedOposite.X - newTopLeft.X
                     Dim newHeight As Integer = storedOposite.Y - newTopLeft.Y
 
                     If newWidth > 25 And newHeight > 25 Then
-                        If newTopLeft.X < Me.Parent.Location.X Then newTopLeft.X = Me.Parent.Location.X
-                        If newTopLeft.Y < Me.Parent.Location.Y Then newTopLeft.Y = Me.Parent.Location.Y
+                        If newTopLeft.X < 0 Then newTopLeft.X = 0
+                        If newTopLeft.Y < 0 Then newTopLeft.Y = 0
 
                         Me.Location = newTopLeft
-                        ' Only the height is applied; the width is used just for the size check.
+                        ' Only the top and height change; the width is used just for the size check.
                         Me.Height = newHeight
                         Me.Invalidate()
                     End If
 
                 ElseIf sSelected = True Then
                     Dim cursorPoint As Point = Me.Parent.PointToClient(Cursor.Position)
-                    Dim newLowerLeft As Point = New Point(cursorPoint.X - sxOffset, Me.Location.Y)
+                    Dim newLowerLeft As Point = New Point(Me.Location.X, Me.Location.Y)
 
-                    Dim newWidth As Integer = storedOposite.X + sxOffset - cursorPoint.X
+                    Dim newWidth As Integer = storedOposite.X - Me.Location.X
                     Dim newHeight As Integer = cursorPoint.Y + syOffset - Me.Location.Y
 
                     If newWidth > 25 And newHeight > 25 Then
-                        If newLowerLeft.X < Me.Parent.Location.X Then newLowerLeft.X = Me.Parent.Location.X
+                        If newLowerLeft.X < 0 Then newLowerLeft.X = 0
 
                         Me.Location = newLowerLeft
                         ' Only the height changes, measured from the current top.
@@ -342,14 +342,14 @@ Public Class HeaderUserControl
 
                 ElseIf eSelected = True Then
                     Dim cursorPoint As Point = Me.Parent.PointToClient(Cursor.Position)
-                    Dim newTopRight As Point = New Point(Me.Location.X, cursorPoint.Y - eyOffset)
+                    Dim newTopRight As Point = New Point(Me.Location.X, Me.Location.Y)
 
                     Dim newWidth As Integer = cursorPoint.X + exOffset - Me.Location.X
                     Dim newHeight As Integer = storedOposite.Y - newTopRight.Y
 
                     If newWidth > 25 And newHeight > 25 Then
-                        If newTopRight.X + newWidth > Me.Parent.Location.X + Me.Parent.Size.Width Then newTopRight.X = Me.Parent.Location.X + Me.Parent.Size.Width - newWidth
-                        If newTopRight.Y < Me.Parent.Location.Y Then newTopRight.Y = Me.Parent.Location.Y
+                        If newTopRight.X + newWidth > Me.Parent.ClientSize.Width Then newWidth = Me.Parent.ClientSize.Width - newTopRight.X
+                        If newTopRight.Y < 0 Then newTopRight.Y = 0
 
 
                         Me.Location = newTopRight
@@ -361,14 +361,14 @@ Public Class HeaderUserControl
 
                 ElseIf wSelected = True Then
                     Dim newTopRight As Point = Me.Parent.PointToClient(Cursor.Position)
-                    Dim newTopLeft As Point = New Point(newTopRight.X - wxOffset, newTopRight.Y - wyOffset)
+                    Dim newTopLeft As Point = New Point(newTopRight.X - wxOffset, Me.Location.Y)
 
                     Dim newWidth As Integer = storedOposite.X - newTopLeft.X
                     Dim newHeight As Integer = storedOposite.Y - newTopLeft.Y
 
                     If newWidth > 25 And newHeight > 25 Then
-                        If newTopLeft.X < Me.Parent.Location.X Then newTopLeft.X = Me.Parent.Location.X
-                        If newTopLeft.Y < Me.Parent.Location.Y Then newTopLeft.Y = Me.Parent.Location.Y
+                        If newTopLeft.X < 0 Then newTopLeft.X = 0
+                        If newTopLeft.Y < 0 Then newTopLeft.Y = 0
 
                         Me.Location = newTopLeft
                         Me.Width = newWidth

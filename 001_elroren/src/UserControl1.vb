@@ -247,11 +247,11 @@ Partial Public Class UserControl1
                     ' If either side would be 25 pixels or less, the whole step is dropped rather
                     ' than clamped, so the control keeps its last valid size.
                     If newWidth > 25 And newHeight > 25 Then
-                        If newLocation.X < Me.Parent.Location.X Then
-                            newLocation.X = Me.Parent.Location.X
+                        If newLocation.X < 0 Then
+                            newLocation.X = 0
                         End If
-                        If newLocation.Y < Me.Parent.Location.Y Then
-                            newLocation.Y = Me.Parent.Location.Y
+                        If newLocation.Y < 0 Then
+                            newLocation.Y = 0
                         End If
 
                         Me.Location = newLocation
@@ -269,11 +269,11 @@ Partial Public Class UserControl1
                     newWidth = absNewLocation.X + mNExOffset - Me.Location.X
                     newHeight = storedOposite.Y - newLocation.Y
                     If newWidth > 25 And newHeight > 25 Then
-                        If newLocation.X + newWidth > Me.Parent.Location.X + Me.Parent.Size.Width Then
-                            newLocation.X = Me.Parent.Location.X + Me.Parent.Size.Width - newWidth
+                        If newLocation.X + newWidth > Me.Parent.ClientSize.Width Then
+                            newWidth = Me.Parent.ClientSize.Width - newLocation.X
                         End If
-                        If newLocation.Y < Me.Parent.Location.Y Then
-                            newLocation.Y = Me.Parent.Location.Y
+                        If newLocation.Y < 0 Then
+                            newLocation.Y = 0
                         End If
                         Me.Location = newLocation
                         Me.Width = newWidth
@@ -293,8 +293,8 @@ Partial Public Class UserControl1
                     absTtlYOffset = absTtlXOffset.Y + mSWyOffset
                     newHeight = absTtlYOffset - Me.Location.Y
                     If newWidth > 25 And newHeight > 25 Then
-                        If newLocation.X < Me.Parent.Location.X Then
-                            newLocation.X = Me.Parent.Location.X
+                        If newLocation.X < 0 Then
+                            newLocation.X = 0
                         End If
                         Me.Location = newLocation
                         Me.Width = newWidth
@@ -316,18 +316,18 @@ Partial Public Class UserControl1
                     End If
                 ElseIf nSelected Then
 
-                    ' This branch reads the mNW offsets, which the n press also fills. Only
-                    ' Location and Height are applied, and Width is left as it is.
+                    ' This branch reads the mNW offsets, which the n press also fills. Only the
+                    ' top follows the cursor; Location.X and Width are left as they are.
                     absLocation = Me.Parent.PointToClient(Cursor.Position)
-                    newLocation = New Point(absLocation.X - mNWxOffset, absLocation.Y - mNWyOffset)
+                    newLocation = New Point(Me.Location.X, absLocation.Y - mNWyOffset)
                     newWidth = storedOposite.X - newLocation.X
                     newHeight = storedOposite.Y - newLocation.Y
                     If newWidth > 25 And newHeight > 25 Then
-                        If newLocation.X < Me.Parent.Location.X Then
-                            newLocation.X = Me.Parent.Location.X
+                        If newLocation.X < 0 Then
+                            newLocation.X = 0
                         End If
-                        If newLocation.Y < Me.Parent.Location.Y Then
-                            newLocation.Y = Me.Parent.Location.Y
+                        If newLocation.Y < 0 Then
+                            newLocation.Y = 0
                         End If
 
                         Me.Location = newLocation
@@ -337,16 +337,16 @@ Partial Public Class UserControl1
                     End If
                 ElseIf sSelected Then
 
-                    ' Location and Height are applied here; Width is not.
+                    ' Only Height follows the cursor; Location and Width stay.
                     absTtlXOffset = Me.Parent.PointToClient(Cursor.Position)
                     ttlxOffset = absTtlXOffset.X - sxOffset
-                    newLocation = New Point(ttlxOffset, Me.Location.Y)
-                    newWidth = storedOposite.X + sxOffset - absTtlXOffset.X
+                    newLocation = New Point(Me.Location.X, Me.Location.Y)
+                    newWidth = storedOposite.X - Me.Location.X
                     absTtlYOffset = absTtlXOffset.Y + syOffset
                     newHeight = absTtlYOffset - Me.Location.Y
                     If newWidth > 25 And newHeight > 25 Then
-                        If newLocation.X < Me.Parent.Location.X Then
-                            newLocation.X = Me.Parent.Location.X
+                        If newLocation.X < 0 Then
+                            newLocation.X = 0
                         End If
                         Me.Location = newLocation
                         Me.Height = newHeight
@@ -356,17 +356,17 @@ Partial Public Class UserControl1
                     End If
                 ElseIf eSelected Then
 
-                    ' Location and Width are applied here; Height is not.
+                    ' Only Width follows the cursor; Location and Height stay.
                     absNewLocation = Me.Parent.PointToClient(Cursor.Position)
-                    newLocation = New Point(Me.Location.X, absNewLocation.Y - eyOffset)
+                    newLocation = New Point(Me.Location.X, Me.Location.Y)
                     newWidth = absNewLocation.X + exOffset - Me.Location.X
                     newHeight = storedOposite.Y - newLocation.Y
                     If newWidth > 25 And newHeight > 25 Then
-                        If newLocation.X + newWidth > Me.Parent.Location.X + Me.Parent.Size.Width Then
-                            newLocation.X = Me.Parent.Location.X + Me.Parent.Size.Width - newWidth
+                        If newLocation.X + newWidth > Me.Parent.ClientSize.Width Then
+                            newWidth = Me.Parent.ClientSize.Width - newLocation.X
                         End If
-                        If newLocation.Y < Me.Parent.Location.Y Then
-                            newLocation.Y = Me.Parent.Location.Y
+                        If newLocation.Y < 0 Then
+                            newLocation.Y = 0
                         End If
                         Me.Location = newLocation
                         Me.Width = newWidth
@@ -375,16 +375,16 @@ Partial Public Class UserControl1
                     End If
                 ElseIf wSelected Then
                     absNewLocation = Me.Parent.PointToClient(Cursor.Position)
-                    newLocation = New Point(absNewLocation.X - wxOffset, absNewLocation.Y - wyOffset)
+                    newLocation = New Point(absNewLocation.X - wxOffset, Me.Location.Y)
                     newWidth = storedOposite.X - newLocation.X
                     newHeight = storedOposite.Y - newLocation.Y
                     If newWidth > 25 And newHeight > 25 Then
 
-                        If newLocation.X < Me.Parent.Location.X Then
-                            newLocation.X = Me.Parent.Location.X
+                        If newLocation.X < 0 Then
+                            newLocation.X = 0
                         End If
-                        If newLocation.Y < Me.Parent.Location.Y Then
-                            newLocation.Y = Me.Parent.Location.Y
+                        If newLocation.Y < 0 Then
+                            newLocation.Y = 0
                         End If
 
 
@@ -594,13 +594,13 @@ Partial Public Class UserControl1
 
     ''' <summary>
     ''' Setting Location inside this handler raises LocationChanged again. Each clamp leaves the
-    ''' edge inside its limit, so the second pass changes nothing. Example: panel Right 600, width
+    ''' edge inside its limit, so the second pass changes nothing. Example: panel width 600, width
     ''' 93 gives X 499, so Right is 592.
     ''' </summary>
     Private Sub UserControl1_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LocationChanged
         Try
-            If Me.Right > elroren.frmDesigner.currentPanel.Right Then
-                Me.Location = New Point(elroren.frmDesigner.currentPanel.Right - Me.Width - 8, Me.Location.Y)
+            If Me.Right > elroren.frmDesigner.currentPanel.ClientSize.Width Then
+                Me.Location = New Point(elroren.frmDesigner.currentPanel.ClientSize.Width - Me.Width - 8, Me.Location.Y)
             End If
 
             If Me.Left < elroren.frmDesigner.currentPanel.Left - 12 Then
@@ -608,12 +608,12 @@ Partial Public Class UserControl1
                 Me.Location = New Point(elroren.frmDesigner.currentPanel.Left - 14, Me.Location.Y)
             End If
 
-            If Me.Top < elroren.frmDesigner.currentPanel.Top Then
-                Me.Location = New Point(Me.Location.X, elroren.frmDesigner.currentPanel.Top)
+            If Me.Top < 0 Then
+                Me.Location = New Point(Me.Location.X, 0)
             End If
 
-            If Me.Bottom > elroren.frmDesigner.currentPanel.Bottom Then
-                Me.Location = New Point(Me.Location.X, elroren.frmDesigner.currentPanel.Bottom - (Me.Height + 6))
+            If Me.Bottom > elroren.frmDesigner.currentPanel.ClientSize.Height Then
+                Me.Location = New Point(Me.Location.X, elroren.frmDesigner.currentPanel.ClientSize.Height - (Me.Height + 6))
             End If
         Catch ex As Exception
 

@@ -431,19 +431,20 @@ Public Class controlTable
                     End If
 
                 ElseIf nSelected Then
-                    ' The north edge reuses the NW offsets that MouseDown stored for it.
+                    ' The north edge reuses the NW y offset that MouseDown stored for it; the left
+                    ' edge stays.
                     tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(tmpPosition.X - mNWxOffset, tmpPosition.Y - mNWyOffset)
+                    newPosition = New Point(Me.Location.X, tmpPosition.Y - mNWyOffset)
                     newWidth = storedOposite.X - newPosition.X
                     newHeight = storedOposite.Y - newPosition.Y
 
                     If newWidth > 25 And newHeight > 25 Then
-                        If newPosition.X < Me.Parent.Location.X Then
-                            newPosition.X = Me.Parent.Location.X
+                        If newPosition.X < 0 Then
+                            newPosition.X = 0
                         End If
 
-                        If newPosition.Y < Me.Parent.Location.Y Then
-                            newPosition.Y = Me.Parent.Location.Y
+                        If newPosition.Y < 0 Then
+                            newPosition.Y = 0
                         End If
 
                         Me.Location = newPosition
@@ -454,13 +455,13 @@ Public Class controlTable
 
                 ElseIf sSelected Then
                     tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(tmpPosition.X - sxOffset, Me.Location.Y)
-                    newWidth = storedOposite.X + sxOffset - tmpPosition.X
+                    newPosition = New Point(Me.Location.X, Me.Location.Y)
+                    newWidth = storedOposite.X - Me.Location.X
                     newHeight = tmpPosition.Y + syOffset - Me.Location.Y
 
                     If newWidth > 25 And newHeight > 25 Then
-                        If newPosition.X < Me.Parent.Location.X Then
-                            newPosition.X = Me.Parent.Location.X
+                        If newPosition.X < 0 Then
+                            newPosition.X = 0
                         End If
 
                         Me.Location = newPosition
@@ -470,16 +471,16 @@ Public Class controlTable
                     End If
                 ElseIf eSelected Then
                     tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(Me.Location.X, tmpPosition.Y - eyOffset)
+                    newPosition = New Point(Me.Location.X, Me.Location.Y)
                     newWidth = tmpPosition.X + exOffset - Me.Location.X
                     newHeight = storedOposite.Y - newPosition.Y
 
                     If newWidth > 25 And newHeight > 25 Then
-                        If newPosition.X + newWidth > Me.Parent.Location.X + Me.Parent.Size.Width Then
-                            newPosition.X = Me.Parent.Location.X + Me.Parent.Size.Width - newWidth
+                        If newPosition.X + newWidth > Me.Parent.ClientSize.Width Then
+                            newWidth = Me.Parent.ClientSize.Width - newPosition.X
                         End If
-                        If newPosition.Y < Me.Parent.Location.Y Then
-                            newPosition.Y = Me.Parent.Location.Y
+                        If newPosition.Y < 0 Then
+                            newPosition.Y = 0
                         End If
 
                         Me.Location = newPosition
@@ -489,16 +490,16 @@ Public Class controlTable
                     End If
                 ElseIf wSelected Then
                     tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(tmpPosition.X - wxOffset, tmpPosition.Y - wyOffset)
+                    newPosition = New Point(tmpPosition.X - wxOffset, Me.Location.Y)
                     newWidth = storedOposite.X - newPosition.X
                     newHeight = storedOposite.Y - newPosition.Y
 
                     If newWidth > 25 And newHeight > 25 Then
-                        If newPosition.X < Me.Parent.Location.X Then
-                            newPosition.X = Me.Parent.Location.X
+                        If newPosition.X < 0 Then
+                            newPosition.X = 0
                         End If
-                        If newPosition.Y < Me.Parent.Location.Y Then
-                            newPosition.Y = Me.Parent.Location.Y
+                        If newPosition.Y < 0 Then
+                            newPosition.Y = 0
                         End If
 
                         Me.Location = newPosition
@@ -736,17 +737,17 @@ Public Class controlTable
     Private Sub controlTable_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LocationChanged
         'Handles constrainining the control to the panel
         Try
-            If Me.Right > frmDesigner.currentPanel.Right Then
-                Me.Location = New Point(frmDesigner.currentPanel.Right - Me.Width - 8, Me.Location.Y)
+            If Me.Right > frmDesigner.currentPanel.ClientSize.Width Then
+                Me.Location = New Point(frmDesigner.currentPanel.ClientSize.Width - Me.Width - 8, Me.Location.Y)
             End If
             If Me.Left < frmDesigner.currentPanel.Left - 12 Then
                 Me.Location = New Point(frmDesigner.currentPanel.Left - 14, Me.Location.Y)
             End If
-            If Me.Top < frmDesigner.currentPanel.Top Then
-                Me.Location = New Point(Me.Location.X, frmDesigner.currentPanel.Top)
+            If Me.Top < 0 Then
+                Me.Location = New Point(Me.Location.X, 0)
             End If
-            If Me.Bottom > frmDesigner.currentPanel.Bottom Then
-                Me.Location = New Point(Me.Location.X, frmDesigner.currentPanel.Bottom - (Me.Height + 6))
+            If Me.Bottom > frmDesigner.currentPanel.ClientSize.Height Then
+                Me.Location = New Point(Me.Location.X, frmDesigner.currentPanel.ClientSize.Height - (Me.Height + 6))
             End If
         Catch ex As Exception
 

@@ -257,8 +257,8 @@ Public Class imageUserControl
                 ' Below 26 pixels in either direction the move is ignored entirely, so the box
                 ' stops changing rather than shrinking to a clamped size.
                 If newWidth > 25 And newHeight > 25 Then
-                    If newPoint.X < Me.Parent.Location.X Then newPoint.X = Me.Parent.Location.X
-                    If newPoint.Y < Me.Parent.Location.Y Then newPoint.Y = Me.Parent.Location.Y
+                    If newPoint.X < 0 Then newPoint.X = 0
+                    If newPoint.Y < 0 Then newPoint.Y = 0
 
                     Me.Location = newPoint
                     Me.Width = newWidth
@@ -272,8 +272,8 @@ Public Class imageUserControl
                 newWidth = pointInParCoords.X + mNExOffset - Me.Location.X
                 newHeight = storedOposite.Y - newPoint.Y
                 If newWidth > 25 And newHeight > 25 Then
-                    If newPoint.X + newWidth > Me.Parent.Location.X + Me.Parent.Size.Width Then newPoint.X = Me.Parent.Location.X + Me.Parent.Size.Width - newWidth
-                    If newPoint.Y < Me.Parent.Location.Y Then newPoint.Y = Me.Parent.Location.Y
+                    If newPoint.X + newWidth > Me.Parent.ClientSize.Width Then newWidth = Me.Parent.ClientSize.Width - newPoint.X
+                    If newPoint.Y < 0 Then newPoint.Y = 0
                     Me.Location = newPoint
                     Me.Width = newWidth
                     Me.Height = newHeight
@@ -287,7 +287,7 @@ Public Class imageUserControl
                 newWidth = storedOposite.X + mSWxOffset - pointInParCoords.X
                 newHeight = pointInParCoords.Y + mSWyOffset - Me.Location.Y
                 If newWidth > 25 And newHeight > 25 Then
-                    If newPoint.X < Me.Parent.Location.X Then newPoint.X = Me.Parent.Location.X
+                    If newPoint.X < 0 Then newPoint.X = 0
                     Me.Location = newPoint
                     Me.Width = newWidth
                     Me.Height = newHeight
@@ -308,16 +308,16 @@ Public Class imageUserControl
                 ' North
             ElseIf nSelected Then '
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
-                newPoint = New Point(pointInParCoords.X - mNWxOffset, pointInParCoords.Y - mNWyOffset)
+                newPoint = New Point(Me.Location.X, pointInParCoords.Y - mNWyOffset)
                 newWidth = storedOposite.X - newPoint.X
                 newHeight = storedOposite.Y - newPoint.Y
 
                 If newWidth > 25 And newHeight > 25 Then
-                    If newPoint.X < Me.Parent.Location.X Then newPoint.X = Me.Parent.Location.X
-                    If newPoint.Y < Me.Parent.Location.Y Then newPoint.Y = Me.Parent.Location.Y
+                    If newPoint.X < 0 Then newPoint.X = 0
+                    If newPoint.Y < 0 Then newPoint.Y = 0
 
                     Me.Location = newPoint
-                    ' Only the height is applied; newWidth serves only the minimum-size test.
+                    ' Only the top follows the cursor; newWidth serves only the minimum-size test.
                     Me.Height = newHeight
                     Me.Invalidate()
                 End If
@@ -325,11 +325,11 @@ Public Class imageUserControl
                 ' South
             ElseIf sSelected Then
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
-                newPoint = New Point(pointInParCoords.X - sxOffset, Me.Location.Y)
-                newWidth = storedOposite.X + sxOffset - pointInParCoords.X
+                newPoint = New Point(Me.Location.X, Me.Location.Y)
+                newWidth = storedOposite.X - Me.Location.X
                 newHeight = pointInParCoords.Y + syOffset - Me.Location.Y
                 If newWidth > 25 And newHeight > 25 Then
-                    If newPoint.X < Me.Parent.Location.X Then newPoint.X = Me.Parent.Location.X
+                    If newPoint.X < 0 Then newPoint.X = 0
                     Me.Location = newPoint
                     Me.Height = newHeight
                     Me.Invalidate()
@@ -337,13 +337,13 @@ Public Class imageUserControl
 
             ElseIf eSelected Then
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
-                newPoint = New Point(Me.Location.X, pointInParCoords.Y - eyOffset)
+                newPoint = New Point(Me.Location.X, Me.Location.Y)
                 newWidth = pointInParCoords.X + exOffset - Me.Location.X
                 newHeight = storedOposite.Y - newPoint.Y
 
                 If newWidth > 25 And newHeight > 25 Then
-                    If newPoint.X + newWidth > Me.Parent.Location.X + Me.Parent.Size.Width Then newPoint.X = Me.Parent.Location.X + Me.Parent.Size.Width - newWidth
-                    If newPoint.Y < Me.Parent.Location.Y Then newPoint.Y = Me.Parent.Location.Y
+                    If newPoint.X + newWidth > Me.Parent.ClientSize.Width Then newWidth = Me.Parent.ClientSize.Width - newPoint.X
+                    If newPoint.Y < 0 Then newPoint.Y = 0
 
                     Me.Location = newPoint
                     Me.Width = newWidth
@@ -352,12 +352,12 @@ Public Class imageUserControl
 
             ElseIf wSelected Then
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
-                newPoint = New Point(pointInParCoords.X - wxOffset, pointInParCoords.Y - wyOffset)
+                newPoint = New Point(pointInParCoords.X - wxOffset, Me.Location.Y)
                 newWidth = storedOposite.X - newPoint.X
                 newHeight = storedOposite.Y - newPoint.Y
                 If newWidth > 25 And newHeight > 25 Then
-                    If newPoint.X < Me.Parent.Location.X Then newPoint.X = Me.Parent.Location.X
-                    If newPoint.Y < Me.Parent.Location.Y Then newPoint.Y = Me.Parent.Location.Y
+                    If newPoint.X < 0 Then newPoint.X = 0
+                    If newPoint.Y < 0 Then newPoint.Y = 0
                     Me.Location = newPoint
                     Me.Width = newWidth
                     Me.Invalidate()
@@ -471,10 +471,10 @@ Public Class imageUserControl
                 ' Each edge may stray up to about 15 to 18 pixels past the current panel before it
                 ' snaps back. Setting Location here raises this event again, but the snapped
                 ' position is inside every limit, so the second pass changes nothing.
-                If Me.Right > frmDesigner.currentPanel.Right + 15 Then Me.Location = New Point(frmDesigner.currentPanel.Right - Me.Width - 8, Me.Location.Y)
+                If Me.Right > frmDesigner.currentPanel.ClientSize.Width + 15 Then Me.Location = New Point(frmDesigner.currentPanel.ClientSize.Width - Me.Width - 8, Me.Location.Y)
                 If Me.Left < frmDesigner.currentPanel.Left - 18 Then Me.Location = New Point(frmDesigner.currentPanel.Left - 14, Me.Location.Y)
-                If Me.Top < frmDesigner.currentPanel.Top - 15 Then Me.Location = New Point(Me.Location.X, frmDesigner.currentPanel.Top)
-                If Me.Bottom > frmDesigner.currentPanel.Bottom + 15 Then Me.Location = New Point(Me.Location.X, frmDesigner.currentPanel.Bottom - (Me.Height + 6))
+                If Me.Top < -15 Then Me.Location = New Point(Me.Location.X, 0)
+                If Me.Bottom > frmDesigner.currentPanel.ClientSize.Height + 15 Then Me.Location = New Point(Me.Location.X, frmDesigner.currentPanel.ClientSize.Height - (Me.Height + 6))
 
             End If
             userCon1.eraseInactiveBorder()

@@ -133,8 +133,8 @@ Partial Public Class tableUserControl
         ElseIf (nRect.Contains(e.Location)) Then
             nSelected = True
 
-            ' The N handle reuses the NW offsets. Its MouseMove branch reads mNWxOffset and
-            ' mNWyOffset, so both places must change together.
+            ' The N handle reuses the NW offsets. Its MouseMove branch reads mNWyOffset, so
+            ' both places must change together.
             mNWxOffset = e.X
             mNWyOffset = e.Y
             storedOposite.X = Me.Location.X + Me.Width
@@ -285,16 +285,16 @@ Partial Public Class tableUserControl
 
                 Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point((globalCoords.X - (mNWxOffset)), (globalCoords.Y - (mNWyOffset)))
+                    New System.Drawing.Point(Me.Location.X, (globalCoords.Y - (mNWyOffset)))
                 Dim newW As Integer = storedOposite.X - newPoint.X
                 Dim newH As Integer = storedOposite.Y - newPoint.Y
                 If (newW > 25) And (newH > 25) Then
                     ' The size check above uses the point before this clamp.
-                    If (newPoint.X < Parent.Location.X) Then
-                        newPoint.X = Parent.Location.X
+                    If (newPoint.X < 0) Then
+                        newPoint.X = 0
                     End If
-                    If (newPoint.Y < Parent.Location.Y) Then
-                        newPoint.Y = Parent.Location.Y
+                    If (newPoint.Y < 0) Then
+                        newPoint.Y = 0
                     End If
 
                     Me.Location = newPoint
@@ -306,12 +306,12 @@ Partial Public Class tableUserControl
 
                 Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point((globalCoords.X - sxOffset), Me.Location.Y)
-                Dim newW As Integer = storedOposite.X + sxOffset - globalCoords.X
+                    New System.Drawing.Point(Me.Location.X, Me.Location.Y)
+                Dim newW As Integer = storedOposite.X - Me.Location.X
                 Dim newH As Integer = globalCoords.Y + syOffset - Me.Location.Y
                 If (newW > 25) And (newH > 25) Then
-                    If (newPoint.X < Parent.Location.X) Then
-                        newPoint.X = Parent.Location.X
+                    If (newPoint.X < 0) Then
+                        newPoint.X = 0
                     End If
 
                     Me.Location = newPoint
@@ -322,16 +322,16 @@ Partial Public Class tableUserControl
 
                 Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point(Me.Location.X, (globalCoords.Y - eyOffset))
+                    New System.Drawing.Point(Me.Location.X, Me.Location.Y)
                 Dim newW As Integer = globalCoords.X + exOffset - Me.Location.X
                 Dim newH As Integer = storedOposite.Y - newPoint.Y
                 If (newW > 25) And (newH > 25) Then
-                    ' The right edge is pulled back to Parent.Location.X plus the parent's width.
-                    If (newPoint.X + newW > Parent.Location.X + Parent.Size.Width) Then
-                        newPoint.X = Parent.Location.X + Parent.Size.Width - newW
+                    ' The width is cut so the right edge stays inside the parent's client area.
+                    If (newPoint.X + newW > Parent.ClientSize.Width) Then
+                        newW = Parent.ClientSize.Width - newPoint.X
                     End If
-                    If (newPoint.Y < Parent.Location.Y) Then
-                        newPoint.Y = Parent.Location.Y
+                    If (newPoint.Y < 0) Then
+                        newPoint.Y = 0
                     End If
 
                     Me.Location = newPoint
@@ -342,15 +342,15 @@ Partial Public Class tableUserControl
 
                 Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point((globalCoords.X - wxOffset), (globalCoords.Y - wyOffset))
+                    New System.Drawing.Point((globalCoords.X - wxOffset), Me.Location.Y)
                 Dim newW As Integer = storedOposite.X - newPoint.X
                 Dim newH As Integer = storedOposite.Y - newPoint.Y
                 If (newW > 25) And (newH > 25) Then
-                    If (newPoint.X < Parent.Location.X) Then
-                        newPoint.X = Parent.Location.X
+                    If (newPoint.X < 0) Then
+                        newPoint.X = 0
                     End If
-                    If (newPoint.Y < Parent.Location.Y) Then
-                        newPoint.Y = Parent.Location.Y
+                    If (newPoint.Y < 0) Then
+                        newPoint.Y = 0
                     End If
 
                     Me.Location = newPoint

@@ -1,0 +1,69 @@
+Imports System.Drawing
+Imports System.Reflection
+Imports elroren
+
+Public Class ResizeTests
+    Implements IDisposable
+    Private ReadOnly des As frmDesigner
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    ''' <summary>Opens the designer as File > New does.</summary>
+    Public Sub New()
+        Dim main As frm_mdides = Program.Start()
+        Ui.Drive(Sub() Ui.Fire(main, "ShowNewForm"))
+        des = elroren.My.MyProject.Forms.frmDesigner
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ui.Drive(Sub() des.Close())
+    End Sub
+
+    Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(onEvent, Flags).Invoke(c, New Object() {e})
+    End Sub
+
+    ''' <summary>
+    ''' Presses the left button on the given side's handle (n, s, e or w) of c, moves the pointer by
+    ''' (dx, dy) and releases it.
+    ''' </summary>
+    Private Shared Sub DragSide(ByVal c As Control, ByVal side As String, ByVal dx As Integer, ByVal dy As Integer)
+        Dim p As Point = New Dictionary(Of String, Point) From {
+            {"n", New Point(c.Width \ 2, 2)}, {"s", New Point(c.Width \ 2, c.Height - 2)},
+            {"e", New Point(c.Width - 2, c.Height \ 2)}, {"w", New Point(2, c.Height \ 2)}}(side)
+        Dim handle As FieldInfo = c.GetType().GetField(side & "Rect", Flags)
+        handle.SetValue(c, New Rectangle(p.X - 4, p.Y - 4, 8, 8))
+        Raise(c, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0))
+        Dim screen As Point = c.Parent.PointToScreen(New Point(c.Left + p.X, c.Top + p.Y))
+        Cursor.Position = New Point(screen.X + dx, screen.Y + dy)
+        Raise(c, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, p.X + dx, p.Y + dy, 0))
+        Raise(c, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, p.X + dx, p.Y + dy, 0))
+        handle.SetValue(c, Rectangle.Empty)
+    End Sub
+
+    <Fact>
+    Public Sub ASideHandleMovesOnlyItsOwnEdgeInsideThePage()
+        Dim page As Panel = des.pnlPageDes
+        Dim header As New HeaderUserControl
+        Dim elements As Control() = {New UserControl1, New imageUserControl, New controlTable, New tableUserControl, header}
+        For Each c As Control In elements
+            page.Controls.Add(c)
+            ' North, south and west near the page's left edge, east past its right edge.
+            For Each side As String In If(c Is header, {"n", "s"}, {"n", "s", "w", "e"})
+                c.Bounds = New Rectangle(If(side = "e", 300, If(c Is header, 5, 35)), 200, If(c Is header, c.Width, 150), 80)
+                Dim before As Rectangle = c.Bounds
+                DragSide(c, side, If(side = "e", page.ClientSize.Width + 60 - before.Right, 6), -10)
+                Dim want As Rectangle = before
+                Select Case side
+                    Case "n" : want = Rectangle.FromLTRB(before.Left, before.Top - 10, before.Right, before.Bottom)
+                    Case "s" : want.Height -= 10
+                    Case "w" : want = Rectangle.FromLTRB(before.Left + 6, before.Top, before.Right, before.Bottom)
+                    Case "e" : want = Rectangle.FromLTRB(before.Left, before.Top, page.ClientSize.Width, before.Bottom)
+                End Select
+                ' The image box and tableUserControl size themselves (AutoSize): only their place counts.
+                Dim got As Rectangle = c.Bounds
+                If c.AutoSize Then got.Size = want.Size
+                Assert.Equal(c.GetType().Name & " " & side & " " & want.ToString(), c.GetType().Name & " " & side & " " & got.ToString())
+            Next
+        Next
+    End Sub
+End Class
