@@ -108,7 +108,7 @@ Public Class HeaderUserControl
         End If
 
         LocationX = LocationX
-        methodStore.LocationY = LocationX
+        methodStore.LocationY = Me.Location.Y
         ConWidth = Me.Width
 
     End Sub
@@ -394,7 +394,7 @@ Public Class HeaderUserControl
     End Sub
 
     Private Sub HeaderUserControl_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        MsgBox("Do you wish to delete this image?")
+        If MsgBox("Do you wish to delete this image?", vbYesNo) = MsgBoxResult.Yes Then frm_mdides.deleteControl()
     End Sub
 
     Private Sub Panel1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Panel1.Click
@@ -453,9 +453,8 @@ Public Class HeaderUserControl
         If Me.Width < frmDesigner.pnlPageDes.Width - 10 Then
             Me.Width = frmDesigner.pnlPageDes.Width - 10
         End If
-        ' Panel1.Height is the control height minus 4. This always writes to HeaderHgt, whatever
-        ' SetFooterCon holds.
-        frmDesigner.HeaderHgt.Text = Val(Panel1.Height.ToString())
+        ' Only a header being edited writes its height, the control's, to HeaderHgt.
+        If frmDesigner.SetHeaderCon = True Then frmDesigner.HeaderHgt.Text = Val(Me.Height.ToString())
     End Sub
 
     Private Sub remove(ByVal sender As Object, ByVal e As System.EventArgs)

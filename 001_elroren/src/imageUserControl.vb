@@ -442,7 +442,7 @@ Public Class imageUserControl
     End Sub
 
     Private Sub imageUserControl_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
-        MsgBox("Do you wish to delete this image?", vbOKOnly)
+        If MsgBox("Do you wish to delete this image?", vbYesNo) = MsgBoxResult.Yes Then frm_mdides.deleteControl()
     End Sub
 
     Private Sub pboxImage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pboxImage.Click

@@ -65,5 +65,23 @@ Public Class ResizeTests
                 Assert.Equal(c.GetType().Name & " " & side & " " & want.ToString(), c.GetType().Name & " " & side & " " & got.ToString())
             Next
         Next
+        ' The header's resize records its top for the designer.
+        Assert.Equal(header.Top, GetType(frmDesigner).Assembly.GetType("elroren.methodStore").GetField("LocationY").GetValue(Nothing))
+    End Sub
+
+    <Fact>
+    Public Sub TheHeaderKeepsItsHeightBoxAndAKeyAsksBeforeItDeletesIt()
+        Ui.Fire(des, "lblHeader_Click")
+        Assert.Equal(CStr(des.headerHt), des.HeaderHgt.Text)
+        Ui.Fire(des, "lblFooter_Click")
+        Assert.Equal(CStr(des.headerHt), des.HeaderHgt.Text)
+
+        Dim header As HeaderUserControl = des.pnlPageDes.Controls.OfType(Of HeaderUserControl)().First(Function(h) h.Name = "Header")
+        Raise(header, "OnClick", EventArgs.Empty)
+        Ui.MessageButton = 0
+        Ui.Messages.Clear()
+        Ui.Drive(Sub() Raise(header, "OnKeyPress", New KeyPressEventArgs("x"c)))
+        Assert.Equal({"Do you wish to delete this image?"}, Ui.Messages.ToArray())
+        Assert.DoesNotContain(header, des.pnlPageDes.Controls.Cast(Of Control)())
     End Sub
 End Class
