@@ -458,11 +458,12 @@ Partial Public Class UserControl1
                         grfxForErase.DrawRectangle(p, new1.mSWRect)
                         grfxForErase.DrawRectangle(p, new1.mSERect)
 
-                        grfxForErase.DrawRectangle(p, nRect)
-                        grfxForErase.DrawRectangle(p, sRect)
+                        grfxForErase.DrawRectangle(p, new1.nRect)
+                        grfxForErase.DrawRectangle(p, new1.sRect)
 
-                        grfxForErase.DrawRectangle(p, eRect)
-                        grfxForErase.DrawRectangle(p, wRect)
+                        grfxForErase.DrawRectangle(p, new1.eRect)
+                        grfxForErase.DrawRectangle(p, new1.wRect)
+                        grfxForErase.Dispose()
                     End If
                 End If
 
@@ -489,6 +490,7 @@ Partial Public Class UserControl1
 
                         grfxForErase.DrawRectangle(p, eRect)
                         grfxForErase.DrawRectangle(p, wRect)
+                        grfxForErase.Dispose()
                     End If
                 End If
 
@@ -516,6 +518,7 @@ Partial Public Class UserControl1
 
                         grfxForErase.DrawRectangle(p, new3.sRect)
                         grfxForErase.DrawRectangle(p, new3.eRect)
+                        grfxForErase.Dispose()
                     End If
                 End If
             Next
@@ -536,11 +539,12 @@ Partial Public Class UserControl1
                         grfxForErase.DrawRectangle(p, new4.mSWRect)
                         grfxForErase.DrawRectangle(p, new4.mSERect)
 
-                        grfxForErase.DrawRectangle(p, nRect)
-                        grfxForErase.DrawRectangle(p, sRect)
+                        grfxForErase.DrawRectangle(p, new4.nRect)
+                        grfxForErase.DrawRectangle(p, new4.sRect)
 
-                        grfxForErase.DrawRectangle(p, eRect)
-                        grfxForErase.DrawRectangle(p, wRect)
+                        grfxForErase.DrawRectangle(p, new4.eRect)
+                        grfxForErase.DrawRectangle(p, new4.wRect)
+                        grfxForErase.Dispose()
                     End If
                 End If
             Next
@@ -555,6 +559,8 @@ Partial Public Class UserControl1
 
             grfxForEraseFrame.DrawRectangle(p, eRect)
             grfxForEraseFrame.DrawRectangle(p, wRect)
+            grfxForEraseFrame.Dispose()
+            p.Dispose()
 
 
             ' Refresh is called once for each unfocused child of every UserControl1 in the panel,

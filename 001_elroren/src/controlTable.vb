@@ -3,7 +3,7 @@ Public Class controlTable
     Public mNERect As Rectangle
     Public mSWRect As Rectangle
     Public mSERect As Rectangle
-    Dim nRect, sRect, eRect, wRect As Rectangle
+    Public nRect, sRect, eRect, wRect As Rectangle
     Dim mNWSelected As Boolean = False
     Dim mNESelected As Boolean = False
     Dim mSWSelected As Boolean = False
@@ -610,6 +610,7 @@ Public Class controlTable
                         grfx2.DrawRectangle(pen, img.mNERect)
                         grfx2.DrawRectangle(pen, img.mSWRect)
                         grfx2.DrawRectangle(pen, img.mSERect)
+                        grfx2.Dispose()
                     End If
                 End If
             Next
@@ -622,6 +623,8 @@ Public Class controlTable
             grfx.DrawRectangle(pen, sRect)
             grfx.DrawRectangle(pen, eRect)
             grfx.DrawRectangle(pen, wRect)
+            grfx.Dispose()
+            pen.Dispose()
 
             'Redraw other controls
             For Each objChild As Control In frmDesigner.currentPanel.Controls

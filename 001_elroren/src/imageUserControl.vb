@@ -7,7 +7,7 @@ Public Class imageUserControl
     ' The Image Control has four selection Handles.  Depending on
     ' which handle is selected, different styles of resizing are enabled.
     Public mNWRect, mNERect, mSWRect, mSERect As Rectangle ' Corner resizing handles
-    Dim nRect, sRect, eRect, wRect As Rectangle '            Side resizing handles
+    Public nRect, sRect, eRect, wRect As Rectangle '         Side resizing handles
 
     Dim mNWSelected As Boolean = False ' 
     Dim mNESelected As Boolean = False '         - is the corner selected.
@@ -72,14 +72,16 @@ Public Class imageUserControl
                     sCanvas.DrawRectangle(backColorPen, iProperties.mNERect)
                     sCanvas.DrawRectangle(backColorPen, iProperties.mSWRect)
                     sCanvas.DrawRectangle(backColorPen, iProperties.mSERect)
-                    sCanvas.DrawRectangle(backColorPen, nRect)
-                    sCanvas.DrawRectangle(backColorPen, sRect)
-                    sCanvas.DrawRectangle(backColorPen, eRect)
-                    sCanvas.DrawRectangle(backColorPen, wRect)
+                    sCanvas.DrawRectangle(backColorPen, iProperties.nRect)
+                    sCanvas.DrawRectangle(backColorPen, iProperties.sRect)
+                    sCanvas.DrawRectangle(backColorPen, iProperties.eRect)
+                    sCanvas.DrawRectangle(backColorPen, iProperties.wRect)
+                    sCanvas.Dispose()
                 End If
             End If
         Next
-
+        gControls.Dispose()
+        backColorPen.Dispose()
 
     End Sub
 
