@@ -855,10 +855,11 @@ Public Class save_dialog
             ' An empty name returns True without any check.
             If str.Length > 0 Then
                 Try
-                    ' A name with invalid path characters makes FileInfo or Delete throw, which
-                    ' shows the message and returns False.
+                    ' A name with invalid path characters makes FileInfo throw, and one with a path
+                    ' separator would leave its folder; either shows the message and returns False.
+                    ' No file is touched.
                     Dim sFileTest As New IO.FileInfo("c:\" & str)
-                    sFileTest.Delete()
+                    If str.IndexOfAny("\/".ToCharArray) >= 0 Then Throw New ArgumentException(str)
                 Catch ex As Exception
                     MsgBox("Enter a valid file name")
                     Return False
