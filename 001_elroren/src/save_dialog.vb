@@ -582,11 +582,12 @@ Public Class save_dialog
                                 mvalue = cellNodes.InnerText
                             End If
                             ' The value "3" is Bold plus Italic. Like an empty style, it falls
-                            ' back to the table-level font face and size.
+                            ' back to the table-level font face and size; an empty style also
+                            ' takes the table-level style.
                             If mstyle = "" Or mstyle = "3" Then
                                 ' HTML font size is the point size divided by 4.5 and rounded,
                                 ' e.g. 18pt gives size 4 and 9pt gives size 2.
-                                hWritten = hWritten & "<td valign='middle' width='" & cellNodes.Attributes("width").InnerText & "' height='" & cellNodes.Attributes("height").InnerText & "'><font face='" & ctrlNode.SelectSingleNode("Font").InnerText & "' color='#000000' size='" & CInt(ctrlNode.SelectSingleNode("Size").InnerText / 4.5) & "'>" & GetFontStyle(ctrlNode.SelectSingleNode("Font").InnerText, mvalue) & "</font></td>"
+                                hWritten = hWritten & "<td valign='middle' width='" & cellNodes.Attributes("width").InnerText & "' height='" & cellNodes.Attributes("height").InnerText & "'><font face='" & ctrlNode.SelectSingleNode("Font").InnerText & "' color='#000000' size='" & CInt(ctrlNode.SelectSingleNode("Size").InnerText / 4.5) & "'>" & GetFontStyle(IIf(mstyle = "", GetFontValue(ctrlNode.SelectSingleNode("Style").InnerText), mstyle), mvalue) & "</font></td>"
                             Else
                                 hWritten = hWritten & "<td valign='middle' width='" & cellNodes.Attributes("width").InnerText & "' height='" & cellNodes.Attributes("height").InnerText & "'><font face='" & mfont & "' color='#000000' size='" & CInt(msize / 4.5) & "'>" & GetFontStyle(mstyle, mvalue) & "</font></td>"
                             End If
@@ -596,8 +597,10 @@ Public Class save_dialog
                             Dim oMemoryStream As New MemoryStream(StringToByteArray(cellNodes.InnerText))
                             Dim images As New Bitmap(oMemoryStream)
                             Dim imgWrittern As String
-                            imgWrittern = defaultDataPath + "test.jpg"
+                            ' Each image gets its own file, e.g. test0.jpg and test1.jpg.
+                            imgWrittern = defaultDataPath + "test" & img & ".jpg"
                             images.Save(imgWrittern)
+                            img = img + 1
                             hWritten = hWritten & "<td valign='middle'><img src='" & imgWrittern & "' width=" & recHt1 & " height=" & recHt & "></td>"
                         End If
                         Exit For
