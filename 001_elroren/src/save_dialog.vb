@@ -80,8 +80,9 @@ Public Class save_dialog
                             cellnode = childnode.SelectSingleNode("Cell")
                             Dim ind As Integer
                             For ind = 0 To cellnode.ChildNodes.Count - 1
-                                If cellnode.ChildNodes(ind).Attributes.Item("mapp").InnerText <> "" Then
-                                    header_list.Add(cellnode.ChildNodes(ind).Attributes.Item("mapp").InnerText)
+                                ' Image cells (Content) have no mapp attribute.
+                                If cellnode.ChildNodes(ind).Name = "Value" AndAlso cellnode.ChildNodes(ind).Attributes("mapp").InnerText <> "" Then
+                                    header_list.Add(cellnode.ChildNodes(ind).Attributes("mapp").InnerText)
                                 End If
                             Next
                         End If
@@ -163,30 +164,31 @@ Public Class save_dialog
             For Each value In cellnode.ChildNodes
                 If value.Name = "Value" Then
                     Dim d_style As New DataGridViewCellStyle
-                    If value.Attributes.Item("font").InnerText <> "" Then
+                    If value.Attributes("font").InnerText <> "" Then
                         ' A size such as "10.5" is rounded by CInt to 10 here. The style attribute
                         ' must be the numeric FontStyle that WriteTable writes, e.g. "3" for bold
                         ' and italic.
-                        d_style.Font = New Font(value.Attributes.Item("font").InnerText, CInt(value.Attributes.Item("size").InnerText), CInt(value.Attributes.Item("style").InnerText), GraphicsUnit.Point)
-                        ctrl.Rows(CInt(value.Attributes.Item("row").InnerText)).Cells(CInt(value.Attributes.Item("col").InnerText)).Style = d_style
+                        d_style.Font = New Font(value.Attributes("font").InnerText, CInt(value.Attributes("size").InnerText), CInt(value.Attributes("style").InnerText), GraphicsUnit.Point)
+                        ctrl.Rows(CInt(value.Attributes("row").InnerText)).Cells(CInt(value.Attributes("col").InnerText)).Style = d_style
                     End If
-                    ctrl.Rows(CInt(value.Attributes.Item("row").InnerText)).Height = CInt(value.Attributes.Item("height").InnerText)
-                    ctrl.Rows(CInt(value.Attributes.Item("row").InnerText)).Cells(CInt(value.Attributes.Item("col").InnerText)).Value = value.InnerText
-                    If value.Attributes.Item("mapp").InnerText <> "" Then
-                        ctrl.Rows(CInt(value.Attributes.Item("row").InnerText)).Cells(CInt(value.Attributes.Item("col").InnerText)).Tag = value.Attributes.Item("mapp").InnerText
+                    ctrl.Rows(CInt(value.Attributes("row").InnerText)).Height = CInt(value.Attributes("height").InnerText)
+                    ctrl.Rows(CInt(value.Attributes("row").InnerText)).Cells(CInt(value.Attributes("col").InnerText)).Value = value.InnerText
+                    If value.Attributes("mapp").InnerText <> "" Then
+                        ctrl.Rows(CInt(value.Attributes("row").InnerText)).Cells(CInt(value.Attributes("col").InnerText)).Tag = value.Attributes("mapp").InnerText
                     End If
                 Else
                     ' Image bytes are stored as space-separated decimal numbers; see
                     ' StringToByteArray.
                     Dim oMemoryStream As New MemoryStream(StringToByteArray(value.InnerText))
                     Dim cell As New DataGridViewImageCell
-                    cell.Value = New Bitmap(oMemoryStream)
+                    ' A copy, as GDI+ needs a bitmap's source stream open as long as the bitmap.
+                    cell.Value = New Bitmap(New Bitmap(oMemoryStream))
                     cell.ImageLayout = DataGridViewImageCellLayout.Stretch
-                    ctrl.Rows(CInt(value.Attributes.Item("row").InnerText)).Height = CInt(value.Attributes.Item("height").InnerText)
-                    ctrl.Columns(CInt(value.Attributes.Item("col").InnerText)).Width = CInt(value.Attributes.Item("width").InnerText)
+                    ctrl.Rows(CInt(value.Attributes("row").InnerText)).Height = CInt(value.Attributes("height").InnerText)
+                    ctrl.Columns(CInt(value.Attributes("col").InnerText)).Width = CInt(value.Attributes("width").InnerText)
                     ' The image cell replaces the existing cell, and its row height and column
                     ' width are taken from the saved size.
-                    ctrl.Rows(CInt(value.Attributes.Item("row").InnerText)).Cells(CInt(value.Attributes.Item("col").InnerText)) = cell
+                    ctrl.Rows(CInt(value.Attributes("row").InnerText)).Cells(CInt(value.Attributes("col").InnerText)) = cell
                     oMemoryStream.Dispose()
                 End If
 
