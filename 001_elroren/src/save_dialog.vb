@@ -286,6 +286,8 @@ Public Class save_dialog
             ms.Dispose()
 
         Catch ex As Exception
+            ' The picture box is left unclosed, so the caller must not go on writing the file.
+            Throw
         End Try
     End Sub
 
@@ -395,7 +397,8 @@ Public Class save_dialog
             strw.WriteEndElement()
             strw.WriteEndElement()
         Catch ex As Exception
-
+            ' The table is left unclosed, so the caller must not go on writing the file.
+            Throw
         End Try
     End Sub
 
