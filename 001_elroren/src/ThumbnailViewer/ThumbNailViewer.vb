@@ -184,6 +184,8 @@ Public Partial Class ThumbnailViewer
         Else
             Dim fileList() As String = CType(e.Argument, String())
             For Each imgFile As String In fileList
+                ' A reload cancels this run, so its thumbnails stop here.
+                If myWorker.CancellationPending Then Exit For
                 ' This filter must match the one in LoadItems, or thumbnails land on the wrong
                 ' items. The comparison is case-sensitive.
                 If Path.GetExtension(imgFile) <> ".jpg" Then
@@ -199,6 +201,11 @@ Public Partial Class ThumbnailViewer
         If Not myWorker Is Nothing Then
             If myWorker.IsBusy Then
                 myWorker.CancelAsync()
+                ' The old run ends before its items are cleared; its pending thumbnails still
+                ' reach its own items meanwhile.
+                Do While myWorker.IsBusy
+                    Application.DoEvents()
+                Loop
             End If
         End If
         Me.BeginUpdate()
