@@ -132,10 +132,11 @@ Public Partial Class ThumbnailViewer
         End Try
 
 
-        ' The canvas is never smaller than the source. Large pictures are drawn at full size here
-        ' and scaled by the ImageList when added.
-        imgWidth = IIf(bm.Width > imgWidth, bm.Width, imgWidth)
-        imgHeight = IIf(bm.Height > imgHeight, bm.Height, imgHeight)
+        ' The canvas keeps the thumbnail's shape and is never smaller than the source. Large
+        ' pictures are drawn at full size here and scaled by the ImageList when added.
+        Dim scale As Double = Math.Max(1, Math.Max(bm.Width / imgWidth, bm.Height / imgHeight))
+        imgWidth = imgWidth * scale
+        imgHeight = imgHeight * scale
         Dim bmThumb As New Bitmap(imgWidth, imgHeight)
         Dim grThumb As Graphics = Graphics.FromImage(bmThumb)
 
@@ -163,6 +164,8 @@ Public Partial Class ThumbnailViewer
         bm.MakeTransparent(Color.Black)
 
         Dim penBorder As New Pen(penColor, 1)
+        grThumb.Dispose()
+        bm.Dispose()
 
         GetThumbNail = bmThumb
     End Function
