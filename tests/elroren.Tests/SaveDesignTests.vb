@@ -52,7 +52,7 @@ Public Class SaveDesignTests
             Assert.True(sd.ValidateFileName(name))
             Assert.Contains(target, Directory.GetFiles(Environment.CurrentDirectory))
         Finally
-            File.Delete(target)
+            Program.Output("rm", "-f """ & target & """")
         End Try
     End Sub
 
@@ -65,12 +65,17 @@ Public Class SaveDesignTests
         Assert.Contains("size='2'>plain</font>", html)
         Dim srcs As List(Of String) = html.Split(New String() {"src='"}, StringSplitOptions.None).Skip(1).Select(Function(s) s.Substring(0, s.IndexOf("'"))).ToList()
         Assert.Equal(2, srcs.Count)
-        Using red As New Bitmap(srcs(0)), blue As New Bitmap(srcs(1))
-            Assert.Equal(New Size(10, 20), red.Size)
-            Assert.True(Near(red.GetPixel(5, 10), Color.Red))
-            Assert.Equal(New Size(30, 10), blue.Size)
-            Assert.True(Near(blue.GetPixel(15, 5), Color.Blue))
-        End Using
+        Try
+            Using red As New Bitmap(srcs(0)), blue As New Bitmap(srcs(1))
+                Assert.Equal(New Size(10, 20), red.Size)
+                Assert.True(Near(red.GetPixel(5, 10), Color.Red))
+                Assert.Equal(New Size(30, 10), blue.Size)
+                Assert.True(Near(blue.GetPixel(15, 5), Color.Blue))
+            End Using
+        Finally
+            ' GDI+ writes them under the names as given, backslash and all.
+            Program.Output("rm", "-f """ & String.Join(""" """, srcs) & """")
+        End Try
     End Sub
 
     <Fact>
