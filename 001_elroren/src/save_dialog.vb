@@ -80,8 +80,9 @@ Public Class save_dialog
                             cellnode = childnode.SelectSingleNode("Cell")
                             Dim ind As Integer
                             For ind = 0 To cellnode.ChildNodes.Count - 1
-                                If cellnode.ChildNodes(ind).Attributes.Item("mapp").InnerText <> "" Then
-                                    header_list.Add(cellnode.ChildNodes(ind).Attributes.Item("mapp").InnerText)
+                                ' Image cells (Content) have no mapp attribute.
+                                If cellnode.ChildNodes(ind).Name = "Value" AndAlso cellnode.ChildNodes(ind).Attributes("mapp").InnerText <> "" Then
+                                    header_list.Add(cellnode.ChildNodes(ind).Attributes("mapp").InnerText)
                                 End If
                             Next
                         End If
@@ -163,30 +164,31 @@ Public Class save_dialog
             For Each value In cellnode.ChildNodes
                 If value.Name = "Value" Then
                     Dim d_style As New DataGridViewCellStyle
-                    If value.Attributes.Item("font").InnerText <> "" Then
+                    If value.Attributes("font").InnerText <> "" Then
                         ' A size such as "10.5" is rounded by CInt to 10 here. The style attribute
                         ' must be the numeric FontStyle that WriteTable writes, e.g. "3" for bold
                         ' and italic.
-                        d_style.Font = New Font(value.Attributes.Item("font").InnerText, CInt(value.Attributes.Item("size").InnerText), CInt(value.Attributes.Item("style").InnerText), GraphicsUnit.Point)
-                        ctrl.Rows(CInt(value.Attributes.Item("row").InnerText)).Cells(CInt(value.Attributes.Item("col").InnerText)).Style = d_style
+                        d_style.Font = New Font(value.Attributes("font").InnerText, CInt(value.Attributes("size").InnerText), CInt(value.Attributes("style").InnerText), GraphicsUnit.Point)
+                        ctrl.Rows(CInt(value.Attributes("row").InnerText)).Cells(CInt(value.Attributes("col").InnerText)).Style = d_style
                     End If
-                    ctrl.Rows(CInt(value.Attributes.Item("row").InnerText)).Height = CInt(value.Attributes.Item("height").InnerText)
-                    ctrl.Rows(CInt(value.Attributes.Item("row").InnerText)).Cells(CInt(value.Attributes.Item("col").InnerText)).Value = value.InnerText
-                    If value.Attributes.Item("mapp").InnerText <> "" Then
-                        ctrl.Rows(CInt(value.Attributes.Item("row").InnerText)).Cells(CInt(value.Attributes.Item("col").InnerText)).Tag = value.Attributes.Item("mapp").InnerText
+                    ctrl.Rows(CInt(value.Attributes("row").InnerText)).Height = CInt(value.Attributes("height").InnerText)
+                    ctrl.Rows(CInt(value.Attributes("row").InnerText)).Cells(CInt(value.Attributes("col").InnerText)).Value = value.InnerText
+                    If value.Attributes("mapp").InnerText <> "" Then
+                        ctrl.Rows(CInt(value.Attributes("row").InnerText)).Cells(CInt(value.Attributes("col").InnerText)).Tag = value.Attributes("mapp").InnerText
                     End If
                 Else
                     ' Image bytes are stored as space-separated decimal numbers; see
                     ' StringToByteArray.
                     Dim oMemoryStream As New MemoryStream(StringToByteArray(value.InnerText))
                     Dim cell As New DataGridViewImageCell
-                    cell.Value = New Bitmap(oMemoryStream)
+                    ' A copy, as GDI+ needs a bitmap's source stream open as long as the bitmap.
+                    cell.Value = New Bitmap(New Bitmap(oMemoryStream))
                     cell.ImageLayout = DataGridViewImageCellLayout.Stretch
-                    ctrl.Rows(CInt(value.Attributes.Item("row").InnerText)).Height = CInt(value.Attributes.Item("height").InnerText)
-                    ctrl.Columns(CInt(value.Attributes.Item("col").InnerText)).Width = CInt(value.Attributes.Item("width").InnerText)
+                    ctrl.Rows(CInt(value.Attributes("row").InnerText)).Height = CInt(value.Attributes("height").InnerText)
+                    ctrl.Columns(CInt(value.Attributes("col").InnerText)).Width = CInt(value.Attributes("width").InnerText)
                     ' The image cell replaces the existing cell, and its row height and column
                     ' width are taken from the saved size.
-                    ctrl.Rows(CInt(value.Attributes.Item("row").InnerText)).Cells(CInt(value.Attributes.Item("col").InnerText)) = cell
+                    ctrl.Rows(CInt(value.Attributes("row").InnerText)).Cells(CInt(value.Attributes("col").InnerText)) = cell
                     oMemoryStream.Dispose()
                 End If
 
@@ -284,6 +286,8 @@ Public Class save_dialog
             ms.Dispose()
 
         Catch ex As Exception
+            ' The picture box is left unclosed, so the caller must not go on writing the file.
+            Throw
         End Try
     End Sub
 
@@ -393,7 +397,8 @@ Public Class save_dialog
             strw.WriteEndElement()
             strw.WriteEndElement()
         Catch ex As Exception
-
+            ' The table is left unclosed, so the caller must not go on writing the file.
+            Throw
         End Try
     End Sub
 
@@ -582,11 +587,12 @@ Public Class save_dialog
                                 mvalue = cellNodes.InnerText
                             End If
                             ' The value "3" is Bold plus Italic. Like an empty style, it falls
-                            ' back to the table-level font face and size.
+                            ' back to the table-level font face and size; an empty style also
+                            ' takes the table-level style.
                             If mstyle = "" Or mstyle = "3" Then
                                 ' HTML font size is the point size divided by 4.5 and rounded,
                                 ' e.g. 18pt gives size 4 and 9pt gives size 2.
-                                hWritten = hWritten & "<td valign='middle' width='" & cellNodes.Attributes("width").InnerText & "' height='" & cellNodes.Attributes("height").InnerText & "'><font face='" & ctrlNode.SelectSingleNode("Font").InnerText & "' color='#000000' size='" & CInt(ctrlNode.SelectSingleNode("Size").InnerText / 4.5) & "'>" & GetFontStyle(ctrlNode.SelectSingleNode("Font").InnerText, mvalue) & "</font></td>"
+                                hWritten = hWritten & "<td valign='middle' width='" & cellNodes.Attributes("width").InnerText & "' height='" & cellNodes.Attributes("height").InnerText & "'><font face='" & ctrlNode.SelectSingleNode("Font").InnerText & "' color='#000000' size='" & CInt(ctrlNode.SelectSingleNode("Size").InnerText / 4.5) & "'>" & GetFontStyle(IIf(mstyle = "", GetFontValue(ctrlNode.SelectSingleNode("Style").InnerText), mstyle), mvalue) & "</font></td>"
                             Else
                                 hWritten = hWritten & "<td valign='middle' width='" & cellNodes.Attributes("width").InnerText & "' height='" & cellNodes.Attributes("height").InnerText & "'><font face='" & mfont & "' color='#000000' size='" & CInt(msize / 4.5) & "'>" & GetFontStyle(mstyle, mvalue) & "</font></td>"
                             End If
@@ -596,8 +602,10 @@ Public Class save_dialog
                             Dim oMemoryStream As New MemoryStream(StringToByteArray(cellNodes.InnerText))
                             Dim images As New Bitmap(oMemoryStream)
                             Dim imgWrittern As String
-                            imgWrittern = defaultDataPath + "test.jpg"
+                            ' Each image gets its own file, e.g. test0.jpg and test1.jpg.
+                            imgWrittern = defaultDataPath + "test" & img & ".jpg"
                             images.Save(imgWrittern)
+                            img = img + 1
                             hWritten = hWritten & "<td valign='middle'><img src='" & imgWrittern & "' width=" & recHt1 & " height=" & recHt & "></td>"
                         End If
                         Exit For
@@ -855,10 +863,11 @@ Public Class save_dialog
             ' An empty name returns True without any check.
             If str.Length > 0 Then
                 Try
-                    ' A name with invalid path characters makes FileInfo or Delete throw, which
-                    ' shows the message and returns False.
+                    ' A name with invalid path characters makes FileInfo throw, and one with a path
+                    ' separator would leave its folder; either shows the message and returns False.
+                    ' No file is touched.
                     Dim sFileTest As New IO.FileInfo("c:\" & str)
-                    sFileTest.Delete()
+                    If str.IndexOfAny("\/".ToCharArray) >= 0 Then Throw New ArgumentException(str)
                 Catch ex As Exception
                     MsgBox("Enter a valid file name")
                     Return False

@@ -132,10 +132,11 @@ Public Partial Class ThumbnailViewer
         End Try
 
 
-        ' The canvas is never smaller than the source. Large pictures are drawn at full size here
-        ' and scaled by the ImageList when added.
-        imgWidth = IIf(bm.Width > imgWidth, bm.Width, imgWidth)
-        imgHeight = IIf(bm.Height > imgHeight, bm.Height, imgHeight)
+        ' The canvas keeps the thumbnail's shape and is never smaller than the source. Large
+        ' pictures are drawn at full size here and scaled by the ImageList when added.
+        Dim scale As Double = Math.Max(1, Math.Max(bm.Width / imgWidth, bm.Height / imgHeight))
+        imgWidth = imgWidth * scale
+        imgHeight = imgHeight * scale
         Dim bmThumb As New Bitmap(imgWidth, imgHeight)
         Dim grThumb As Graphics = Graphics.FromImage(bmThumb)
 
@@ -163,6 +164,8 @@ Public Partial Class ThumbnailViewer
         bm.MakeTransparent(Color.Black)
 
         Dim penBorder As New Pen(penColor, 1)
+        grThumb.Dispose()
+        bm.Dispose()
 
         GetThumbNail = bmThumb
     End Function
@@ -184,6 +187,8 @@ Public Partial Class ThumbnailViewer
         Else
             Dim fileList() As String = CType(e.Argument, String())
             For Each imgFile As String In fileList
+                ' A reload cancels this run, so its thumbnails stop here.
+                If myWorker.CancellationPending Then Exit For
                 ' This filter must match the one in LoadItems, or thumbnails land on the wrong
                 ' items. The comparison is case-sensitive.
                 If Path.GetExtension(imgFile) <> ".jpg" Then
@@ -199,6 +204,11 @@ Public Partial Class ThumbnailViewer
         If Not myWorker Is Nothing Then
             If myWorker.IsBusy Then
                 myWorker.CancelAsync()
+                ' The old run ends before its items are cleared; its pending thumbnails still
+                ' reach its own items meanwhile.
+                Do While myWorker.IsBusy
+                    Application.DoEvents()
+                Loop
             End If
         End If
         Me.BeginUpdate()
