@@ -83,7 +83,7 @@ Partial Public Class frmDesigner
 
             menuItm = New ToolStripMenuItem
             menuItm.Text = "Stretch"
-            AddHandler menuItm.Click, AddressOf contextBulletClick
+            AddHandler menuItm.Click, AddressOf lblStretch_Click
             designerContextMenuImg.Items.Add(menuItm)
 
             menuItm = New ToolStripMenuItem
@@ -187,8 +187,8 @@ Partial Public Class frmDesigner
             Dim dummy = New UserControl1
 
             For Each ctrlItm As Control In currentPanel.Controls
-                ' Types are matched by name. Table and image controls are searched two levels
-                ' down, and any other control only one level down.
+                ' Types are matched by name. Table controls are searched two levels down, and
+                ' any other control only one level down.
                 If ctrlItm.GetType().Name = "tableUserControl" Then
                     Dim UsrCtrl = New tableUserControl
                     UsrCtrl = DirectCast(ctrlItm, tableUserControl)
@@ -203,12 +203,11 @@ Partial Public Class frmDesigner
                 ElseIf ctrlItm.GetType().Name = "imageUserControl" Then
                     Dim UsrCtrl = New imageUserControl
                     UsrCtrl = DirectCast(ctrlItm, imageUserControl)
+                    ' The picture box is the direct child; a click on it focuses the image control.
                     For Each actcrd As Control In UsrCtrl.Controls
-                        For Each cellcc As Control In actcrd.Controls
-                            If cellcc.Focused Then
-                                Return cellcc
-                            End If
-                        Next
+                        If actcrd.Focused Or UsrCtrl.Focused Then
+                            Return actcrd
+                        End If
                     Next
 
                 Else

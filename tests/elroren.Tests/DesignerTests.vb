@@ -101,4 +101,24 @@ Public Class DesignerTests
         menu.Items(0).PerformClick()
         Assert.Equal(pages, frmDesigner.pagePanels.ToArray())
     End Sub
+
+    <Fact>
+    Public Sub TheImageMenuKeepsTheAspectRatioAndStretches()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "wide.jpg")
+        Using b As New Drawing.Bitmap(40, 20)
+            b.Save(file, Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+        Ui.Paths.Enqueue(file)
+        ' As a click on the page in picture mode does (hovering the picture tool throws here).
+        Ui.Drive(Sub() des.addPictureControl(des.pnlPageDes, 60, 200))
+        Dim pic As PictureBox = OnPage(Of imageUserControl)().Single().pboxImage
+        Mouse(pic, "OnClick", MouseButtons.Left)
+        pic.Size = New Drawing.Size(100, 100)
+        des.designerContextMenuImg.Items(2).PerformClick() ' Aspect Ratio
+        ' The 40 x 20 picture's ratio, give or take the pixels that the image control's resize adds.
+        Assert.InRange(pic.Height, pic.Width \ 2 - 2, pic.Width \ 2 + 2)
+        pic.SizeMode = PictureBoxSizeMode.Zoom
+        des.designerContextMenuImg.Items(1).PerformClick() ' Stretch
+        Assert.Equal(PictureBoxSizeMode.StretchImage, pic.SizeMode)
+    End Sub
 End Class
