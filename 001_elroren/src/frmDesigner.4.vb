@@ -203,26 +203,26 @@ Partial Public Class frmDesigner
     End Sub
 
     ''' <summary>
-    ''' DragEventArgs reports e.X and e.Y in screen coordinates, unlike MouseClick, so fixed offsets
-    ''' are subtracted and placement depends on where the form sits on screen. Only the first set
+    ''' DragEventArgs reports e.X and e.Y in screen coordinates, unlike MouseClick, so they are
+    ''' turned into a point of the page dropped on, which takes the element. Only the first set
     ''' add flag is acted on, and its matching Added flag is set.
     ''' </summary>
     Public Sub pnlPageDes_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles pnlPageDes.DragDrop
-
+        Dim p As Point = sender.PointToClient(New Point(e.X, e.Y))
         If addText Then
-            addTextControl(currentPanel, e.X - 8 - 38, e.Y - 1 - 105)
+            addTextControl(sender, p.X, p.Y)
             textAdded = True
         ElseIf addImage Then
-            addPictureControl(currentPanel, e.X - 8 - 38, e.Y - 1 - 105)
+            addPictureControl(sender, p.X, p.Y)
             imageAdded = True
         ElseIf addDate Then
-            addDateControl(currentPanel, e.X - 8 - 38, e.Y - 1 - 105)
+            addDateControl(sender, p.X, p.Y)
             dateAdded = True
         ElseIf addTable Then
-            addTableControl(currentPanel, e.X - 8 - 38, e.Y - 1 - 105)
+            addTableControl(sender, p.X, p.Y)
             tableAdded = True
         ElseIf addLine Then
-            addLineControl(currentPanel, e.X - 8 - 38, e.Y - 1 - 105)
+            addLineControl(sender, p.X, p.Y)
             lineAdded = True
         End If
 
@@ -240,25 +240,24 @@ Partial Public Class frmDesigner
   
     ''' <summary>
     ''' Every add flag that is set adds its control, using panel-relative coordinates. Controls go
-    ''' to currentPanel as it stood before this click, because it is reassigned to sender only
-    ''' afterwards.
+    ''' to the clicked page, which then becomes currentPanel.
     ''' </summary>
     Public Sub pnlPageDes_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pnlPageDes.MouseClick
         Try
             If addText = True Then
-                addTextControl(currentPanel, e.X, e.Y)
+                addTextControl(sender, e.X, e.Y)
             End If
             If addImage = True Then
-                addPictureControl(currentPanel, e.X, e.Y)
+                addPictureControl(sender, e.X, e.Y)
             End If
             If addDate = True Then
-                addDateControl(currentPanel, e.X, e.Y)
+                addDateControl(sender, e.X, e.Y)
             End If
             If addTable = True Then
-                addTableControl(currentPanel, e.X, e.Y)
+                addTableControl(sender, e.X, e.Y)
             End If
             If addLine = True Then
-                addLineControl(currentPanel, e.X, e.Y)
+                addLineControl(sender, e.X, e.Y)
             End If
             currentPanel = sender
             currentPanel.Focus()

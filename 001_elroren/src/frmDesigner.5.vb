@@ -282,8 +282,7 @@ Partial Public Class frmDesigner
         tableUserControlAddedCount = tableUserControlAddedCount + 1
         tableCon.Name = "tableUserControl" & tableUserControlAddedCount
         tableCon.SendToBack()
-        ' The table goes onto currentPanel, so currentPanel must be set before this call.
-        currentPanel.Controls.Add(tableCon)
+        control.Controls.Add(tableCon)
         addTable = False
     End Sub
 

@@ -121,4 +121,19 @@ Public Class DesignerTests
         des.designerContextMenuImg.Items(1).PerformClick() ' Stretch
         Assert.Equal(PictureBoxSizeMode.StretchImage, pic.SizeMode)
     End Sub
+
+    <Fact>
+    Public Sub ElementsGoWhereTheyAreDroppedOrClicked()
+        Drag(des.lblText, 60, 40, Function() OnPage(Of UserControl1)().Count = 1)
+        Assert.Equal(New Drawing.Point(62, 42), OnPage(Of UserControl1)().Single().Location)
+        ' A click on the table tool, then on the first page, adds the table there, though another
+        ' page is current.
+        Dim tool As Drawing.Point = des.lblTable.PointToScreen(New Drawing.Point(20, 20))
+        Ui.Drive(Sub() Process.Start("xdotool", String.Format("mousemove {0} {1} click 1", tool.X, tool.Y)), Function() des.pnlTable.Visible, 10)
+        Ui.Fire(des, "lblAfterP_Click")
+        Dim after As Panel = frmDesigner.currentPanel
+        ClickFirstPage()
+        Assert.Single(OnPage(Of controlTable)())
+        Assert.Empty(after.Controls.OfType(Of controlTable)())
+    End Sub
 End Class
