@@ -533,7 +533,7 @@ Partial Public Class frmDesigner
     Public Sub pnlHeader_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pnlHeader.Click
         For s As Integer = 0 To header.Count - 1
             header.Item(s).BorderStyle = BorderStyle.FixedSingle
-            If footer.Count <> 0 Then
+            If s < footer.Count Then
                 footer.Item(s).BorderStyle = BorderStyle.FixedSingle
             End If
         Next

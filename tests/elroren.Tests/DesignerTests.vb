@@ -136,4 +136,20 @@ Public Class DesignerTests
         Assert.Single(OnPage(Of controlTable)())
         Assert.Empty(after.Controls.OfType(Of controlTable)())
     End Sub
+
+    <Fact>
+    Public Sub AHeaderClickWithFewerFootersThanHeaders()
+        Ui.Fire(des, "lblHeader_Click")
+        Ui.Fire(des, "lblFooter_Click")
+        ' The header's own Delete, then Header again: two headers in the list, one footer.
+        Dim first As HeaderUserControl = des.pnlHeader
+        Mouse(first.Panel1, "OnMouseUp", MouseButtons.Right)
+        CType(GetType(HeaderUserControl).GetField("conMenu", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(first), ContextMenuStrip).Items(0).PerformClick()
+        Ui.Fire(des, "lblHeader_Click")
+        Assert.Equal(2, des.header.Count)
+        Assert.Equal(1, des.footer.Count)
+        Mouse(des.pnlHeader.Panel1, "OnClick", MouseButtons.Left)
+        Assert.True(des.SetHeaderCon)
+        Assert.True(des.pnlHeadFoot.Visible)
+    End Sub
 End Class
