@@ -299,7 +299,7 @@ Partial Public Class frmDesigner
             Else
                 ' Every stored header and footer is removed from every page. A control that is not
                 ' a child of that page is simply not found, and afterwards both lists are emptied.
-                Dim pnl, header_ As HeaderUserControl
+                Dim pnl As HeaderUserControl, header_ As Control
                 pnl = New HeaderUserControl
                 header_ = New HeaderUserControl
                 For j As Integer = 0 To header.Count - 1
@@ -394,14 +394,16 @@ Partial Public Class frmDesigner
         End Try
     End Sub
     Private Sub pnlFooter_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles pnlFooter.DragDrop
+        ' e.X and e.Y are screen coordinates; the element takes a point of the control it goes into.
+        Dim p As Point = currentControl.PointToClient(New Point(e.X, e.Y))
         If addText Then
-            addTextControl(currentControl, e.X, e.Y)
+            addTextControl(currentControl, p.X, p.Y)
             textAdded = True
         ElseIf addImage Then
-            addPictureControl(currentControl, e.X, e.Y)
+            addPictureControl(currentControl, p.X, p.Y)
             imageAdded = True
         ElseIf addDate Then
-            addDateControl(currentControl, e.X, e.Y)
+            addDateControl(currentControl, p.X, p.Y)
             dateAdded = True
         End If
 
@@ -432,14 +434,16 @@ Partial Public Class frmDesigner
         currentPanel.Focus()
     End Sub
     Public Sub pnlHeader_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles pnlHeader.DragDrop
+        ' e.X and e.Y are screen coordinates; the element takes a point of the control it goes into.
+        Dim p As Point = currentControl.PointToClient(New Point(e.X, e.Y))
         If addText Then
-            addTextControl(currentControl, e.X, e.Y)
+            addTextControl(currentControl, p.X, p.Y)
             textAdded = True
         ElseIf addImage Then
-            addPictureControl(currentControl, e.X, e.Y)
+            addPictureControl(currentControl, p.X, p.Y)
             imageAdded = True
         ElseIf addDate Then
-            addDateControl(currentControl, e.X, e.Y)
+            addDateControl(currentControl, p.X, p.Y)
             dateAdded = True
 
         End If
