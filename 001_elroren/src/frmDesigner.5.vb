@@ -197,17 +197,10 @@ Partial Public Class frmDesigner
             dgrid = control.controls(0)
             If dset.Tables(0).Rows.Count > 0 Then
                 If dset.Tables(0).Rows(0).Item("TABLE").ToString <> "" Then
-                    ' The row and column counts are read from TEXT_AREA, split on "x", even though
-                    ' the check above tests the TABLE column.
-                    arr = dset.Tables(0).Rows(0).Item("TEXT_AREA").ToString.Split("x")
+                    ' TABLE holds "columns x rows", e.g. "3x4" gives 3 columns and 4 rows.
+                    arr = dset.Tables(0).Rows(0).Item("TABLE").ToString.Split("x")
                     dgrid.ColumnCount = arr.GetValue(0)
                     dgrid.RowCount = arr.GetValue(1)
-                    For i As Integer = 1 To CInt(arr.GetValue(0))
-                        dgrid.Columns.Add("c", "")
-                    Next
-                    For j As Integer = 1 To CInt(arr.GetValue(1))
-                        dgrid.Rows.Add()
-                    Next
                 End If
             End If
         Catch ex As Exception

@@ -152,4 +152,13 @@ Public Class DesignerTests
         Assert.True(des.SetHeaderCon)
         Assert.True(des.pnlHeadFoot.Visible)
     End Sub
+
+    <Fact>
+    Public Sub ATableTakesItsSizeFromTheTableSetting()
+        ' Current.xml holds TABLE 3x3 and TEXT_AREA 116x34.
+        Dim table As New controlTable
+        des.setTableControlProperties(table)
+        Assert.Equal(3, table.control.ColumnCount)
+        Assert.Equal(3, table.control.RowCount)
+    End Sub
 End Class
