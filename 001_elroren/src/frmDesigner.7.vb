@@ -40,21 +40,20 @@ Partial Public Class frmDesigner
 
 
         If e.KeyCode = Keys.Enter Then
-            ' The text is converted to a whole number by late binding.
-            Dim Pageno As Integer = sender.text
+            ' Val gives 0 for an empty or non-numeric box, which the bound checks below turn away.
+            Dim Pageno As Integer = Val(sender.text)
             ' An empty first slot means pages are stored from index 1, so the typed number is the
             ' index. Otherwise page 1 is at index 0.
             If pagePanels(0) Is Nothing Then
-                If Pageno > (pagePanels.Count - 1) Then
+                If Pageno > (pagePanels.Count - 1) Or Pageno < 1 Then
                     Exit Sub
                 End If
                 currentPanel = pagePanels.Item(Pageno)
                 currentPanel.Focus()
 
             Else
-                ' Only the upper bound is checked here. The lower bound relies on the TextChanged
-                ' check, which allows only 1 to 999.
-                If Pageno > pagePanels.Count Then
+                ' The TextChanged warning does not stop Enter, so both bounds are checked here.
+                If Pageno > pagePanels.Count Or Pageno < 1 Then
                     Exit Sub
                 End If
                 currentPanel = pagePanels.Item(Pageno - 1)

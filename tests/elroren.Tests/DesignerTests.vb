@@ -161,4 +161,19 @@ Public Class DesignerTests
         Assert.Equal(3, table.control.ColumnCount)
         Assert.Equal(3, table.control.RowCount)
     End Sub
+
+    <Fact>
+    Public Sub ThePageBoxTurnsAwayPageNumbersBelowOne()
+        Ui.Fire(des, "lblAfterP_Click")
+        Dim after As Panel = frmDesigner.currentPanel
+        Dim enter As Action(Of String) = Sub(text)
+                                             Ui.Drive(Sub() des.txtPageNo.Text = text)
+                                             des.txtPageNo.GetType().GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(des.txtPageNo, New Object() {New KeyEventArgs(Keys.Enter)})
+                                         End Sub
+        enter("0")
+        Assert.Equal("Enter a Integer Less Than 1000", Ui.Messages.Last())
+        Assert.Same(after, frmDesigner.currentPanel)
+        enter("1")
+        Assert.Same(des.pnlPageDes, frmDesigner.currentPanel)
+    End Sub
 End Class
