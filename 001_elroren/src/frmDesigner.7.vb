@@ -149,11 +149,11 @@ Partial Public Class frmDesigner
 
 
     Public Sub SetFontStyle(ByVal rtCon As RichTextBox)
-        If rtCon.Text Is Nothing Then
+        If rtCon.SelectionFont Is Nothing Then
             Exit Sub
         Else
             Dim fontSZ As Font = rtCon.SelectionFont
-            rtCon.SelectionFont = New Font(rtCon.SelectionFont.FontFamily.Name, fontSZ.Size, rtCon.SelectionFont.Style)
+            rtCon.SelectionFont = New Font(CStr(cmbstyle.SelectedItem), fontSZ.Size, rtCon.SelectionFont.Style)
         End If
     End Sub
 

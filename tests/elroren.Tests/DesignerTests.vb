@@ -176,4 +176,17 @@ Public Class DesignerTests
         enter("1")
         Assert.Same(des.pnlPageDes, frmDesigner.currentPanel)
     End Sub
+
+    <Fact>
+    Public Sub TheStyleComboSetsTheFontOfTheSelectedText()
+        Drag(des.lblText, 60, 40, Function() OnPage(Of UserControl1)().Count = 1)
+        Dim box As RichTextBox = OnPage(Of UserControl1)().Single().Control
+        box.Text = "Hello"
+        box.SelectAll()
+        box.Focus()
+        ' A family that this machine draws with another font than the one the text has.
+        Dim k As Integer = Enumerable.Range(0, des.cmbstyle.Items.Count).First(Function(i) New Drawing.Font(CStr(des.cmbstyle.Items(i)), 10).Name <> box.SelectionFont.Name)
+        des.cmbstyle.SelectedIndex = k
+        Assert.Equal(New Drawing.Font(CStr(des.cmbstyle.Items(k)), 10).Name, box.SelectionFont.Name)
+    End Sub
 End Class
