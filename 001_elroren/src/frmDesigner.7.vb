@@ -296,8 +296,8 @@ Partial Public Class frmDesigner
             If Directory.Exists(defaultDataPath & "\CDGPDF") = False Then
                 Directory.CreateDirectory(defaultDataPath & "\CDGPDF")
             End If
-            If File.Exists(defaultDataPath & Me.Text & ".pdf") Then
-                File.Delete(defaultDataPath & Me.Text & ".pdf")
+            If File.Exists(defaultDataPath & "\CDGPDF\" & Me.Text & ".pdf") Then
+                File.Delete(defaultDataPath & "\CDGPDF\" & Me.Text & ".pdf")
             End If
 
             ' This opens the file in the program that Windows has linked to .pdf files.

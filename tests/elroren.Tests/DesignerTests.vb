@@ -189,4 +189,18 @@ Public Class DesignerTests
         des.cmbstyle.SelectedIndex = k
         Assert.Equal(New Drawing.Font(CStr(des.cmbstyle.Items(k)), 10).Name, box.SelectionFont.Name)
     End Sub
+
+    <Fact>
+    Public Sub ThePdfLabelDeletesTheOldPdfItOpens()
+        des.Text = "Design1"
+        Dim old As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Temp", "CDGPDF", "Design1.pdf")
+        Directory.CreateDirectory(Path.GetDirectoryName(old))
+        IO.File.WriteAllText(old, "old")
+        Try
+            Ui.Fire(des, "Label7_Click")
+        Catch ex As TargetInvocationException
+            ' Nothing here writes the design's PDF, so there is no file to open.
+        End Try
+        Assert.False(IO.File.Exists(old))
+    End Sub
 End Class
