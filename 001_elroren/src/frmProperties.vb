@@ -260,9 +260,9 @@ Public Class frmProperties
                 cmbDateTime.Items.Add("hh:mm")
                 cmbDateTime.Items.Add("dd/MM/yy")
                 ' Columns are read by position, so index 0 to 7 must match the element order
-                ' written in writeCurrentXML. FindString returns the first item whose text starts
-                ' with the saved value. If none matches it returns -1, which leaves no selection.
-                cmbDateTime.SelectedIndex = cmbDateTime.FindString(ds.Tables(0).Rows(0).Item(0).ToString())
+                ' written in writeCurrentXML. FindStringExact returns the item whose whole text is
+                ' the saved value. If none matches it returns -1, which leaves no selection.
+                cmbDateTime.SelectedIndex = cmbDateTime.FindStringExact(ds.Tables(0).Rows(0).Item(0).ToString())
 
                 ' A separate Try so that a missing Image folder leaves the skin list empty without
                 ' stopping the other fields from loading.
@@ -282,7 +282,7 @@ Public Class frmProperties
                     Next
 
 
-                    cmbSkin.SelectedIndex = cmbSkin.FindString(ds.Tables(0).Rows(0).Item(1).ToString())
+                    cmbSkin.SelectedIndex = cmbSkin.FindStringExact(ds.Tables(0).Rows(0).Item(1).ToString())
 
 
                 Catch ex As Exception
@@ -298,7 +298,7 @@ Public Class frmProperties
                 cmbPage.Items.Add("Page n")
                 cmbPage.Items.Add("n")
 
-                cmbPage.SelectedIndex = cmbPage.FindString(ds.Tables(0).Rows(0).Item(3).ToString())
+                cmbPage.SelectedIndex = cmbPage.FindStringExact(ds.Tables(0).Rows(0).Item(3).ToString())
 
                 ' TABLE and TEXT_AREA are stored as "AxB", for example "3x4". Without an "x",
                 ' cols(1) throws and the outer Catch logs it. The fields after it are not loaded

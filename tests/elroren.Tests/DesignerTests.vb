@@ -203,4 +203,18 @@ Public Class DesignerTests
         End Try
         Assert.False(IO.File.Exists(old))
     End Sub
+
+    <Fact>
+    Public Sub ThePropertiesDialogSelectsTheSavedFormats()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "Properties.xml")
+        IO.File.WriteAllText(file, "<Properties><DATE_TIME>hh:mm</DATE_TIME><SKIN>Default</SKIN><LOGS>99</LOGS><PAGE>n</PAGE><TABLE>3x3</TABLE><TEXT_AREA>116x34</TEXT_AREA><HEADER_HEIGHT>50</HEADER_HEIGHT><FOOTER_HEIGHT>50</FOOTER_HEIGHT></Properties>")
+        Dim props As frmProperties = elroren.My.MyProject.Forms.frmProperties
+        Try
+            props.displayGrid(file)
+            Assert.Equal("hh:mm", props.cmbDateTime.SelectedItem)
+            Assert.Equal("n", props.cmbPage.SelectedItem)
+        Finally
+            props.Close()
+        End Try
+    End Sub
 End Class
