@@ -109,7 +109,8 @@ Partial Public Class frmDesigner
         ' Image.FromFile keeps the file open while the image is in use. It throws if the file is
         ' missing from Image\Default under the base directory.
         imgs1 = Image.FromFile(img1)
-
+        ' The replaced image is disposed, which also closes its file.
+        If lblSq.Image IsNot Nothing Then lblSq.Image.Dispose()
         lblSq.Image = imgs1
     End Sub
 
