@@ -40,21 +40,20 @@ Partial Public Class frmDesigner
 
 
         If e.KeyCode = Keys.Enter Then
-            ' The text is converted to a whole number by late binding.
-            Dim Pageno As Integer = sender.text
+            ' Val gives 0 for an empty or non-numeric box, which the bound checks below turn away.
+            Dim Pageno As Integer = Val(sender.text)
             ' An empty first slot means pages are stored from index 1, so the typed number is the
             ' index. Otherwise page 1 is at index 0.
             If pagePanels(0) Is Nothing Then
-                If Pageno > (pagePanels.Count - 1) Then
+                If Pageno > (pagePanels.Count - 1) Or Pageno < 1 Then
                     Exit Sub
                 End If
                 currentPanel = pagePanels.Item(Pageno)
                 currentPanel.Focus()
 
             Else
-                ' Only the upper bound is checked here. The lower bound relies on the TextChanged
-                ' check, which allows only 1 to 999.
-                If Pageno > pagePanels.Count Then
+                ' The TextChanged warning does not stop Enter, so both bounds are checked here.
+                If Pageno > pagePanels.Count Or Pageno < 1 Then
                     Exit Sub
                 End If
                 currentPanel = pagePanels.Item(Pageno - 1)
@@ -150,11 +149,11 @@ Partial Public Class frmDesigner
 
 
     Public Sub SetFontStyle(ByVal rtCon As RichTextBox)
-        If rtCon.Text Is Nothing Then
+        If rtCon.SelectionFont Is Nothing Then
             Exit Sub
         Else
             Dim fontSZ As Font = rtCon.SelectionFont
-            rtCon.SelectionFont = New Font(rtCon.SelectionFont.FontFamily.Name, fontSZ.Size, rtCon.SelectionFont.Style)
+            rtCon.SelectionFont = New Font(CStr(cmbstyle.SelectedItem), fontSZ.Size, rtCon.SelectionFont.Style)
         End If
     End Sub
 
@@ -297,8 +296,8 @@ Partial Public Class frmDesigner
             If Directory.Exists(defaultDataPath & "\CDGPDF") = False Then
                 Directory.CreateDirectory(defaultDataPath & "\CDGPDF")
             End If
-            If File.Exists(defaultDataPath & Me.Text & ".pdf") Then
-                File.Delete(defaultDataPath & Me.Text & ".pdf")
+            If File.Exists(defaultDataPath & "\CDGPDF\" & Me.Text & ".pdf") Then
+                File.Delete(defaultDataPath & "\CDGPDF\" & Me.Text & ".pdf")
             End If
 
             ' This opens the file in the program that Windows has linked to .pdf files.

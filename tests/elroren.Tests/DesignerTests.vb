@@ -101,4 +101,120 @@ Public Class DesignerTests
         menu.Items(0).PerformClick()
         Assert.Equal(pages, frmDesigner.pagePanels.ToArray())
     End Sub
+
+    <Fact>
+    Public Sub TheImageMenuKeepsTheAspectRatioAndStretches()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "wide.jpg")
+        Using b As New Drawing.Bitmap(40, 20)
+            b.Save(file, Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+        Ui.Paths.Enqueue(file)
+        ' As a click on the page in picture mode does (hovering the picture tool throws here).
+        Ui.Drive(Sub() des.addPictureControl(des.pnlPageDes, 60, 200))
+        Dim pic As PictureBox = OnPage(Of imageUserControl)().Single().pboxImage
+        Mouse(pic, "OnClick", MouseButtons.Left)
+        pic.Size = New Drawing.Size(100, 100)
+        des.designerContextMenuImg.Items(2).PerformClick() ' Aspect Ratio
+        ' The 40 x 20 picture's ratio, give or take the pixels that the image control's resize adds.
+        Assert.InRange(pic.Height, pic.Width \ 2 - 2, pic.Width \ 2 + 2)
+        pic.SizeMode = PictureBoxSizeMode.Zoom
+        des.designerContextMenuImg.Items(1).PerformClick() ' Stretch
+        Assert.Equal(PictureBoxSizeMode.StretchImage, pic.SizeMode)
+    End Sub
+
+    <Fact>
+    Public Sub ElementsGoWhereTheyAreDroppedOrClicked()
+        Drag(des.lblText, 60, 40, Function() OnPage(Of UserControl1)().Count = 1)
+        Assert.Equal(New Drawing.Point(62, 42), OnPage(Of UserControl1)().Single().Location)
+        ' A click on the table tool, then on the first page, adds the table there, though another
+        ' page is current.
+        Dim tool As Drawing.Point = des.lblTable.PointToScreen(New Drawing.Point(20, 20))
+        Ui.Drive(Sub() Process.Start("xdotool", String.Format("mousemove {0} {1} click 1", tool.X, tool.Y)), Function() des.pnlTable.Visible, 10)
+        Ui.Fire(des, "lblAfterP_Click")
+        Dim after As Panel = frmDesigner.currentPanel
+        ClickFirstPage()
+        Assert.Single(OnPage(Of controlTable)())
+        Assert.Empty(after.Controls.OfType(Of controlTable)())
+    End Sub
+
+    <Fact>
+    Public Sub AHeaderClickWithFewerFootersThanHeaders()
+        Ui.Fire(des, "lblHeader_Click")
+        Ui.Fire(des, "lblFooter_Click")
+        ' The header's own Delete, then Header again: two headers in the list, one footer.
+        Dim first As HeaderUserControl = des.pnlHeader
+        Mouse(first.Panel1, "OnMouseUp", MouseButtons.Right)
+        CType(GetType(HeaderUserControl).GetField("conMenu", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(first), ContextMenuStrip).Items(0).PerformClick()
+        Ui.Fire(des, "lblHeader_Click")
+        Assert.Equal(2, des.header.Count)
+        Assert.Equal(1, des.footer.Count)
+        Mouse(des.pnlHeader.Panel1, "OnClick", MouseButtons.Left)
+        Assert.True(des.SetHeaderCon)
+        Assert.True(des.pnlHeadFoot.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub ATableTakesItsSizeFromTheTableSetting()
+        ' Current.xml holds TABLE 3x3 and TEXT_AREA 116x34.
+        Dim table As New controlTable
+        des.setTableControlProperties(table)
+        Assert.Equal(3, table.control.ColumnCount)
+        Assert.Equal(3, table.control.RowCount)
+    End Sub
+
+    <Fact>
+    Public Sub ThePageBoxTurnsAwayPageNumbersBelowOne()
+        Ui.Fire(des, "lblAfterP_Click")
+        Dim after As Panel = frmDesigner.currentPanel
+        Dim enter As Action(Of String) = Sub(text)
+                                             Ui.Drive(Sub() des.txtPageNo.Text = text)
+                                             des.txtPageNo.GetType().GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(des.txtPageNo, New Object() {New KeyEventArgs(Keys.Enter)})
+                                         End Sub
+        enter("0")
+        Assert.Equal("Enter a Integer Less Than 1000", Ui.Messages.Last())
+        Assert.Same(after, frmDesigner.currentPanel)
+        enter("1")
+        Assert.Same(des.pnlPageDes, frmDesigner.currentPanel)
+    End Sub
+
+    <Fact>
+    Public Sub TheStyleComboSetsTheFontOfTheSelectedText()
+        Drag(des.lblText, 60, 40, Function() OnPage(Of UserControl1)().Count = 1)
+        Dim box As RichTextBox = OnPage(Of UserControl1)().Single().Control
+        box.Text = "Hello"
+        box.SelectAll()
+        box.Focus()
+        ' A family that this machine draws with another font than the one the text has.
+        Dim k As Integer = Enumerable.Range(0, des.cmbstyle.Items.Count).First(Function(i) New Drawing.Font(CStr(des.cmbstyle.Items(i)), 10).Name <> box.SelectionFont.Name)
+        des.cmbstyle.SelectedIndex = k
+        Assert.Equal(New Drawing.Font(CStr(des.cmbstyle.Items(k)), 10).Name, box.SelectionFont.Name)
+    End Sub
+
+    <Fact>
+    Public Sub ThePdfLabelDeletesTheOldPdfItOpens()
+        des.Text = "Design1"
+        Dim old As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Temp", "CDGPDF", "Design1.pdf")
+        Directory.CreateDirectory(Path.GetDirectoryName(old))
+        IO.File.WriteAllText(old, "old")
+        Try
+            Ui.Fire(des, "Label7_Click")
+        Catch ex As TargetInvocationException
+            ' Nothing here writes the design's PDF, so there is no file to open.
+        End Try
+        Assert.False(IO.File.Exists(old))
+    End Sub
+
+    <Fact>
+    Public Sub ThePropertiesDialogSelectsTheSavedFormats()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "Properties.xml")
+        IO.File.WriteAllText(file, "<Properties><DATE_TIME>hh:mm</DATE_TIME><SKIN>Default</SKIN><LOGS>99</LOGS><PAGE>n</PAGE><TABLE>3x3</TABLE><TEXT_AREA>116x34</TEXT_AREA><HEADER_HEIGHT>50</HEADER_HEIGHT><FOOTER_HEIGHT>50</FOOTER_HEIGHT></Properties>")
+        Dim props As frmProperties = elroren.My.MyProject.Forms.frmProperties
+        Try
+            props.displayGrid(file)
+            Assert.Equal("hh:mm", props.cmbDateTime.SelectedItem)
+            Assert.Equal("n", props.cmbPage.SelectedItem)
+        Finally
+            props.Close()
+        End Try
+    End Sub
 End Class
