@@ -399,12 +399,13 @@ Partial Public Class frmDesigner
                             str5 = cellElement.Attributes("style").InnerText.ToString.Replace(Chr(34), "")
                             str3 = cellElement.Attributes("size").InnerText
                             str1 = cellElement.InnerText
-                            ' An empty style or style "3" uses the table's own Font and Size. Any
-                            ' other style uses the cell's own font, size and style attributes.
+                            ' An empty style or style "3" uses the table's own Font and Size, and an
+                            ' empty style the table's Style too. Any other style uses the cell's own
+                            ' font, size and style attributes.
                             If str5 = "" Or str5 = CStr(3) Then
                                 ' The HTML size is the point size divided by 4.5 and rounded by
                                 ' CInt. For example, 18 gives 4 and 9 gives 2.
-                                str = str & "<td valign='middle' width='" & cellElement.Attributes("width").InnerText & "' height='" & cellElement.Attributes("height").InnerText & "'>" & "<font face='" & ctrlNode.SelectSingleNode("Font").InnerText & "' color='" & "#000000" & "' size='" & CInt(ctrlNode.SelectSingleNode("Size").InnerText / 4.5) & "'>" & Save_Dialog.GetFontStyle(ctrlNode.SelectSingleNode("Font").InnerText, str1) & "</font>" & "</td>"
+                                str = str & "<td valign='middle' width='" & cellElement.Attributes("width").InnerText & "' height='" & cellElement.Attributes("height").InnerText & "'>" & "<font face='" & ctrlNode.SelectSingleNode("Font").InnerText & "' color='" & "#000000" & "' size='" & CInt(ctrlNode.SelectSingleNode("Size").InnerText / 4.5) & "'>" & Save_Dialog.GetFontStyle(IIf(str5 = "", Save_Dialog.GetFontValue(ctrlNode.SelectSingleNode("Style").InnerText), str5), str1) & "</font>" & "</td>"
                             Else
                                 str = str & "<td valign='middle' width='" & cellElement.Attributes("width").InnerText & "' height='" & cellElement.Attributes("height").InnerText & "'>" & "<font face='" & str4 & "' color='" & "#000000" & "' size='" & CInt(str3 / 4.5) & "'>" & Save_Dialog.GetFontStyle(str5, str1) & "</font>" & "</td>"
                             End If

@@ -63,6 +63,8 @@ Public Class SaveDesignTests
                               "<Content row='0' col='2' height='10' width='30'>" & CellImage(30, 10, Color.Blue) & "</Content>"
         Dim html As String = sd.GetCellHtml(Table(cells), 0, 0, New DataSet)
         Assert.Contains("size='2'>plain</font>", html)
+        ' The designer's own page HTML renders the plain cell the same way.
+        Assert.Contains("size='2'>plain</font>", des.GetCellHtml(Table(cells.Substring(0, cells.IndexOf("<Content"))), 0))
         Dim srcs As List(Of String) = html.Split(New String() {"src='"}, StringSplitOptions.None).Skip(1).Select(Function(s) s.Substring(0, s.IndexOf("'"))).ToList()
         Assert.Equal(2, srcs.Count)
         Try
