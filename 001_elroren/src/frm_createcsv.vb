@@ -282,9 +282,10 @@ Public Class frm_createcsv
         Dim bln As Boolean = False
 
         Dim write As Xml.XmlTextWriter = Nothing
+        Dim xmlOut As XmlTextWriter = Nothing
         Try
-            ' Encoding.Default reads the file in the system ANSI code page.
-            Me.readerCSV = New StreamReader(Me.csvPath, System.Text.Encoding.Default)
+            ' UTF-8, as subExportDGVToCSV writes it.
+            Me.readerCSV = New StreamReader(Me.csvPath, System.Text.Encoding.UTF8)
             ' The XML path is defaultDataPath, then the CSV name without extension, then ".xml".
             ' For example, "contacts.csv" gives "contacts.xml". fillDataGrid builds the same path
             ' and must stay in step with this.
@@ -292,11 +293,11 @@ Public Class frm_createcsv
             write.Formatting = Xml.Formatting.Indented
             write.WriteProcessingInstruction("xml", "version='1.0' encoding='UTF-8'")
             write.Close()
-            Dim xmlOut As XmlTextWriter = New XmlTextWriter(util.controlManipulation.defaultDataPath & Path.GetFileNameWithoutExtension(Me.csvPath) & ".xml", Nothing)
+            xmlOut = New XmlTextWriter(util.controlManipulation.defaultDataPath & Path.GetFileNameWithoutExtension(Me.csvPath) & ".xml", Nothing)
             'Opens the document    
             xmlOut.WriteStartDocument()
-            'Write our root node    
-            xmlOut.WriteStartElement(Path.GetFileNameWithoutExtension(Me.csvPath).ToString.Replace(" ", ""))
+            'Write our root node, the file name made a valid element name (e.g. "2024" or "people(1)")
+            xmlOut.WriteStartElement(XmlConvert.EncodeLocalName(Path.GetFileNameWithoutExtension(Me.csvPath).ToString.Replace(" ", "")))
 
             Do
                 strArr = readerCSV.ReadLine()
@@ -307,15 +308,15 @@ Public Class frm_createcsv
                 End If
                 If Not bln Then
                     ' The first line gives the element names for all later lines.
-                    arrHead = strArr.Split(",")
+                    arrHead = util.controlManipulation.splitCsvLine(strArr)
                     bln = True
                 Else
                     xmlOut.WriteStartElement("Row")
                     ' rid counts data lines from 0, so the first contact is rid 0.
                     xmlOut.WriteAttributeString("rid", intCtr)
-                    ' Fields are split on every comma. A data line with more fields than the
-                    ' header throws at GetValue and ends in the format message.
-                    arrSplit = strArr.Split(",")
+                    ' Fields are split on commas outside quotes. A data line with more fields
+                    ' than the header throws at GetValue and ends in the format message.
+                    arrSplit = util.controlManipulation.splitCsvLine(strArr)
                     Dim str As String
                     For intCtr2 As Integer = 0 To arrSplit.Length - 1
                         ' Header text loses spaces and double quotes. For example, "First Name" in
@@ -336,6 +337,10 @@ Public Class frm_createcsv
             write.Close()
         Catch ex As Exception
             MsgBox("CSV File Is Not In Correct Format")
+        Finally
+            ' Closed on every path, so neither file stays locked.
+            If xmlOut IsNot Nothing Then xmlOut.Close()
+            If Me.readerCSV IsNot Nothing Then Me.readerCSV.Dispose()
         End Try
 
     End Sub
@@ -405,7 +410,7 @@ Public Class frm_createcsv
             Next
             myStream.Close() : myStream.Dispose()
         Catch ex As Exception
-
+            MsgBox("CSV file could not be saved: " & ex.Message)
         End Try
     End Sub
 

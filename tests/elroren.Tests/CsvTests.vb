@@ -73,6 +73,53 @@ Public Class CsvTests
         Assert.False(File.Exists(csv))
     End Sub
 
+    ''' <summary>Loads the file with the editor's own Load CSV button (a message box at its load would come before the form shows).</summary>
+    Private Sub Load(ByVal editor As elroren.frm_createcsv, ByVal csv As String)
+        Ui.Paths.Enqueue(csv)
+        Ui.Fire(editor, "lblLoadCSv_Click")
+    End Sub
+
+    <Fact>
+    Public Sub LoadTakesQuotedCommasAndAFileNameThatIsNoXmlName()
+        Dim main As elroren.frm_mdides = Program.Start()
+        Dim csv As String = Path.Combine(dir, "2024 people (1).csv")
+        File.WriteAllLines(csv, {"Name,Email,City", """Lee, Ann"",ann@example.org,""Oslo, Norway"""})
+        Ui.InForm(Of elroren.frm_createcsv)(main.CreateToolStripMenuItem, Sub(editor)
+                                                   Load(editor, csv)
+                                                   Assert.Equal({"Name,Email,City", "Lee, Ann,ann@example.org,Oslo, Norway"}, Shown(editor))
+                                               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptyCsvLoadedCanBeFilledAndSavedBack()
+        Dim main As elroren.frm_mdides = Program.Start()
+        Dim csv As String = Path.Combine(dir, "empty.csv")
+        File.WriteAllText(csv, "")
+        Ui.InForm(Of elroren.frm_createcsv)(main.CreateToolStripMenuItem, Sub(editor)
+                                                   Load(editor, csv)
+                                                   Type(editor, {"Name", "Email"}, {"Ann", "ann@example.org"})
+                                                   Ui.Paths.Enqueue(csv)
+                                                   Ui.Fire(editor, "lblSaveCSv_Click")
+                                               End Sub)
+        Assert.Equal({"Name,Email", "Ann,ann@example.org"}, File.ReadAllLines(csv))
+    End Sub
+
+    <Fact>
+    Public Sub SavingToAFileHeldOpenElsewhereSaysSo()
+        Dim main As elroren.frm_mdides = Program.Start()
+        Dim csv As String = Path.Combine(dir, "held.csv")
+        Ui.Messages.Clear()
+        Using held As New FileStream(csv, FileMode.Create, FileAccess.ReadWrite, FileShare.None)
+            Ui.InForm(Of elroren.frm_createcsv)(main.CreateToolStripMenuItem, Sub(editor)
+                                                       Type(editor, {"Name", "Email"}, {"Ann", "ann@example.org"})
+                                                       Ui.Paths.Enqueue(csv)
+                                                       Ui.Fire(editor, "lblSaveCSv_Click")
+                                                   End Sub)
+        End Using
+        Assert.Single(Ui.Messages)
+        Assert.StartsWith("CSV file could not be saved", Ui.Messages(0))
+    End Sub
+
     <Fact>
     Public Sub RemovingKeepsColumnZeroAndTheHeaderRow()
         Dim main As elroren.frm_mdides = Program.Start()
