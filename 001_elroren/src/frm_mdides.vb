@@ -318,6 +318,8 @@ Public Class frm_mdides
     Private Sub GeneratePDFToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles GeneratePDFToolStripMenuItem.Click
 
         Try
+            ' A run still going holds the recipient list and paths, so no second run starts.
+            If threPdf IsNot Nothing AndAlso threPdf.IsAlive Then Return
 
             ' Checks the csvPath of the template form, not this form's field. The field is only
             ' copied after a folder is chosen.
@@ -340,11 +342,13 @@ Public Class frm_mdides
 
 
 
-                ' If the folder dialog is cancelled, csvPath keeps its cleared value from the last
-                ' run, so the check before starting the thread fails.
+                ' If the folder dialog is cancelled, the folder is cleared, so the check before
+                ' starting the thread fails.
                 If (FolderBrowser.ShowDialog = Windows.Forms.DialogResult.OK) Then
                     strDirpath = FolderBrowser.SelectedPath
                     csvPath = frmOpenTemplate.csvPath
+                Else
+                    strDirpath = ""
                 End If
                 FolderBrowser.Dispose()
 
