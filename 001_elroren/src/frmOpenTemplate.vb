@@ -215,7 +215,7 @@ Public Class frmOpenTemplate
                                 ' from column FieldIndex of the row, which lines up with
                                 ' fieldArray because both are read from the same table in the same
                                 ' order.
-                                Strtest = Strtest.Replace("$" & fieldArray(FieldIndex) & "$", dt.Tables(0).Rows(RowIndex).Item(FieldIndex))
+                                Strtest = Strtest.Replace("$" & fieldArray(FieldIndex) & "$", dt.Tables(0).Rows(RowIndex).Item(FieldIndex).ToString)
                                 ' Strtest keeps the trailing paragraph mark read from Range.Text,
                                 ' so writing it back leaves the paragraph count unchanged for the
                                 ' loop over c.
@@ -262,6 +262,8 @@ Public Class frmOpenTemplate
             Me.Refresh()
 
         Catch ex As Exception
+            controlManipulation.UpdateLogFile("", "", ex.ToString)
+            MsgBox("PDF generation failed: " & ex.Message)
             doc = Nothing
             wordApp = Nothing
         Finally
@@ -334,7 +336,7 @@ Public Class frmOpenTemplate
             pgBar.Step = 2
             pgBar.PerformStep()
             pgBar.Refresh()
-            sourceReader = New StreamReader(csvPath, System.Text.Encoding.Default)
+            sourceReader = New StreamReader(csvPath, System.Text.Encoding.UTF8)
             Dim totalRows As Integer
             Dim csvValue As String = String.Empty
             Dim targetArray As Array
@@ -346,7 +348,7 @@ Public Class frmOpenTemplate
             Dim xmlFilePath = controlManipulation.defaultDataPath & Path.GetFileNameWithoutExtension(csvPath) & ".xml"
             ' Only the header line is read. Any column starting with "name", case ignored,
             ' qualifies, so Name, name1 or NAMES all pass.
-            If CheckName(New StreamReader(csvPath, System.Text.Encoding.Default)) = False Then   'Check the csv file contain "Name" field
+            If CheckName(New StreamReader(csvPath, System.Text.Encoding.UTF8)) = False Then   'Check the csv file contain "Name" field
                 MsgBox("CSV file does't contain Name field")
                 Return
             End If
@@ -356,21 +358,20 @@ Public Class frmOpenTemplate
             resultXmlWriter.Close()
             resultXmlDoc = New XmlTextWriter(xmlFilePath, Nothing)
             resultXmlDoc.WriteStartDocument()
-            ' The root element is the CSV file name with spaces removed. A name that is not valid
-            ' for an XML element, such as one starting with a digit, throws, and the generic catch
-            ' ends the conversion without a message.
-            resultXmlDoc.WriteStartElement(Path.GetFileNameWithoutExtension(csvPath).ToString.Replace(" ", ""))
+            ' The root element is the CSV file name with spaces removed, made a valid element
+            ' name where it is not (e.g. one starting with a digit or holding parentheses).
+            resultXmlDoc.WriteStartElement(XmlConvert.EncodeLocalName(Path.GetFileNameWithoutExtension(csvPath).ToString.Replace(" ", "")))
             Do
                 csvValue = sourceReader.ReadLine()
                 If readCSVFile = False Then
-                    ' The first line is the header. Values are split on every comma, and quotes
-                    ' are removed only from header names.
-                    targetArray = csvValue.Split(",")
+                    ' The first line is the header. Values are split on commas outside quotes,
+                    ' and lose their enclosing quotes.
+                    targetArray = controlManipulation.splitCsvLine(csvValue)
                     readCSVFile = True
                 Else
                     resultXmlDoc.WriteStartElement("Row")
                     resultXmlDoc.WriteAttributeString("id", totalRows)
-                    filedsNameArray = csvValue.Split(",")
+                    filedsNameArray = controlManipulation.splitCsvLine(csvValue)
                     ' A data line with more values than the header has names throws, and the
                     ' conversion stops.
                     For index As Integer = 0 To filedsNameArray.Length - 1
@@ -406,7 +407,12 @@ Public Class frmOpenTemplate
             ' the file being in use.
             MsgBox("File is already in use")
         Catch ex As Exception
+            ' A bad header name or a data line longer than the header: no partial XML is left.
+            If resultXmlDoc IsNot Nothing Then resultXmlDoc.Close()
+            File.Delete(controlManipulation.defaultDataPath & Path.GetFileNameWithoutExtension(csvPath) & ".xml")
+            MsgBox("CSV File Is Not In Correct Format")
         Finally
+            If sourceReader IsNot Nothing Then sourceReader.Dispose()
             sourceReader = Nothing
             pnlProgress.Visible = False
             pgBar.Value = 0
@@ -432,7 +438,7 @@ Public Class frmOpenTemplate
     Public Function CheckName(ByVal readerCSV As StreamReader) As Boolean
         Dim res As Boolean = False
         Dim t As String = readerCSV.ReadLine()
-        Dim data As Array = t.Split(",")
+        Dim data As Array = controlManipulation.splitCsvLine(t)
         For i As Integer = 0 To data.Length - 1
             If data.GetValue(i).ToString.StartsWith("name", StringComparison.CurrentCultureIgnoreCase) = True Then
                 res = True
@@ -440,6 +446,7 @@ Public Class frmOpenTemplate
                 Return res
             End If
         Next
+        readerCSV.Close()
     End Function
 
 
@@ -545,7 +552,7 @@ Public Class frmOpenTemplate
             Dim p As String = controlManipulation.defaultDataPath & Path.GetFileNameWithoutExtension(csvPath) & ".xml"
             If Not File.Exists(p) Then
                 csvPath = ""
-                frm_mdides.GeneratePDFToolStripMenuItem.Enabled = True
+                frm_mdides.GeneratePDFToolStripMenuItem.Enabled = False
                 Return
             End If
             If controlManipulation.check_mailexist(p) = "" Then

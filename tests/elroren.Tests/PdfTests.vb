@@ -25,8 +25,8 @@ Public Class PdfTests
     End Sub
 
     ''' <summary>A template of two paragraphs, the second with its $City$ split over two runs.</summary>
-    Private Shared Function Template() As String
-        Dim file As String = Path.Combine(dir, "letter_" & tag & ".docx")
+    Private Shared Function Template(Optional ByVal name As String = "letter") As String
+        Dim file As String = Path.Combine(dir, name & "_" & tag & ".docx")
         Using d As WordprocessingDocument = WordprocessingDocument.Create(file, DocumentFormat.OpenXml.WordprocessingDocumentType.Document)
             d.AddMainDocumentPart().Document = New W.Document(New W.Body(
                 New W.Paragraph(New W.Run(New W.Text("Dear $Name$,"))),
@@ -72,6 +72,75 @@ Public Class PdfTests
         output = folder
     End Sub
 
+    ''' <summary>
+    ''' A template and data named name, GeneratePDF with the first recipient ticked, into a new folder;
+    ''' during runs once while the run goes. Gives the PDFs made and how often the recipient list showed.
+    ''' </summary>
+    Private Shared Function Run(ByVal name As String, ByVal suffix As String, ByVal data As String(), ByRef shows As Integer, Optional ByVal during As Action = Nothing) As String()
+        Dim main As elroren.frm_mdides = Program.Start()
+        Dim form As elroren.frmOpenTemplate = Shown()
+        Choose(form, "Label1_Click", Template(name))
+        Choose(form, "lblSelectData_Click", Csv(name, data))
+        form.txtAddtoFile.Text = suffix
+        Dim folder As String = Directory.CreateDirectory(Path.Combine(dir, name)).FullName, count As Integer = 0
+        Ui.Messages.Clear()
+        Ui.Paths.Enqueue(folder)
+        Ui.OnForm = Sub(f)
+                        Dim pick As elroren.frm_select = TryCast(f, elroren.frm_select)
+                        If pick Is Nothing Then Return
+                        count += 1
+                        pick.dgvCSVData.Rows(0).Cells(3).Value = True
+                        pick.btnok.PerformClick()
+                    End Sub
+        Ui.Drive(Sub() main.GeneratePDFToolStripMenuItem.PerformClick(),
+                 Function()
+                     If during IsNot Nothing AndAlso main.threPdf.IsAlive Then during() : during = Nothing
+                     Return Not main.threPdf.IsAlive
+                 End Function, 60)
+        Ui.Paths.Clear()
+        shows = count
+        Return Directory.GetFiles(folder, "*.pdf", SearchOption.AllDirectories).Select(Function(f) Path.GetFileName(f)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub ARecipientWithAValueLeftOutGetsAPdf()
+        Dim shows As Integer
+        Assert.Equal({"ann.pdf"}, Run("short", "", {"Name,Email,City", "Ann Lee,ann@example.com", "Bo Tan,bo@example.com,Lima"}, shows))
+        Assert.Equal({"Do you want to open created file folder"}, Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub AFailedRunSaysSo()
+        Dim shows As Integer
+        Assert.Empty(Run("failed", "12/2024", people, shows))
+        Assert.StartsWith("PDF generation failed", Ui.Messages(0))
+    End Sub
+
+    <Fact>
+    Public Sub GeneratePdfAgainWhileARunGoesStartsNoSecondRun()
+        Dim main As elroren.frm_mdides = Program.Start()
+        Dim shows As Integer
+        Assert.Equal({"ann.pdf"}, Run("again", "", people, shows, Sub() main.GeneratePDFToolStripMenuItem.PerformClick()))
+        Assert.Equal(1, shows)
+    End Sub
+
+    <Fact>
+    Public Sub SelectDataTakesQuotedFieldsAndAFileNameThatIsNoXmlName()
+        Choose(Shown(), "lblSelectData_Click", Csv("2024 data (1)", """Name"",""Email"",""City""", """Lee, Ann"",ann@example.com,""Oslo, Norway"""))
+        Dim ds As New System.Data.DataSet()
+        ds.ReadXml(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Temp", "2024 data (1)_" & tag & ".xml"))
+        Dim row As System.Data.DataRow = ds.Tables("Row").Rows(0)
+        Assert.Equal({"Lee, Ann", "ann@example.com", "Oslo, Norway"}, {row("Name"), row("Email"), row("City")})
+    End Sub
+
+    <Fact>
+    Public Sub ALineLongerThanTheHeaderIsReportedAndLeavesNoData()
+        Ui.Messages.Clear()
+        Choose(Shown(), "lblSelectData_Click", Csv("long", "Name,Email", "Ann,ann@example.com,Oslo"))
+        Assert.Equal({"CSV File Is Not In Correct Format"}, Ui.Messages)
+        Assert.False(File.Exists(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Temp", "long_" & tag & ".xml")))
+    End Sub
+
     <Fact>
     Public Sub OpenTemplateShowsItsTextInThePreview()
         Dim form As elroren.frmOpenTemplate = Shown()
@@ -91,14 +160,14 @@ Public Class PdfTests
     End Sub
 
     <Fact>
-    Public Sub DataWithoutNameOrAddressesIsRefusedAndGenerateAsksForData()
+    Public Sub DataWithoutNameOrAddressesIsRefusedAndGenerateStaysOff()
         Dim main As elroren.frm_mdides = Program.Start()
         Dim form As elroren.frmOpenTemplate = Shown()
         Ui.Messages.Clear()
         Choose(form, "lblSelectData_Click", Csv("noname", "Person,Email", "Ann,ann@example.com"))
-        Ui.Drive(Sub() main.GeneratePDFToolStripMenuItem.PerformClick())
+        Assert.False(main.GeneratePDFToolStripMenuItem.Enabled)
         Choose(form, "lblSelectData_Click", Csv("nomail", "Name,Phone", "Ann,555"))
-        Assert.Equal({"CSV file does't contain Name field", "Select Data First", "Excel files does't contain Mail ID"}, Ui.Messages)
+        Assert.Equal({"CSV file does't contain Name field", "Excel files does't contain Mail ID"}, Ui.Messages)
     End Sub
 
     <Fact>
