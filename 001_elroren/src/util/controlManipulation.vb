@@ -59,11 +59,11 @@ Module controlManipulation
         Dim xmldoc As New Xml.XmlDocument
         Dim sheet As String = ""
         Try
-            xmldoc.Load(template_path)
-            ' Both loads must succeed. The document from the Template folder replaces the one
-            ' loaded first.
-            xmldoc.Load(System.AppDomain.CurrentDomain.BaseDirectory & "Template\" & template_path)
+            ' A full path is loaded as it is, a bare file name from the Template folder.
+            xmldoc.Load(If(Path.IsPathRooted(template_path), template_path, System.AppDomain.CurrentDomain.BaseDirectory & "Template\" & template_path))
             For Each node As Xml.XmlNode In xmldoc.DocumentElement.ChildNodes
+                ' Each child of the template's root names one header.
+                header_Array.Add(node.Name)
                 ' fileCount is not reset here, so each call adds the template's child node count
                 ' to the running total.
                 fileCount = fileCount + 1
