@@ -336,7 +336,7 @@ Public Class frmOpenTemplate
             pgBar.Step = 2
             pgBar.PerformStep()
             pgBar.Refresh()
-            sourceReader = New StreamReader(csvPath, System.Text.Encoding.UTF8)
+            sourceReader = New StreamReader(csvPath, System.Text.Encoding.Default)
             Dim totalRows As Integer
             Dim csvValue As String = String.Empty
             Dim targetArray As Array
@@ -348,7 +348,7 @@ Public Class frmOpenTemplate
             Dim xmlFilePath = controlManipulation.defaultDataPath & Path.GetFileNameWithoutExtension(csvPath) & ".xml"
             ' Only the header line is read. Any column starting with "name", case ignored,
             ' qualifies, so Name, name1 or NAMES all pass.
-            If CheckName(New StreamReader(csvPath, System.Text.Encoding.UTF8)) = False Then   'Check the csv file contain "Name" field
+            If CheckName(New StreamReader(csvPath, System.Text.Encoding.Default)) = False Then   'Check the csv file contain "Name" field
                 MsgBox("CSV file does't contain Name field")
                 Return
             End If

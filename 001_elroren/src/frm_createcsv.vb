@@ -284,8 +284,9 @@ Public Class frm_createcsv
         Dim write As Xml.XmlTextWriter = Nothing
         Dim xmlOut As XmlTextWriter = Nothing
         Try
-            ' UTF-8, as subExportDGVToCSV writes it.
-            Me.readerCSV = New StreamReader(Me.csvPath, System.Text.Encoding.UTF8)
+            ' Encoding.Default reads the file in the system ANSI code page, unless it starts with
+            ' a byte order mark, as subExportDGVToCSV writes it.
+            Me.readerCSV = New StreamReader(Me.csvPath, System.Text.Encoding.Default)
             ' The XML path is defaultDataPath, then the CSV name without extension, then ".xml".
             ' For example, "contacts.csv" gives "contacts.xml". fillDataGrid builds the same path
             ' and must stay in step with this.
@@ -386,7 +387,8 @@ Public Class frm_createcsv
     End Sub
     Private Sub subExportDGVToCSV(ByVal strExportFileName As String, ByVal DataGridView1 As DataGridView, Optional ByVal blnWriteColumnHeaderNames As Boolean = False, Optional ByVal strDelimiterType As String = ",")
         Try
-            Dim myStream As StreamWriter = File.CreateText(strExportFileName)
+            ' UTF-8 with its byte order mark, so that the readers that take ANSI by default know it.
+            Dim myStream As New StreamWriter(strExportFileName, False, New System.Text.UTF8Encoding(True))
             Dim strDel As String = strDelimiterType
             Dim intMax As Integer = DataGridView1.Columns.Count - 1
             Dim strValues As String = ""
