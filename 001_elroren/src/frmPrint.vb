@@ -62,10 +62,10 @@ Public Class frmPrint
 
                 csvPath = ofd.FileName
                 txt_csvpath.Text = csvPath
-                writeCSVXML()
-                ' writeCSVXML returns early without writing when the Name check fails, and then
-                ' this file may not exist. Both paths are cleared so btnOK_Click refuses to run.
-                If Not System.IO.File.Exists(util.defaultDataPath + System.IO.Path.GetFileNameWithoutExtension(csvPath) + ".xml") Then
+                Dim converted As Boolean = writeCSVXML()
+                ' writeCSVXML returns False when the Name check or the conversion fails, and then
+                ' the file may be stale or cut short. Both paths are cleared so btnOK_Click refuses to run.
+                If Not converted OrElse Not System.IO.File.Exists(util.defaultDataPath + System.IO.Path.GetFileNameWithoutExtension(csvPath) + ".xml") Then
                     csvPath = ""
                     txt_csvpath.Text = ""
                     Exit Sub
@@ -185,7 +185,7 @@ Public Class frmPrint
     End Sub
 
 
-    Sub writeCSVXML()
+    Function writeCSVXML() As Boolean
         Dim Count As Integer = 0
         Dim bolColum As Boolean = False
         Dim linestr As String = String.Empty
@@ -193,13 +193,15 @@ Public Class frmPrint
         Dim lables As Array = Nothing
         Dim WriteXml As XmlTextWriter = Nothing
         Dim CSVSR As StreamReader = Nothing
+        Dim nameReader As StreamReader = Nothing
         Dim isDefaultXSLAvailable As Boolean = False
 
         Try
             CSVSR = New StreamReader(csvPath, System.Text.Encoding.Default)
-            If Not frmOpenTemplate.CheckName(New StreamReader(csvPath, System.Text.Encoding.Default)) Then
+            nameReader = New StreamReader(csvPath, System.Text.Encoding.Default)
+            If Not frmOpenTemplate.CheckName(nameReader) Then
                 MsgBox("CSV file does't contain Name field")
-                Exit Sub
+                Exit Function
             End If
             Dim path As String = util.defaultDataPath + System.IO.Path.GetFileNameWithoutExtension(csvPath) + ".xml"
             WriteXml = New XmlTextWriter(path, System.Text.Encoding.UTF8)
@@ -221,17 +223,17 @@ Public Class frmPrint
                 ' The first line is the header. Its fields, with spaces and quotes removed, become
                 ' the element names of every row.
                 If Not bolColum Then
-                    cells = linestr.Split(",")
+                    cells = util.controlManipulation.splitCsvLine(linestr)
                     bolColum = True
                 Else
                     WriteXml.WriteStartElement("Row")
                     ' Row ids count data rows from 0, skipping the header.
                     WriteXml.WriteAttributeString("id", Count)
-                    lables = linestr.Split(",")
+                    lables = util.controlManipulation.splitCsvLine(linestr)
                     Dim lablevalue As String
                     ' A row with more fields than the header throws here and is logged. A row with
-                    ' fewer fields just leaves out the trailing elements. Splitting is on every
-                    ' comma, so quoted commas are not handled.
+                    ' fewer fields just leaves out the trailing elements. A quoted field keeps its
+                    ' commas.
                     For index = 0 To lables.Length - 1
                         lablevalue = cells.GetValue(index).ToString().Replace(" ", "")
                         WriteXml.WriteElementString(lablevalue.Replace("""", ""), lables.GetValue(index))
@@ -246,6 +248,7 @@ Public Class frmPrint
 
             WriteXml.Close()
             CSVSR.Dispose()
+            Return True
         Catch NotDir As IO.IOException
 
             MsgBox("File is already in use")
@@ -253,10 +256,13 @@ Public Class frmPrint
         Catch ex As Exception
             util.UpdateLogFile("", "", ex.ToString)
         Finally
+            If WriteXml IsNot Nothing Then WriteXml.Close()
+            If nameReader IsNot Nothing Then nameReader.Close()
+            If CSVSR IsNot Nothing Then CSVSR.Close()
             CSVSR = Nothing
 
         End Try
-    End Sub
+    End Function
     Public Sub playProgressBar(ByVal maximum As Integer)
         Try
             Me.Refresh()
@@ -335,18 +341,18 @@ Public Class frmPrint
         Dim sMatchValue As String = ""
         Dim sMatchFilename As String
         For index = 0 To dirInfo.GetFiles.Length - 1
-            ' Only the part before the first underscore is compared. A file named "abc_x.pdf"
-            ' matches any value that "abc" contains.
+            ' Only the part before the first underscore (or the extension) is compared, so
+            ' "abc_x.pdf" and "abc.pdf" match the value "abc" alone.
             If dirInfo.GetFiles.GetValue(index).Name.Contains("_") Then
                 sMatchValue = dirInfo.GetFiles.GetValue(index).Name.Split("_").GetValue(0)
 
             Else
-                sMatchValue = dirInfo.GetFiles.GetValue(index).Name
+                sMatchValue = System.IO.Path.GetFileNameWithoutExtension(dirInfo.GetFiles.GetValue(index).Name)
 
             End If
             ' Returns the first match in directory order. If nothing matches, the result is
             ' Nothing, so the caller's path ends in "\" and fails its File.Exists check.
-            If sMatchValue.Contains(match) Then
+            If sMatchValue = match Then
                 sMatchFilename = dirInfo.GetFiles.GetValue(index).Name
                 Return sMatchFilename
             End If
@@ -374,7 +380,7 @@ Public Class frmPrint
         ComboBox1.Visible = True
         lblPrinter.Visible = True
         Dim pd As New Drawing.Printing.PrintDocument
-        ComboBox1.SelectedIndex = 0
+        If ComboBox1.Items.Count > 0 Then ComboBox1.SelectedIndex = 0
 
     End Sub
 

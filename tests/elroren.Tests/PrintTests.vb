@@ -38,10 +38,12 @@ Public Class PrintTests
             WritePdf(Path.Combine(pdfs, person & ".pdf"))
         Next
         Dim csv As String = Path.Combine(dir, "people.csv")
-        File.WriteAllLines(csv, {"Name,Email", "Ann,ann@example.org", "Bob,bob@example.org", "Cid,cid@example.org"})
+        ' A quoted city holds a comma; Dan, ticked too, has no address and so no PDF of his own.
+        File.WriteAllLines(csv, {"Name,Email,City", "Ann,ann@example.org,""Paris, FR""", "Bob,bob@example.org,Rome", "Cid,cid@example.org,Oslo", "Dan,,Nice"})
         Dim before As String() = PrintedFiles()
         Dim log As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Logs", Now.ToString("ddMMMyyy") & ".txt")
         Dim logged As Integer = If(File.Exists(log), File.ReadAllText(log).Length, 0)
+        Ui.Messages.Clear()
 
         Ui.InForm(Of elroren.frmPrint)(Program.Start().PrintToolStripMenuItem1, Sub(form)
                     Ui.Paths.Enqueue(pdfs)
@@ -51,6 +53,7 @@ Public Class PrintTests
                     form.ComboBox1.SelectedItem = "PDF"
                     Tick(form.dgvCSVData, 0)
                     Tick(form.dgvCSVData, 2)
+                    Tick(form.dgvCSVData, 3)
                     form.btnOK.PerformClick()
                 End Sub)
 
@@ -65,6 +68,35 @@ Public Class PrintTests
         Dim written As String = File.ReadAllText(log).Substring(logged)
         Assert.Equal({"Ann", "Cid"}, Text.RegularExpressions.Regex.Matches(written, "Printing Completed For (\w+)").Cast(Of Text.RegularExpressions.Match)().Select(Function(m) m.Groups(1).Value))
         Assert.DoesNotContain("Exception", written)
+        Assert.Equal({"File Does't Exist For Dan"}, Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub ImportRefusesACsvWithoutANameFieldInsteadOfAnOldCopy()
+        Dim pdfs As String = Directory.CreateDirectory(Path.Combine(dir, "CDGPDF")).FullName
+        WritePdf(Path.Combine(pdfs, "ann.pdf"))
+        Dim good As String = Path.Combine(Directory.CreateDirectory(Path.Combine(dir, "first")).FullName, "people.csv")
+        File.WriteAllLines(good, {"Name,Email", "Ann,ann@example.org"})
+        Dim bad As String = Path.Combine(Directory.CreateDirectory(Path.Combine(dir, "second")).FullName, "people.csv")
+        File.WriteAllLines(bad, {"Who,Email", "Bob,bob@example.org"})
+        Ui.Messages.Clear()
+        Ui.InForm(Of elroren.frmPrint)(Program.Start().PrintToolStripMenuItem1, Sub(form)
+                    Ui.Paths.Enqueue(pdfs)
+                    form.btn_select.PerformClick()
+                    Ui.Paths.Enqueue(good)
+                    form.btn_import.PerformClick()
+                    ' The same file name again, now lacking a Name field: the first one's data is not taken.
+                    ' (The messages are handled a moment first, so the file dialog is answered again.)
+                    Dim pause As Date = Now.AddMilliseconds(500)
+                    While Now < pause
+                        Application.DoEvents()
+                    End While
+                    Ui.Paths.Enqueue(bad)
+                    form.btn_import.PerformClick()
+                    form.dgvCSVData.Rows(0).Cells(0).Value = 1
+                    form.btnOK.PerformClick()
+                End Sub)
+        Assert.Equal({"CSV file does't contain Name field", "Select data file first"}, Ui.Messages)
     End Sub
 
     <Fact>
