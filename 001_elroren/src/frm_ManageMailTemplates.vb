@@ -46,9 +46,9 @@ Public Class frm_ManageMailTemplates
             ' it already had.
             Me.cmbMailTemplates.Items.Clear()
             For Each fi In aryFi
-                ' The listed name is the text before the first dot, so "Offer.v2.txt" is shown as
-                ' "Offer". Every file in the folder is listed, whatever its extension.
-                Me.cmbMailTemplates.Items.Add(fi.Name.Split(".").GetValue(0).ToString)
+                ' The listed name is the name without its extension, so "Offer.v2.txt" is shown as
+                ' "Offer.v2". Every file in the folder is listed, whatever its extension.
+                Me.cmbMailTemplates.Items.Add(Path.GetFileNameWithoutExtension(fi.Name))
             Next
         End If
     End Sub

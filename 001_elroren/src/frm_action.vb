@@ -18,6 +18,7 @@ Public Class frm_action
     Private stepVAlue As Integer = 0
     Private curCnt As Integer = 0
     Private selCnt As Integer = 0
+    Private myThread As Threading.Thread
 
     Private Delegate Sub StringParameterDelegate(ByVal value As String)
 
@@ -87,10 +88,10 @@ Public Class frm_action
                 If ofd.FileName <> "" Then
                     csvPath = ofd.FileName
                     txt_csvpath.Text = csvPath
-                    writeCSVXML()
-                    ' writeCSVXML reports its errors by message box and returns nothing, so the
-                    ' XML file's existence is the only test used here.
-                    If System.IO.File.Exists(defaultDataPath & System.IO.Path.GetFileNameWithoutExtension(csvPath) & ".xml") = False Then
+                    Dim converted As Boolean = writeCSVXML()
+                    ' writeCSVXML reports its errors by message box and returns False, so a stale
+                    ' or cut-short XML file of the same name is not used.
+                    If converted = False OrElse System.IO.File.Exists(defaultDataPath & System.IO.Path.GetFileNameWithoutExtension(csvPath) & ".xml") = False Then
                         csvPath = ""
 
                         txt_csvpath.Text = ""
@@ -107,6 +108,8 @@ Public Class frm_action
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
+            ' A batch still sending owns the report writer and counters, so no second one starts.
+            If myThread IsNot Nothing AndAlso myThread.IsAlive Then Exit Sub
             If folderPath = "" Then
                 MsgBox("Select file folder first")
                 Exit Sub
@@ -158,9 +161,11 @@ Public Class frm_action
                 Exit Sub
             End If
             fileName = cmbFileNames.SelectedItem
+            ' Each batch's progress starts from empty.
+            pbar.Value = 0
             ' Marking the thread as background keeps it from holding the process open. UI updates
             ' from it go through BeginInvoke.
-            Dim myThread As Threading.Thread = New Threading.Thread(AddressOf check_selected)
+            myThread = New Threading.Thread(AddressOf check_selected)
             myThread.IsBackground = True
             myThread.TrySetApartmentState(Threading.ApartmentState.STA)
             myThread.Start()
@@ -234,12 +239,11 @@ Public Class frm_action
                 For i As Integer = 0 To dSet.Tables(0).Rows.Count - 1
                     temp = CStr(dSet.Tables(0).Rows(i).Item(j))
                     If temp.Contains(toWhom) Then
-                        ' If a single "$" has no closing "$", finish is -1 and Substring throws
-                        ' outside the inner Try. send_mail then catches this, and that recipient
-                        ' gets no mail.
+                        ' A "$" with no closing "$", such as a price, ends the search and stays as it is.
                         While content.IndexOf("$") <> -1
                             start = content.IndexOf("$")
                             finish = content.IndexOf("$", start + 1)
+                            If finish = -1 Then Exit While
                             field = content.Substring(start + 1, finish - (start + 1))
                             Try
                                 ' Replace swaps every copy of this placeholder at once. An unknown
@@ -259,8 +263,9 @@ Public Class frm_action
         Next
         Return content
     End Function
-    Public Sub writeCSVXML()
+    Public Function writeCSVXML() As Boolean
         Dim csvReader As IO.StreamReader = Nothing
+        Dim nameReader As IO.StreamReader = Nothing
         Dim RowText As String = String.Empty
         Dim array2() As String = Nothing
         Dim secondPass As Array = Nothing
@@ -271,9 +276,10 @@ Public Class frm_action
         Try
             csvReader = New IO.StreamReader(csvPath, System.Text.Encoding.Default)
             ' CheckName is given its own reader, so csvReader still starts at the header line.
-            If frmOpenTemplate.CheckName(New IO.StreamReader(csvPath, System.Text.Encoding.Default)) = False Then
+            nameReader = New IO.StreamReader(csvPath, System.Text.Encoding.Default)
+            If frmOpenTemplate.CheckName(nameReader) = False Then
                 MsgBox("CSV file does't contain Name field")
-                Exit Sub
+                Exit Function
             End If
 
             filePath = defaultDataPath & System.IO.Path.GetFileNameWithoutExtension(csvPath) & ".xml"
@@ -293,14 +299,13 @@ Public Class frm_action
             Do
                 RowText = csvReader.ReadLine
                 If firstPass = False Then
-                    ' The first line is the header. Fields are split on every comma, with no
-                    ' handling of quotes.
-                    secondPass = RowText.Split(",")
+                    ' The first line is the header. A quoted field keeps its commas.
+                    secondPass = controlManipulation.splitCsvLine(RowText)
                     firstPass = True
                 Else
                     writer.WriteStartElement("Row")
                     writer.WriteAttributeString("id", rowCount)
-                    array2 = RowText.Split(",")
+                    array2 = controlManipulation.splitCsvLine(RowText)
                     ' A data line with more fields than the header throws here, and the import
                     ' stops at that row.
                     For k As Integer = 0 To array2.Length - 1
@@ -318,15 +323,19 @@ Public Class frm_action
             writer.Close()
 
             csvReader.Dispose()
+            Return True
         Catch ioEx As System.IO.IOException
             MsgBox("File is already in use")
         Catch ex As Exception
             UpdateLogFile("", "", ex.ToString)
         Finally
+            If writer IsNot Nothing Then writer.Close()
+            If nameReader IsNot Nothing Then nameReader.Close()
+            If csvReader IsNot Nothing Then csvReader.Close()
             csvReader = Nothing
         End Try
 
-    End Sub
+    End Function
 
     Sub fillCmbFileNames()
         Dim fsoMail As Object = CreateObject("Scripting.FileSystemObject")
@@ -339,9 +348,8 @@ Public Class frm_action
             cmbFileNames.Items.Clear()
 
             For i As Integer = 0 To filesMail.Length - 1
-                ' Only the text before the first dot is shown. A template named "a.b.txt" appears
-                ' as "a", and "a.txt" is then not found.
-                cmbFileNames.Items.Add(filesMail(i).Name.Split(".").GetValue(0).ToString)
+                ' The name without its extension is shown, so "a.b.txt" appears as "a.b".
+                cmbFileNames.Items.Add(IO.Path.GetFileNameWithoutExtension(filesMail(i).Name))
 
             Next
         End If

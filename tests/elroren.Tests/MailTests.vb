@@ -15,7 +15,7 @@ Public Class MailTests
             File.WriteAllText(Path.Combine(pdfs, who & ".pdf"), "%PDF-1.4" & vbLf & "% " & who & vbLf & "%%EOF" & vbLf)
         Next
         csv = Path.Combine(Path.GetDirectoryName(pdfs), "People.csv")
-        File.WriteAllText(csv, "Name,Email,City" & vbCrLf & "Ann,ann@localhost,Paris" & vbCrLf & "Bob,bob@localhost,Rome" & vbCrLf & "Cid,cid@localhost,Oslo" & vbCrLf)
+        File.WriteAllText(csv, "Name,Email,City" & vbCrLf & "Ann,ann@localhost,""Paris, FR""" & vbCrLf & "Bob,bob@localhost,Rome" & vbCrLf & "Cid,cid@localhost,Oslo" & vbCrLf)
         Ui.InForm(Of elroren.frm_action)(Program.Start().SendMailsToolStripMenuItem,
                                       Sub(a)
                                           ChooseFolderAndData(a)
@@ -31,7 +31,7 @@ Public Class MailTests
     End Sub
 
     ''' <summary>Ann and Bob ticked with their PDFs, the Invoice template chosen, sent from Eve.</summary>
-    Private Sub SendBatch(ByVal a As elroren.frm_action, ByVal sender As String)
+    Private Sub SendBatch(ByVal a As elroren.frm_action, ByVal sender As String, Optional ByVal clicks As Integer = 1)
         For Each row As Integer In {0, 1}
             a.dgvCSVData.Rows(row).Cells(0).Value = 1
             a.dgvCSVData.Rows(row).Cells(2).Value = 1
@@ -41,7 +41,9 @@ Public Class MailTests
         a.txtFrom.Text = sender
         a.txtSubject.Text = "Your invoice"
         a.lblStatus.Text = ""
-        a.btnOK.PerformClick()
+        For click As Integer = 1 To clicks
+            a.btnOK.PerformClick()
+        Next
         Dim deadline As Date = Now.AddSeconds(30)
         While a.lblStatus.Text <> "Mail sending finished" AndAlso Now < deadline
             Application.DoEvents()
@@ -72,41 +74,45 @@ Public Class MailTests
                 t.cmdRename.PerformClick()
                 t.txtRenameTemplate.Text = "Invoices"
                 t.cmdRename.PerformClick()
-                t.txtNewTemplate.Text = "Note"
+                t.txtNewTemplate.Text = "Note.v2"
                 t.cmdSave.PerformClick()
                 seen.Add(Listed(t))
-                t.cmbMailTemplates.SelectedItem = "Note"
+                t.cmbMailTemplates.SelectedItem = "Note.v2"
                 t.cmdDelete.PerformClick()
                 seen.Add(Listed(t))
             End Sub)
-        Assert.Equal({"Invoice", "Invoices,Note", "Invoices"}, seen)
+        Assert.Equal({"Invoice", "Invoices,Note.v2", "Invoices"}, seen)
         Assert.Equal({mailDir & "Invoices.txt"}, Directory.GetFiles(mailDir))
         Assert.Equal(text, File.ReadAllText(mailDir & "Invoices.txt"))
         Assert.Equal({"New Template Named Invoice.txt  Successfully Created", "File Successfully Updated.............",
-                      "File Successfully Renamed..........", "New Template Named Note.txt  Successfully Created",
+                      "File Successfully Renamed..........", "New Template Named Note.v2.txt  Successfully Created",
                       "Do you wants to Delete selected file!!!!!!!!!!!!!!!!!!!!", "File Successfully Deleted"}, Ui.Messages)
     End Sub
 
     <Fact>
     Public Sub SendMailsMailsTheTickedPeopleAndTheReportListsTheRun()
-        File.WriteAllText(mailDir & "Invoice.txt", "Dear $Name$, your $Month$ $Year$ invoice from $Sender$ for $City$.")
+        File.WriteAllText(mailDir & "Invoice.txt", "Dear $Name$, your $Month$ $Year$ invoice from $Sender$ for $City$: $5.")
         Dim senders As String() = {"eve", "eva"}.Select(Function(n) n & Guid.NewGuid().ToString("N").Substring(0, 8) & "@localhost").ToArray()
+        Dim progress As New List(Of Integer)
         Ui.Messages.Clear()
         SendMails(Sub(a)
+                      ' The progress each batch starts from, when its progress panel shows.
+                      AddHandler a.pnlProcess.VisibleChanged, Sub() If a.pnlProcess.Visible Then progress.Add(a.pbar.Value)
                       SendBatch(a, senders(0))
                       ' A second batch from the same window, each field filled again.
                       ChooseFolderAndData(a)
                       SendBatch(a, senders(1))
                   End Sub)
         Assert.Empty(Ui.Messages)
+        Assert.Equal({0, 0}, progress)
 
         Dim box As String = Path.Combine(If(Environment.GetEnvironmentVariable("ELROREN_MAILDIR"), Environment.GetEnvironmentVariable("HOME") & "/elroren-mail"), "new")
         For Each sender As String In senders
             Dim mails As String() = Directory.GetFiles(box).Select(Function(p) File.ReadAllText(p)).Where(Function(m) m.Contains("X-MailFrom: " & sender)).ToArray()
             Assert.Equal(3, mails.Length)
-            For Each who As String() In {New String() {"Ann", "ann", "Paris"}, New String() {"Bob", "bob", "Rome"}}
+            For Each who As String() In {New String() {"Ann", "ann", "Paris, FR"}, New String() {"Bob", "bob", "Rome"}}
                 Dim m As String = mails.Single(Function(s) s.Contains("X-RcptTo: " & who(1) & "@localhost"))
-                Assert.Contains("Dear " & who(0) & ", your " & MonthName(Now.Month, True) & " " & Now.Year & " invoice from Eve for " & who(2) & ".", m)
+                Assert.Contains("Dear " & who(0) & ", your " & MonthName(Now.Month, True) & " " & Now.Year & " invoice from Eve for " & who(2) & ": $5.", m)
                 Assert.Contains("filename=" & who(1) & ".pdf", m)
                 Assert.Contains(Convert.ToBase64String(Text.Encoding.ASCII.GetBytes("%PDF-1.4" & vbLf & "% " & who(1) & vbLf & "%%EOF" & vbLf)), m)
             Next
@@ -129,6 +135,19 @@ Public Class MailTests
                 Ui.Fire(r, "dgvReport_CellContentClick", New DataGridViewCellEventArgs(5, run.Index))
             End Sub)
         Assert.Equal({"Eve Invoice", "ann ann@localhost", "bob bob@localhost"}, shown)
+    End Sub
+
+    <Fact>
+    Public Sub SendMailsSendsOneBatchWhenMailIsClickedAgainWhileSending()
+        File.WriteAllText(mailDir & "Invoice.txt", "Dear $Name$.")
+        Dim sender As String = "eve" & Guid.NewGuid().ToString("N").Substring(0, 8) & "@localhost"
+        Ui.Messages.Clear()
+        SendMails(Sub(a) SendBatch(a, sender, 2))
+        Threading.Thread.Sleep(2000)
+        Assert.Empty(Ui.Messages)
+        Dim box As String = Path.Combine(If(Environment.GetEnvironmentVariable("ELROREN_MAILDIR"), Environment.GetEnvironmentVariable("HOME") & "/elroren-mail"), "new")
+        Dim mails As String() = Directory.GetFiles(box).Select(Function(p) File.ReadAllText(p)).Where(Function(m) m.Contains("X-MailFrom: " & sender)).ToArray()
+        Assert.Equal({"ann@localhost", "bob@localhost", sender}, mails.Select(Function(m) Text.RegularExpressions.Regex.Match(m, "X-RcptTo: (\S+)").Groups(1).Value).OrderBy(Function(r) r))
     End Sub
 
     <Fact>
