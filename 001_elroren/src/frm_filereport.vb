@@ -107,6 +107,8 @@ Public Class frm_filereport
         Catch ex As Exception
             ' Assign flag to true
             flag = True
+            'Insert error details to log
+            Call controlManipulation.UpdateLogFile("", "", ex.ToString)
         Finally
         End Try
     End Sub

@@ -75,6 +75,7 @@ Public Class frm_mailreport
             doc = Nothing
         Catch ex As Exception
             headerCreated = True
+            util.controlManipulation.UpdateLogFile("", "", ex.ToString)
         Finally
 
         End Try
@@ -181,7 +182,7 @@ Public Class frm_mailreport
         Dim nodes As XmlNodeList
         Try
             doc.XmlResolver = Nothing
-            doc.Load(AppDomain.CurrentDomain.BaseDirectory & "DataFiles\report.xml")
+            doc.Load(AppDomain.CurrentDomain.BaseDirectory & "DataFiles\mail_report.xml")
             ' If the root has no children, a message is shown and the file is left unchanged.
             If doc.DocumentElement.ChildNodes.Count > 0 Then
                 nodes = doc.SelectNodes("/Report/row")
@@ -197,7 +198,7 @@ Public Class frm_mailreport
             End If
 
             ' The whole document is written back to the same file.
-            doc.Save(AppDomain.CurrentDomain.BaseDirectory & "DataFiles\report.xml")
+            doc.Save(AppDomain.CurrentDomain.BaseDirectory & "DataFiles\mail_report.xml")
             doc = Nothing
             display_report()
             MessageBox.Show("Record deleted successfully")

@@ -14,8 +14,8 @@ Partial Public Class frm_report
             report.Load(AppDomain.CurrentDomain.BaseDirectory & "DataFiles\report.xml")
             Dim _reportNode As XmlNode = report.SelectSingleNode("/Report")
             Dim _row As XmlElement = report.CreateElement("row")
-            ' The id is the number of rows already present, so with three rows the new one gets 3.
-            _row.SetAttribute("id", _reportNode.ChildNodes.Count)
+            ' The id is one more than the last row's, so it stays unique after rows are deleted.
+            _row.SetAttribute("id", If(_reportNode.LastChild Is Nothing, 0, CInt(_reportNode.LastChild.Attributes("id").Value) + 1))
             Dim _Name As XmlElement = report.CreateElement("Name")
             _Name.InnerText = name
             Dim _ID As XmlElement = report.CreateElement("ID")
@@ -65,8 +65,9 @@ Partial Public Class frm_report
                 ' removed below. March 2024 gives " Month=3 and Year=2024".
                 ds.Tables(0).DefaultView.RowFilter = " Month=" + month + " and Year=" & cmb_year.SelectedItem
 
+                ' The key is the row's id, so Month and Year can be removed below.
                 Dim key(0) As DataColumn
-                key(0) = ds.Tables(0).Columns(ds.Tables(0).Columns.Count - 1)
+                key(0) = ds.Tables(0).Columns("id")
                 ds.Tables(0).PrimaryKey = key
                 ds.Tables(0).Columns.Remove("Month")
                 ds.Tables(0).Columns.Remove("Year")

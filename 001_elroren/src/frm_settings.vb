@@ -9,8 +9,11 @@ Public Class frm_settings
             MsgBox("Fill proper values")
         Else
             Dim ds As DataSet = readXml()
-            ' The address is kept in the first column of the first row of the first table, so the
-            ' file must already hold that row.
+            ' The address is kept in the first column of the first row of the first table; a
+            ' missing or unreadable file starts a new one.
+            If ds Is Nothing Then ds = New DataSet
+            If ds.Tables.Count = 0 Then ds.Tables.Add().Columns.Add()
+            If ds.Tables(0).Rows.Count = 0 Then ds.Tables(0).Rows.Add()
             ds.Tables(0).Rows(0)(0) = txt_mailid.Text
             ds.WriteXml(AppDomain.CurrentDomain.BaseDirectory & "DataFiles\setting.xml")
             eraseText()
