@@ -238,7 +238,8 @@ Public Class frm_action
             If temp.Contains("@") Then
                 For i As Integer = 0 To dSet.Tables(0).Rows.Count - 1
                     temp = CStr(dSet.Tables(0).Rows(i).Item(j))
-                    If temp.Contains(toWhom) Then
+                    ' The recipient's own row: "joann@x" does not stand for "ann@x".
+                    If temp = toWhom Then
                         ' A "$" with no closing "$", such as a price, ends the search and stays as it is.
                         While content.IndexOf("$") <> -1
                             start = content.IndexOf("$")

@@ -9,13 +9,13 @@ Public Class MailTests
     Private pdfs, csv As String
 
     ''' <summary>Send Mails with a folder of ann.pdf, bob.pdf, cid.pdf and a CSV of these three chosen.</summary>
-    Private Sub SendMails(ByVal steps As Action(Of elroren.frm_action))
+    Private Sub SendMails(ByVal steps As Action(Of elroren.frm_action), Optional ByVal before As String = "")
         pdfs = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "mailtests-" & Guid.NewGuid().ToString("N"), "CDGPDF")).FullName
-        For Each who As String In {"ann", "bob", "cid"}
+        For Each who As String In {"ann", "bob", "cid", "joann"}
             File.WriteAllText(Path.Combine(pdfs, who & ".pdf"), "%PDF-1.4" & vbLf & "% " & who & vbLf & "%%EOF" & vbLf)
         Next
         csv = Path.Combine(Path.GetDirectoryName(pdfs), "People.csv")
-        File.WriteAllText(csv, "Name,Email,City" & vbCrLf & "Ann,ann@localhost,""Paris, FR""" & vbCrLf & "Bob,bob@localhost,Rome" & vbCrLf & "Cid,cid@localhost,Oslo" & vbCrLf)
+        File.WriteAllText(csv, "Name,Email,City" & vbCrLf & before & "Ann,ann@localhost,""Paris, FR""" & vbCrLf & "Bob,bob@localhost,Rome" & vbCrLf & "Cid,cid@localhost,Oslo" & vbCrLf)
         Ui.InForm(Of elroren.frm_action)(Program.Start().SendMailsToolStripMenuItem,
                                       Sub(a)
                                           ChooseFolderAndData(a)
@@ -138,16 +138,18 @@ Public Class MailTests
     End Sub
 
     <Fact>
-    Public Sub SendMailsSendsOneBatchWhenMailIsClickedAgainWhileSending()
+    Public Sub SendMailsSendsEachPersonOneMailOfTheirOwnWhenMailIsClickedTwice()
         File.WriteAllText(mailDir & "Invoice.txt", "Dear $Name$.")
         Dim sender As String = "eve" & Guid.NewGuid().ToString("N").Substring(0, 8) & "@localhost"
         Ui.Messages.Clear()
-        SendMails(Sub(a) SendBatch(a, sender, 2))
+        ' Joann's address ends in Ann's, and her row comes first.
+        SendMails(Sub(a) SendBatch(a, sender, 2), "Joann,joann@localhost,Lyon" & vbCrLf)
         Threading.Thread.Sleep(2000)
         Assert.Empty(Ui.Messages)
         Dim box As String = Path.Combine(If(Environment.GetEnvironmentVariable("ELROREN_MAILDIR"), Environment.GetEnvironmentVariable("HOME") & "/elroren-mail"), "new")
         Dim mails As String() = Directory.GetFiles(box).Select(Function(p) File.ReadAllText(p)).Where(Function(m) m.Contains("X-MailFrom: " & sender)).ToArray()
-        Assert.Equal({"ann@localhost", "bob@localhost", sender}, mails.Select(Function(m) Text.RegularExpressions.Regex.Match(m, "X-RcptTo: (\S+)").Groups(1).Value).OrderBy(Function(r) r))
+        Assert.Equal({"ann@localhost", sender, "joann@localhost"}, mails.Select(Function(m) Text.RegularExpressions.Regex.Match(m, "X-RcptTo: (\S+)").Groups(1).Value).OrderBy(Function(r) r))
+        Assert.Contains("Dear Ann.", mails.Single(Function(m) m.Contains("X-RcptTo: ann@localhost")))
     End Sub
 
     <Fact>
