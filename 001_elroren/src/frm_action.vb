@@ -407,9 +407,10 @@ Public Class frm_action
             report_docs.Load(AppDomain.CurrentDomain.BaseDirectory & "DataFiles\mail_report.xml")
             mailReportNode = report_docs.SelectSingleNode("/Report")
             newMailNode = report_docs.CreateElement("row")
-            ' The new batch id is the number of children already under /Report, so the first batch
-            ' gets id 0. mail_report.xml must already exist with a Report root.
-            newMailNode.SetAttribute("id", mailReportNode.ChildNodes.Count)
+            ' The new batch id is one more than the last row's, so the first batch gets id 0 and
+            ' ids stay unique after rows are deleted. mail_report.xml must already exist with a
+            ' Report root.
+            newMailNode.SetAttribute("id", If(mailReportNode.LastChild Is Nothing, 0, CInt(mailReportNode.LastChild.Attributes("id").Value) + 1))
             write_report(newMailNode, report_docs)
             Dim mailsNode As Xml.XmlElement = report_docs.CreateElement("Mails")
             max = dgvCSVData.Rows.Count

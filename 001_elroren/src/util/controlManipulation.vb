@@ -474,9 +474,9 @@ Module controlManipulation
             xml_node = xml_doc.SelectSingleNode("/Report")
 
             row_element = xml_doc.CreateElement("row")
-            ' The id is the number of child nodes under Report before this row is appended, so the
-            ' first row gets 0.
-            row_element.SetAttribute("id", xml_node.ChildNodes.Count)
+            ' The id is one more than the last row's, so the first row gets 0 and ids stay
+            ' unique after rows are deleted.
+            row_element.SetAttribute("id", If(xml_node.LastChild Is Nothing, 0, CInt(xml_node.LastChild.Attributes("id").Value) + 1))
             name_element = xml_doc.CreateElement("Name")
             name_element.InnerText = name
             id_element = xml_doc.CreateElement("ID")
