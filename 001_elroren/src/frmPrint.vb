@@ -212,8 +212,9 @@ Public Class frmPrint
             WriteXml = New XmlTextWriter(path, Nothing)
             WriteXml.WriteStartDocument()
 
-            ' The root element is the CSV file name with spaces removed.
-            WriteXml.WriteStartElement(System.IO.Path.GetFileNameWithoutExtension(csvPath).ToString().Replace(" ", ""))
+            ' The root element is the CSV file name with spaces removed, made a valid element name
+            ' where it is not.
+            WriteXml.WriteStartElement(XmlConvert.EncodeLocalName(System.IO.Path.GetFileNameWithoutExtension(csvPath).ToString().Replace(" ", "")))
 
 
             Do

@@ -293,9 +293,9 @@ Public Class frm_action
             ' attribute out.
             writer = New Xml.XmlTextWriter(filePath, Nothing)
             writer.WriteStartDocument()
-            ' The root element is the file name with spaces removed. "Client List.csv" gives
-            ' <ClientList>.
-            writer.WriteStartElement(System.IO.Path.GetFileNameWithoutExtension(csvPath).ToString.Replace(" ", ""))
+            ' The root element is the file name with spaces removed, made a valid element name
+            ' where it is not. "Client List.csv" gives <ClientList>.
+            writer.WriteStartElement(Xml.XmlConvert.EncodeLocalName(System.IO.Path.GetFileNameWithoutExtension(csvPath).ToString.Replace(" ", "")))
             Dim rowCount As Integer = 0
             Do
                 RowText = csvReader.ReadLine

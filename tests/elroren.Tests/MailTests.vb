@@ -14,7 +14,7 @@ Public Class MailTests
         For Each who As String In {"ann", "bob", "cid", "joann"}
             File.WriteAllText(Path.Combine(pdfs, who & ".pdf"), "%PDF-1.4" & vbLf & "% " & who & vbLf & "%%EOF" & vbLf)
         Next
-        csv = Path.Combine(Path.GetDirectoryName(pdfs), "People.csv")
+        csv = Path.Combine(Path.GetDirectoryName(pdfs), "People (1).csv")
         File.WriteAllText(csv, "Name,Email,City" & vbCrLf & before & "Ann,ann@localhost,""Paris, FR""" & vbCrLf & "Bob,bob@localhost,Rome" & vbCrLf & "Cid,cid@localhost,Oslo" & vbCrLf)
         Ui.InForm(Of elroren.frm_action)(Program.Start().SendMailsToolStripMenuItem,
                                       Sub(a)

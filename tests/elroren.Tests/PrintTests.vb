@@ -37,8 +37,8 @@ Public Class PrintTests
         For Each person As String In {"ann", "bob", "cid"}
             WritePdf(Path.Combine(pdfs, person & ".pdf"))
         Next
-        Dim csv As String = Path.Combine(dir, "people.csv")
-        ' A quoted city holds a comma; Dan, ticked too, has no address and so no PDF of his own.
+        Dim csv As String = Path.Combine(dir, "people (1).csv")
+        ' The file name is no XML name; a quoted city holds a comma; Dan, ticked too, has no address and so no PDF of his own.
         File.WriteAllLines(csv, {"Name,Email,City", "Ann,ann@example.org,""Paris, FR""", "Bob,bob@example.org,Rome", "Cid,cid@example.org,Oslo", "Dan,,Nice"})
         Dim before As String() = PrintedFiles()
         Dim log As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Logs", Now.ToString("ddMMMyyy") & ".txt")
