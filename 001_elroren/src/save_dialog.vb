@@ -425,25 +425,26 @@ Public Class save_dialog
             strw.Close()
             Dim writer As New XmlTextWriter(xmlFileName, Nothing)
             writer.WriteStartDocument()
-            writer.WriteStartElement(System.IO.Path.GetFileNameWithoutExtension(frmDesigner.csvPath))
+            ' The root is the file name, made a valid element name where it is not.
+            writer.WriteStartElement(XmlConvert.EncodeLocalName(System.IO.Path.GetFileNameWithoutExtension(frmDesigner.csvPath)))
 
             ' The body runs before EndOfStream is tested. An empty file therefore gives a Nothing
-            ' line, and Split throws into the catch.
+            ' line, and splitting it throws into the catch.
             Do
                 line = reader.ReadLine
                 If Not isHdr Then
                     ' The first line is the header; its fields, with quotes removed, become the
                     ' element names of every row.
-                    arr = line.Split(",")
+                    arr = controlManipulation.splitCsvLine(line)
                     isHdr = True
                 Else
                     writer.WriteStartElement("Row")
                     ' Row ids start at 0 and count data lines only, not the header.
                     writer.WriteAttributeString("id", count)
-                    ' Fields are split on every comma, so a quoted value containing a comma
-                    ' becomes two fields. A row with more fields than the header makes GetValue
-                    ' throw into the catch; a row with fewer just omits elements.
-                    arr1 = line.Split(",")
+                    ' Fields are split on commas outside quotes. A row with more fields than the
+                    ' header makes GetValue throw into the catch; a row with fewer just omits
+                    ' elements.
+                    arr1 = controlManipulation.splitCsvLine(line)
                     Dim j As Integer
                     For j = 0 To arr1.Length - 1
                         Dim xmlTag As String

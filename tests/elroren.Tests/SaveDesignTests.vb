@@ -81,6 +81,17 @@ Public Class SaveDesignTests
     End Sub
 
     <Fact>
+    Public Sub TheDesignsDataTakesQuotedCommasAndAFileNameThatIsNoXmlName()
+        Dim csv As String = Path.Combine(Path.GetTempPath(), "data (1)_" & Guid.NewGuid().ToString("N") & ".csv")
+        File.WriteAllLines(csv, {"Name,City", "Ann,""Paris, FR"""})
+        des.csvPath = csv
+        sd.writeCSVXML()
+        Dim ds As New System.Data.DataSet
+        ds.ReadXml(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Temp", Path.GetFileNameWithoutExtension(csv) & ".xml"))
+        Assert.Equal("Paris, FR", ds.Tables(0).Rows(0)("City"))
+    End Sub
+
+    <Fact>
     Public Sub ASavedTableLoadsIntoItsGridAndIsSavedAgain()
         Dim grid As New DataGridView With {.AllowUserToAddRows = False, .ColumnCount = 2, .RowCount = 1}
         sd.AddCellValues(Table("<Value row='0' col='0' font='' style='' size='' height='20' width='100' mapp='Name'>Name</Value>" &
