@@ -1,11 +1,11 @@
 Imports System.Reflection
 Imports elroren
 
-Public Class DesignerTests
+''' <summary>Opens the designer as File > New does: a new MDI child of the main window.</summary>
+Public MustInherit Class WithDesigner
     Implements IDisposable
-    Private ReadOnly des As frmDesigner
+    Protected ReadOnly des As frmDesigner
 
-    ''' <summary>Opens the designer as File > New does: a new MDI child of the main window.</summary>
     Public Sub New()
         Dim main As frm_mdides = Program.Start()
         Ui.Drive(Sub() Ui.Fire(main, "ShowNewForm"))
@@ -17,6 +17,10 @@ Public Class DesignerTests
     Public Sub Dispose() Implements IDisposable.Dispose
         Ui.Drive(Sub() des.Close())
     End Sub
+End Class
+
+Public Class DesignerTests
+    Inherits WithDesigner
 
     ''' <summary>Drags a tool of the designer with the mouse onto the first page, at (x, y).</summary>
     Private Sub Drag(ByVal tool As Control, ByVal x As Integer, ByVal y As Integer, ByVal done As Func(Of Boolean))

@@ -3,20 +3,8 @@ Imports System.Reflection
 Imports elroren
 
 Public Class ResizeTests
-    Implements IDisposable
-    Private ReadOnly des As frmDesigner
+    Inherits WithDesigner
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
-
-    ''' <summary>Opens the designer as File > New does.</summary>
-    Public Sub New()
-        Dim main As frm_mdides = Program.Start()
-        Ui.Drive(Sub() Ui.Fire(main, "ShowNewForm"))
-        des = elroren.My.MyProject.Forms.frmDesigner
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Ui.Drive(Sub() des.Close())
-    End Sub
 
     Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String, ByVal e As EventArgs)
         GetType(Control).GetMethod(onEvent, Flags).Invoke(c, New Object() {e})

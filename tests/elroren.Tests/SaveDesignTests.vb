@@ -5,20 +5,8 @@ Imports elroren.ThumbnailViewer
 
 ''' <summary>The designer's saved design (save_dialog) and the design thumbnails (ThumbnailViewer).</summary>
 Public Class SaveDesignTests
-    Implements IDisposable
-    Private ReadOnly des As frmDesigner
+    Inherits WithDesigner
     Private ReadOnly sd As save_dialog = elroren.My.MyProject.Forms.save_dialog
-
-    ''' <summary>Opens the designer as File > New does.</summary>
-    Public Sub New()
-        Dim main As frm_mdides = Program.Start()
-        Ui.Drive(Sub() Ui.Fire(main, "ShowNewForm"))
-        des = elroren.My.MyProject.Forms.frmDesigner
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Ui.Drive(Sub() des.Close())
-    End Sub
 
     ''' <summary>A one-colour picture as a saved image cell holds it.</summary>
     Private Function CellImage(ByVal w As Integer, ByVal h As Integer, ByVal c As Color) As String
