@@ -27,6 +27,14 @@ Public Class PrintTests
         grid.EndEdit()
     End Sub
 
+    ''' <summary>Chooses the PDF folder and imports the CSV with the form's Select and Import buttons.</summary>
+    Private Sub ChooseFolderAndData(ByVal form As elroren.frmPrint, ByVal pdfs As String, ByVal csv As String)
+        Ui.Paths.Enqueue(pdfs)
+        form.btn_select.PerformClick()
+        Ui.Paths.Enqueue(csv)
+        form.btn_import.PerformClick()
+    End Sub
+
     Private Function PrintedFiles() As String()
         Return If(Directory.Exists(printed), Directory.GetFiles(printed), New String() {})
     End Function
@@ -46,10 +54,7 @@ Public Class PrintTests
         Ui.Messages.Clear()
 
         Ui.InForm(Of elroren.frmPrint)(Program.Start().PrintToolStripMenuItem1, Sub(form)
-                    Ui.Paths.Enqueue(pdfs)
-                    form.btn_select.PerformClick()
-                    Ui.Paths.Enqueue(csv)
-                    form.btn_import.PerformClick()
+                    ChooseFolderAndData(form, pdfs, csv)
                     form.ComboBox1.SelectedItem = "PDF"
                     Tick(form.dgvCSVData, 0)
                     Tick(form.dgvCSVData, 2)
@@ -81,10 +86,7 @@ Public Class PrintTests
         File.WriteAllLines(bad, {"Who,Email", "Bob,bob@example.org"})
         Ui.Messages.Clear()
         Ui.InForm(Of elroren.frmPrint)(Program.Start().PrintToolStripMenuItem1, Sub(form)
-                    Ui.Paths.Enqueue(pdfs)
-                    form.btn_select.PerformClick()
-                    Ui.Paths.Enqueue(good)
-                    form.btn_import.PerformClick()
+                    ChooseFolderAndData(form, pdfs, good)
                     ' The same file name again, now lacking a Name field: the first one's data is not taken.
                     ' (The messages are handled a moment first, so the file dialog is answered again.)
                     Dim pause As Date = Now.AddMilliseconds(500)
