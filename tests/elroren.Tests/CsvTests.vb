@@ -38,12 +38,13 @@ Public Class CsvTests
         Dim main As elroren.frm_mdides = Program.Start()
         Dim csv As String = Path.Combine(dir, "people.csv")
         Ui.InForm(Of elroren.frm_createcsv)(main.CreateToolStripMenuItem, Sub(editor)
-                                                   Type(editor, {"Name", "Email", "City"}, {"Ann", "ann@example.org", "Oslo"}, {"Bob", "bob@example.org", "Rome"})
+                                                   Type(editor, {"Name", "Email", "City"}, {"Ann", "ann@example.org", "Oslo"}, {"Bob", "bob@example.org", "Zürich"})
                                                    Ui.Paths.Enqueue(csv)
                                                    Ui.Fire(editor, "lblSaveCSv_Click")
                                                End Sub)
-        Dim typed As String() = {"Name,Email,City", "Ann,ann@example.org,Oslo", "Bob,bob@example.org,Rome"}
-        Assert.Equal(typed, File.ReadAllLines(csv))
+        Dim typed As String() = {"Name,Email,City", "Ann,ann@example.org,Oslo", "Bob,bob@example.org,Zürich"}
+        ' Read as the program's CSV readers read it on a Western Windows (Encoding.Default, code page 1252).
+        Assert.Equal(typed, File.ReadAllLines(csv, Text.Encoding.GetEncoding(1252)))
 
         Ui.Paths.Enqueue(csv)
         Ui.InForm(Of elroren.frm_createcsv)(main.OpenToolStripMenuItem1, Sub(editor)
