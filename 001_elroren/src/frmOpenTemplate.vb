@@ -175,7 +175,7 @@ Public Class frmOpenTemplate
             Dim row_node As Xml.XmlElement = doc_xml.CreateElement("row")
             ' The new row's id is one more than the last row's, so it stays unique after rows are
             ' deleted. For example, runs 0, 1 and 2 give id 3, and so do runs 1 and 2.
-            row_node.SetAttribute("id", If(nodes.LastChild Is Nothing, 0, CInt(nodes.LastChild.Attributes("id").Value) + 1))
+            row_node.SetAttribute("id", controlManipulation.nextRowId(nodes))
             write_report(row_node, doc_xml)
             Dim child As Xml.XmlElement = doc_xml.CreateElement("Files")
             ' Assigning to an Integer rounds half to even: 3 recipients give 33, 8 give 12. An

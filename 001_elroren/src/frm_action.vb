@@ -410,7 +410,7 @@ Public Class frm_action
             ' The new batch id is one more than the last row's, so the first batch gets id 0 and
             ' ids stay unique after rows are deleted. mail_report.xml must already exist with a
             ' Report root.
-            newMailNode.SetAttribute("id", If(mailReportNode.LastChild Is Nothing, 0, CInt(mailReportNode.LastChild.Attributes("id").Value) + 1))
+            newMailNode.SetAttribute("id", controlManipulation.nextRowId(mailReportNode))
             write_report(newMailNode, report_docs)
             Dim mailsNode As Xml.XmlElement = report_docs.CreateElement("Mails")
             max = dgvCSVData.Rows.Count

@@ -15,7 +15,7 @@ Partial Public Class frm_report
             Dim _reportNode As XmlNode = report.SelectSingleNode("/Report")
             Dim _row As XmlElement = report.CreateElement("row")
             ' The id is one more than the last row's, so it stays unique after rows are deleted.
-            _row.SetAttribute("id", If(_reportNode.LastChild Is Nothing, 0, CInt(_reportNode.LastChild.Attributes("id").Value) + 1))
+            _row.SetAttribute("id", util.controlManipulation.nextRowId(_reportNode))
             Dim _Name As XmlElement = report.CreateElement("Name")
             _Name.InnerText = name
             Dim _ID As XmlElement = report.CreateElement("ID")

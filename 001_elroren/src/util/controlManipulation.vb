@@ -462,6 +462,14 @@ Module controlManipulation
 
     End Sub
 
+    ''' <summary>
+    ''' The id for a new row of a report's root: one more than its last row's, or 0 for the first
+    ''' row, so ids stay unique after rows are deleted.
+    ''' </summary>
+    Public Function nextRowId(ByVal report As Xml.XmlNode) As Integer
+        Return If(report.LastChild Is Nothing, 0, CInt(report.LastChild.Attributes("id").Value) + 1)
+    End Function
+
     Public Sub write_report(ByVal name As String, ByVal id As String, ByVal docname As String)
         Dim row_element, name_element, id_element, project_element, date_element, month_element, year_element As Xml.XmlElement
         Dim xml_doc As New Xml.XmlDocument
@@ -476,7 +484,7 @@ Module controlManipulation
             row_element = xml_doc.CreateElement("row")
             ' The id is one more than the last row's, so the first row gets 0 and ids stay
             ' unique after rows are deleted.
-            row_element.SetAttribute("id", If(xml_node.LastChild Is Nothing, 0, CInt(xml_node.LastChild.Attributes("id").Value) + 1))
+            row_element.SetAttribute("id", nextRowId(xml_node))
             name_element = xml_doc.CreateElement("Name")
             name_element.InnerText = name
             id_element = xml_doc.CreateElement("ID")
