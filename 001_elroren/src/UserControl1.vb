@@ -339,7 +339,6 @@ Partial Public Class UserControl1
 
                     ' Only Height follows the cursor; Location and Width stay.
                     absTtlXOffset = Me.Parent.PointToClient(Cursor.Position)
-                    ttlxOffset = absTtlXOffset.X - sxOffset
                     newLocation = New Point(Me.Location.X, Me.Location.Y)
                     newWidth = storedOposite.X - Me.Location.X
                     absTtlYOffset = absTtlXOffset.Y + syOffset
