@@ -39,8 +39,7 @@ Public Class CsvTests
         Dim csv As String = Path.Combine(dir, "people.csv")
         Ui.InForm(Of elroren.frm_createcsv)(main.CreateToolStripMenuItem, Sub(editor)
                                                    Type(editor, {"Name", "Email", "City"}, {"Ann", "ann@example.org", "Oslo"}, {"Bob", "bob@example.org", "Zürich"})
-                                                   Ui.Paths.Enqueue(csv)
-                                                   Ui.Fire(editor, "lblSaveCSv_Click")
+                                                   Save(editor, csv)
                                                End Sub)
         Dim typed As String() = {"Name,Email,City", "Ann,ann@example.org,Oslo", "Bob,bob@example.org,Zürich"}
         ' Read as the program's CSV readers read it on a Western Windows (Encoding.Default, code page 1252).
@@ -50,8 +49,7 @@ Public Class CsvTests
         Ui.InForm(Of elroren.frm_createcsv)(main.OpenToolStripMenuItem1, Sub(editor)
                                                   Assert.Equal(typed, Shown(editor))
                                                   Enter(editor.DataGridView1, 2, 2, "Paris")
-                                                  Ui.Paths.Enqueue(csv)
-                                                  Ui.Fire(editor, "lblSaveCSv_Click")
+                                                  Save(editor, csv)
                                               End Sub)
         Assert.Equal("Bob,bob@example.org,Paris", File.ReadAllLines(csv)(2))
     End Sub
@@ -65,13 +63,18 @@ Public Class CsvTests
                                                    ' Each case: the headers, then the e-mail of the one row.
                                                    For Each c As String In {"Name,,City ann@example.org", "Name,City,City ann@example.org", "Person,Email,City ann@example.org", "Name,Email,City ann.example.org"}
                                                        Type(editor, c.Split(" "c)(0).Split(","c), {"Ann", c.Split(" "c)(1), "Oslo"})
-                                                       Ui.Paths.Enqueue(csv)
-                                                       Ui.Fire(editor, "lblSaveCSv_Click")
+                                                       Save(editor, csv)
                                                        Ui.Paths.Clear()
                                                    Next
                                                End Sub)
         Assert.Equal({"Column text can not be empty", "Duplicate column text is not allowed", "Please enter a column with  text 'Name'", "Invalid value for the Email Field"}, Ui.Messages)
         Assert.False(File.Exists(csv))
+    End Sub
+
+    ''' <summary>Saves the grid to the file with the editor's own Save CSV button.</summary>
+    Private Sub Save(ByVal editor As elroren.frm_createcsv, ByVal csv As String)
+        Ui.Paths.Enqueue(csv)
+        Ui.Fire(editor, "lblSaveCSv_Click")
     End Sub
 
     ''' <summary>Loads the file with the editor's own Load CSV button (a message box at its load would come before the form shows).</summary>
@@ -99,8 +102,7 @@ Public Class CsvTests
         Ui.InForm(Of elroren.frm_createcsv)(main.CreateToolStripMenuItem, Sub(editor)
                                                    Load(editor, csv)
                                                    Type(editor, {"Name", "Email"}, {"Ann", "ann@example.org"})
-                                                   Ui.Paths.Enqueue(csv)
-                                                   Ui.Fire(editor, "lblSaveCSv_Click")
+                                                   Save(editor, csv)
                                                End Sub)
         Assert.Equal({"Name,Email", "Ann,ann@example.org"}, File.ReadAllLines(csv))
     End Sub
@@ -113,8 +115,7 @@ Public Class CsvTests
         Using held As New FileStream(csv, FileMode.Create, FileAccess.ReadWrite, FileShare.None)
             Ui.InForm(Of elroren.frm_createcsv)(main.CreateToolStripMenuItem, Sub(editor)
                                                        Type(editor, {"Name", "Email"}, {"Ann", "ann@example.org"})
-                                                       Ui.Paths.Enqueue(csv)
-                                                       Ui.Fire(editor, "lblSaveCSv_Click")
+                                                       Save(editor, csv)
                                                    End Sub)
         End Using
         Assert.Single(Ui.Messages)

@@ -17,6 +17,11 @@ Public MustInherit Class WithDesigner
     Public Sub Dispose() Implements IDisposable.Dispose
         Ui.Drive(Sub() des.Close())
     End Sub
+
+    ''' <summary>Raises a control's own event through its On... method, as the input it stands for does.</summary>
+    Protected Shared Sub Raise(ByVal c As Control, ByVal onEvent As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(onEvent, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(c, New Object() {e})
+    End Sub
 End Class
 
 Public Class DesignerTests
@@ -31,7 +36,7 @@ Public Class DesignerTests
 
     ''' <summary>Raises a control's own mouse event, as a click on it does.</summary>
     Private Shared Sub Mouse(ByVal c As Control, ByVal onEvent As String, ByVal button As MouseButtons)
-        c.GetType().GetMethod(onEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, New Object() {New MouseEventArgs(button, 1, 10, 10, 0)})
+        Raise(c, onEvent, New MouseEventArgs(button, 1, 10, 10, 0))
     End Sub
 
     Private Sub ClickFirstPage()
@@ -172,7 +177,7 @@ Public Class DesignerTests
         Dim after As Panel = frmDesigner.currentPanel
         Dim enter As Action(Of String) = Sub(text)
                                              Ui.Drive(Sub() des.txtPageNo.Text = text)
-                                             des.txtPageNo.GetType().GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(des.txtPageNo, New Object() {New KeyEventArgs(Keys.Enter)})
+                                             Raise(des.txtPageNo, "OnKeyUp", New KeyEventArgs(Keys.Enter))
                                          End Sub
         enter("0")
         Assert.Equal("Enter a Integer Less Than 1000", Ui.Messages.Last())

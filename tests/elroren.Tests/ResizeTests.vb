@@ -6,10 +6,6 @@ Public Class ResizeTests
     Inherits WithDesigner
     Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
-    Private Shared Sub Raise(ByVal c As Control, ByVal onEvent As String, ByVal e As EventArgs)
-        GetType(Control).GetMethod(onEvent, Flags).Invoke(c, New Object() {e})
-    End Sub
-
     ''' <summary>
     ''' Presses the left button on the given side's handle (n, s, e or w) of c, moves the pointer by
     ''' (dx, dy) and releases it.
