@@ -61,32 +61,32 @@ Public Class PercentProgressBar
     ' Handle paint event to draw the progress bar and percent complete
     ' text.
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-        Dim pt As Graphics = e.Graphics
+        Dim g As Graphics = e.Graphics
 
         ' Draw the progress bar.
-        Dim colorBackground As SolidBrush = New SolidBrush(Me.barColor)
+        Dim barBrush As SolidBrush = New SolidBrush(Me.barColor)
         ' Fraction of the range that is filled. "/" on Integers gives a Double in Visual
         ' Basic, so the fraction is not truncated. With Minimum 0, Maximum 200, Value 50 and
         ' width 256, ratio is 0.25 and the bar is 64 pixels wide. An empty range fills nothing.
         Dim ratio As Decimal = CDec(If(max = min, 0, (val - min) / (max - min)))
-        Dim rectBackground As Rectangle = ClientRectangle
-        Dim p As SolidBrush = New SolidBrush(ftcolor)
-        rectBackground.Width = Convert.ToInt32(rectBackground.Width * ratio)
-        pt.FillRectangle(colorBackground, rectBackground)
+        Dim barRect As Rectangle = ClientRectangle
+        Dim textBrush As SolidBrush = New SolidBrush(ftcolor)
+        barRect.Width = Convert.ToInt32(barRect.Width * ratio)
+        g.FillRectangle(barBrush, barRect)
 
         'Paint the % Progress
         intper = Convert.ToInt32(ratio * 100)
         ' The text's top-left corner sits at the control's centre point, so the text is not
         ' centred. The Value setter repaints a 35 by 12 area at this same point.
-        pt.DrawString(intper.ToString() + "%", ft, p, _
+        g.DrawString(intper.ToString() + "%", ft, textBrush, _
         Width \ 2, Height \ 2)
 
         'Paint a 3D Box around the control.
-        Draw3DBorder(pt)
+        Draw3DBorder(g)
 
-        colorBackground.Dispose()
+        barBrush.Dispose()
         'Try and put breakpoints in and see whats going on 
-        p.Dispose()
+        textBrush.Dispose()
     End Sub 'OnPaint
 
     Private min As Integer = 0
@@ -211,7 +211,7 @@ Public Class PercentProgressBar
             ' The old value is kept so that only the strip between the old and new fill edges
             ' is repainted, not the whole control.
             Dim oldValue As Integer = val
-            Dim angle As Decimal
+            Dim ratio As Decimal
 
             ' Set new value. If it's outside of the minimum/maximum
             ' range, move it to within that range.
@@ -231,35 +231,35 @@ Public Class PercentProgressBar
             'Here the logic for drawing the recangle is set up 
             'to check for the further
             'testings for the new values  
-            Dim rcInvalidateBefore As Rectangle = ClientRectangle
-            Dim rcInvalidateAfter As Rectangle = ClientRectangle
+            Dim rcNewFill As Rectangle = ClientRectangle
+            Dim rcOldFill As Rectangle = ClientRectangle
 
-            ' rcInvalidateBefore takes the width for the new value and rcInvalidateAfter takes
+            ' rcNewFill takes the width for the new value and rcOldFill takes
             ' the width for the old value.
-            angle = CDec(If(max = min, 0, (val - min) / (max - min)))
-            rcInvalidateBefore.Width = _
-            Convert.ToInt32(rcInvalidateBefore.Width * angle)
-            angle = CDec(If(max = min, 0, (oldValue - min) / (max - min)))
-            rcInvalidateAfter.Width = _
-            Convert.ToInt32(rcInvalidateAfter.Width * angle)
+            ratio = CDec(If(max = min, 0, (val - min) / (max - min)))
+            rcNewFill.Width = _
+            Convert.ToInt32(rcNewFill.Width * ratio)
+            ratio = CDec(If(max = min, 0, (oldValue - min) / (max - min)))
+            rcOldFill.Width = _
+            Convert.ToInt32(rcOldFill.Width * ratio)
 
             Dim rc As Rectangle = New Rectangle
             ' The strip runs from the narrower fill edge to the wider one. With width 256 and
             ' range 0 to 100, going from 25 to 50 gives old 64 and new 128, so rc.X is 64 and
             ' rc.Width is 64.
-            If rcInvalidateBefore.Width > rcInvalidateAfter.Width Then
+            If rcNewFill.Width > rcOldFill.Width Then
                 ' The percent text area is repainted in both branches, because the text
                 ' changes whenever the value does.
                 Dim rcPercent As Rectangle = New Rectangle(Width \ 2, _
                 Height \ 2, 35, 12)
-                rc.X = rcInvalidateAfter.Size.Width
-                rc.Width = rcInvalidateBefore.Width - rcInvalidateAfter.Width
+                rc.X = rcOldFill.Size.Width
+                rc.Width = rcNewFill.Width - rcOldFill.Width
                 Invalidate(rcPercent)
             Else
                 Dim rcPercent As Rectangle = New Rectangle(Width \ 2, _
                 Height \ 2, 35, 12)
-                rc.X = rcInvalidateBefore.Size.Width
-                rc.Width = rcInvalidateAfter.Width - rcInvalidateBefore.Width
+                rc.X = rcNewFill.Size.Width
+                rc.Width = rcOldFill.Width - rcNewFill.Width
                 Invalidate(rcPercent)
             End If
 
