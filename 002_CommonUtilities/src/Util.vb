@@ -217,39 +217,35 @@ Public Module Util
 
 
         Dim keyName As String
-        Dim Err As String = ""
-        Dim loc1 As String
-        Dim ret1 As String
-
-        loc1 = FontName
+        Dim errInfo As String = ""
+        Dim fontFile As String
 
         ' Values above Windows_Me (4) are the NT family and use the NT key, and so does
         ' Undetermined_OS (0), which includes the NT versions after those getOSVer names.
         ' Obsolete_OS and the 98 and Me family use the Windows key.
-        If 4 < getOSVer() OrElse getOSVer() = WindowsVersion.Undetermined_OS Then
+        If getOSVer() > WindowsVersion.Windows_Me OrElse getOSVer() = WindowsVersion.Undetermined_OS Then
             keyName = "SOFTWARE\Microsoft\Windows NT\CurrentVersion\Fonts"
         Else
             keyName = "SOFTWARE\Microsoft\Windows\CurrentVersion\Fonts"
         End If
 
         ' Tries the bare name, then " (TrueType)", then " (All res)". The first non-empty value
-        ' wins, and if all three fail the result is Nothing. Err keeps the first message, because
-        ' RegValue only fills an empty ErrInfo.
-        ret1 = RegValue(RegistryHive.LocalMachine, keyName, loc1, Err)
-        If ret1 <> "" Then Return ret1
+        ' wins, and if all three fail the result is Nothing. errInfo keeps the first message,
+        ' because RegValue only fills an empty ErrInfo.
+        fontFile = RegValue(RegistryHive.LocalMachine, keyName, FontName, errInfo)
+        If fontFile <> "" Then Return fontFile
 
-        ret1 = RegValue(RegistryHive.LocalMachine, keyName, loc1 & " (TrueType)", Err)
-        If ret1 <> "" Then Return ret1
+        fontFile = RegValue(RegistryHive.LocalMachine, keyName, FontName & " (TrueType)", errInfo)
+        If fontFile <> "" Then Return fontFile
 
-        ret1 = RegValue(RegistryHive.LocalMachine, keyName, loc1 & " (All res)", Err)
-        If ret1 <> "" Then Return ret1
+        fontFile = RegValue(RegistryHive.LocalMachine, keyName, FontName & " (All res)", errInfo)
+        If fontFile <> "" Then Return fontFile
 
     End Function
 
     Public Function GetWindowsDirectory() As String
         Dim rc As Integer
-        Dim buff As String = Nothing
-        buff = Space(30)
+        Dim buff As String = Space(30)
         ' The two-argument call binds to the API declaration, not to this function. rc is the
         ' number of characters copied, e.g. 10 for "C:\WINDOWS", which trims the space padding.
         rc = GetWindowsDirectory(buff, 30)
