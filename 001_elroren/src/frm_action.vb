@@ -15,7 +15,7 @@ Public Class frm_action
     Private recipient As String = ""
     Private max As Integer = 0
     Private fileName As String
-    Private stepVAlue As Integer = 0
+    Private stepValue As Integer = 0
     Private curCnt As Integer = 0
     Private selCnt As Integer = 0
     Private myThread As Threading.Thread
@@ -119,16 +119,16 @@ Public Class frm_action
                 Exit Sub
             End If
 
-            Dim flag As Boolean = False
+            Dim anySelected As Boolean = False
 
             'If atleast one recipient is selected
             For i = 0 To dgvCSVData.Rows.Count - 1
                 If CBool(dgvCSVData.Rows(i).Cells(0).Value) Then
-                    flag = True
+                    anySelected = True
                     Exit For
                 End If
             Next
-            If flag = False Then
+            If anySelected = False Then
                 MsgBox("Select atleast a recipient")
                 chkAll.Checked = False
 
@@ -212,7 +212,7 @@ Public Class frm_action
     End Function
     Public Function getModifiedContent(ByVal content As String, ByVal from As String, ByVal toWhom As String)
         Dim dSet As New DataSet
-        Dim temp As String
+        Dim cell As String
         dSet.ReadXml(defaultDataPath & System.IO.Path.GetFileNameWithoutExtension(csvPath) & ".xml")
         Try
             ' $Month$ becomes the abbreviated month name and $Year$ the four-digit year, both
@@ -228,18 +228,18 @@ Public Class frm_action
         Catch ex As Exception
         End Try
         For j As Integer = 0 To dSet.Tables(0).Columns.Count - 1
-            temp = CStr(dSet.Tables(0).Rows(0).Item(j))
+            cell = CStr(dSet.Tables(0).Rows(0).Item(j))
             Dim start As Integer
             Dim finish As Integer
             Dim field As String
 
             ' The address column is the first column whose first data row contains "@", so the CSV
             ' needs at least one data row.
-            If temp.Contains("@") Then
+            If cell.Contains("@") Then
                 For i As Integer = 0 To dSet.Tables(0).Rows.Count - 1
-                    temp = CStr(dSet.Tables(0).Rows(i).Item(j))
+                    cell = CStr(dSet.Tables(0).Rows(i).Item(j))
                     ' The recipient's own row: "joann@x" does not stand for "ann@x".
-                    If temp = toWhom Then
+                    If cell = toWhom Then
                         ' A "$" with no closing "$", such as a price, ends the search and stays as it is.
                         While content.IndexOf("$") <> -1
                             start = content.IndexOf("$")
@@ -268,12 +268,11 @@ Public Class frm_action
         Dim csvReader As IO.StreamReader = Nothing
         Dim nameReader As IO.StreamReader = Nothing
         Dim RowText As String = String.Empty
-        Dim array2() As String = Nothing
-        Dim secondPass As Array = Nothing
-        Dim firstPass As Boolean = False
+        Dim fields() As String = Nothing
+        Dim headers As Array = Nothing
+        Dim headerRead As Boolean = False
         Dim filePath As String
         Dim writer As Xml.XmlTextWriter = Nothing
-        Dim flag As Boolean = False
         Try
             csvReader = New IO.StreamReader(csvPath, System.Text.Encoding.Default)
             ' CheckName is given its own reader, so csvReader still starts at the header line.
@@ -299,21 +298,21 @@ Public Class frm_action
             Dim rowCount As Integer = 0
             Do
                 RowText = csvReader.ReadLine
-                If firstPass = False Then
+                If headerRead = False Then
                     ' The first line is the header. A quoted field keeps its commas.
-                    secondPass = controlManipulation.splitCsvLine(RowText)
-                    firstPass = True
+                    headers = controlManipulation.splitCsvLine(RowText)
+                    headerRead = True
                 Else
                     writer.WriteStartElement("Row")
                     writer.WriteAttributeString("id", rowCount)
-                    array2 = controlManipulation.splitCsvLine(RowText)
+                    fields = controlManipulation.splitCsvLine(RowText)
                     ' A data line with more fields than the header throws here, and the import
                     ' stops at that row.
-                    For k As Integer = 0 To array2.Length - 1
+                    For k As Integer = 0 To fields.Length - 1
                         ' Spaces and quotes are removed from header names. "First Name" becomes
                         ' <FirstName>, so a template must write $FirstName$.
-                        Dim name As String = (secondPass.GetValue(k)).ToString.Replace(" ", "")
-                        writer.WriteElementString(name.Replace(Chr(34), ""), array2.GetValue(k))
+                        Dim name As String = (headers.GetValue(k)).ToString.Replace(" ", "")
+                        writer.WriteElementString(name.Replace(Chr(34), ""), fields.GetValue(k))
                     Next
                     writer.WriteEndElement()
                     rowCount = rowCount + 1
@@ -373,7 +372,7 @@ Public Class frm_action
     End Sub
     Public Sub check_selected()
         Dim fileDir As New IO.DirectoryInfo(folderPath)
-        Dim temp As Boolean = False
+        Dim fileFound As Boolean = False
         Dim newMailNode As Xml.XmlElement
         Dim report_docs As New Xml.XmlDocument
         Dim mailReportNode As Xml.XmlElement
@@ -421,43 +420,43 @@ Public Class frm_action
             Next
             ' selCnt is at least 1 because btnOK_Click requires one selected row. With 3 selected
             ' rows, 100 / 3 gives 33.
-            stepVAlue = 100 / selCnt
+            stepValue = 100 / selCnt
             For j As Integer = 0 To dgvCSVData.Rows.Count - 1
                 ' This is called once for every row, selected or not, with Maximum equal to the
                 ' row count, so the bar fills after the last row.
-                playeProgressbar(dgvCSVData.Rows.Count)
+                playProgressbar(dgvCSVData.Rows.Count)
                 For k = 0 To fileDir.GetFiles.Length - 1
                     If CBool(dgvCSVData.Rows(j).Cells(0).Value) Then
-                        Dim temp1 As String = (dgvCSVData.Rows(j).Cells(3).Value.ToString.Split("@").GetValue(0))
-                        Dim temp2 As String
+                        Dim mailPrefix As String = (dgvCSVData.Rows(j).Cells(3).Value.ToString.Split("@").GetValue(0))
+                        Dim filePrefix As String
                         If fileDir.GetFiles.GetValue(k).ToString.Contains("_") Then
-                            temp2 = System.IO.Path.GetFileNameWithoutExtension(fileDir.GetFiles.GetValue(k).ToString).Split("_").GetValue(0)
+                            filePrefix = System.IO.Path.GetFileNameWithoutExtension(fileDir.GetFiles.GetValue(k).ToString).Split("_").GetValue(0)
                         Else
-                            temp2 = (System.IO.Path.GetFileNameWithoutExtension(fileDir.GetFiles.GetValue(k).ToString))
+                            filePrefix = (System.IO.Path.GetFileNameWithoutExtension(fileDir.GetFiles.GetValue(k).ToString))
                         End If
 
 
-                        If temp1 = temp2 Then
+                        If mailPrefix = filePrefix Then
                             UpdateStatus("Sending mail to " & dgvCSVData.Rows(j).Cells(1).Value)
                             send_mail(dgvCSVData.Rows(j).Cells(1).Value, dgvCSVData.Rows(j).Cells(3).Value, fileDir.GetFiles.GetValue(k).Name, txtFrom.Text, _
                             txtSubject.Text, _
                             txtMailContent.Text, dgvCSVData.Rows(j).Cells(2).Value)
-                            temp = True
+                            fileFound = True
 
                             ' The history entry depends only on the file existing. send_mail
                             ' catches its own errors, so a failed send is still recorded here.
                             If IO.File.Exists(folderPath & "\" & fileDir.GetFiles.GetValue(k).Name) Then
-                                write_childnodes(mailsNode, temp2, report_docs, dgvCSVData.Rows(j).Cells(3).Value)
+                                write_childnodes(mailsNode, filePrefix, report_docs, dgvCSVData.Rows(j).Cells(3).Value)
                             End If
 
                             Exit For
-                        ElseIf temp = False And k = (fileDir.GetFiles.Length - 1) Then
-                            UpdateStatus("File doesn't exist for " & temp1)
+                        ElseIf fileFound = False And k = (fileDir.GetFiles.Length - 1) Then
+                            UpdateStatus("File doesn't exist for " & mailPrefix)
 
                             ' This pauses the worker thread for one second, with the message
                             ' showing, before it moves on.
                             Threading.Thread.Sleep(1000)
-                            temp = False
+                            fileFound = False
                         End If
                     End If
 
@@ -482,11 +481,11 @@ Public Class frm_action
         End Try
     End Sub
 
-    Private Sub playeProgressbar(ByVal maximum As String)
+    Private Sub playProgressbar(ByVal maximum As String)
 
         If Me.InvokeRequired Then
 
-            Dim d As New StringParameterDelegate(AddressOf playeProgressbar)
+            Dim d As New StringParameterDelegate(AddressOf playProgressbar)
 
             Me.BeginInvoke(d, New Object() {maximum})
 
@@ -577,9 +576,9 @@ Public Class frm_action
         child_node.InnerText = mail
         parent.AppendChild(child_node)
     End Sub
-    Public Sub send_mail(ByVal name As String, ByVal toWhom As String, ByVal documet_name As String, ByVal from As String, ByVal subject As String, ByVal content As String, ByVal isAttach As Integer)
+    Public Sub send_mail(ByVal name As String, ByVal toWhom As String, ByVal document_name As String, ByVal from As String, ByVal subject As String, ByVal content As String, ByVal isAttach As Integer)
         Try
-            If Not System.IO.File.Exists(folderPath & "\" & documet_name) Then
+            If Not System.IO.File.Exists(folderPath & "\" & document_name) Then
                 UpdateStatus("File doesn't exist for " & name)
                 Exit Sub
             End If
@@ -592,7 +591,7 @@ Public Class frm_action
             ' An Attachment cell that was never clicked holds Nothing, which converts to 0 here,
             ' so the document is not attached. One ticked by hand holds True on Mono (-1 here).
             If CBool(isAttach) Then
-                Dim attach As New System.Net.Mail.Attachment(folderPath & "\" & documet_name)
+                Dim attach As New System.Net.Mail.Attachment(folderPath & "\" & document_name)
                 m.Attachments.Add(attach)
                 attach = Nothing
             End If
@@ -618,30 +617,30 @@ Public Class frm_action
         End Try
     End Sub
 
-    Public Sub CreateGrid(ByVal csvpath As String)
+    Public Sub CreateGrid(ByVal xmlPath As String)
 
         Dim ds As New DataSet
-        Dim check_col As New DataGridViewCheckBoxColumn
+        Dim attachment_col As New DataGridViewCheckBoxColumn
         Dim name_col As New DataGridViewTextBoxColumn
         Dim mail_col As New DataGridViewTextBoxColumn
-        Dim attachment_col As New DataGridViewCheckBoxColumn
-        Dim mail As String
+        Dim check_col As New DataGridViewCheckBoxColumn
+        Dim mailColumn As String
         Try
             dgvCSVData.Columns.Clear()
             ' TrueValue 1 and FalseValue 0 are what let other code test a cell with "Value = 1". A
             ' cell never clicked holds Nothing, which tests as not 1.
-            attachment_col.FalseValue = 0
-            attachment_col.TrueValue = 1
             check_col.FalseValue = 0
             check_col.TrueValue = 1
+            attachment_col.FalseValue = 0
+            attachment_col.TrueValue = 1
 
-            ' The columns are added as attachment_col, name_col, check_col, mail_col, but the
+            ' The columns are added as check_col, name_col, attachment_col, mail_col, and the
             ' headers below make index 0 "Select" and index 2 "Attachment". Other code reads
             ' Cells(0) as selected, Cells(1) as name, Cells(2) as attach and Cells(3) as address,
             ' so keep this order and these indices together.
-            dgvCSVData.Columns.Add(attachment_col)
-            dgvCSVData.Columns.Add(name_col)
             dgvCSVData.Columns.Add(check_col)
+            dgvCSVData.Columns.Add(name_col)
+            dgvCSVData.Columns.Add(attachment_col)
             dgvCSVData.Columns.Add(mail_col)
 
 
@@ -657,15 +656,15 @@ Public Class frm_action
                 dgvCSVData.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
             Next
 
-            ds.ReadXml(csvpath)
+            ds.ReadXml(xmlPath)
 
-            mail = check_mailexist(csvpath)
+            mailColumn = check_mailexist(xmlPath)
             For j As Integer = 0 To ds.Tables(0).Rows.Count - 1
                 dgvCSVData.Rows.Add()
                 ' The XML needs a "Name" element, and the address column name comes from
                 ' check_mailexist.
                 dgvCSVData.Rows(j).Cells(1).Value = ds.Tables(0).Rows(j).Item("Name")
-                dgvCSVData.Rows(j).Cells(3).Value = ds.Tables(0).Rows(j).Item(mail)
+                dgvCSVData.Rows(j).Cells(3).Value = ds.Tables(0).Rows(j).Item(mailColumn)
             Next
             ds.Dispose()
         Catch ex As Exception
