@@ -11,7 +11,7 @@ Imports System.Drawing.Printing
 Public Class frmPrint
     Dim folderPath As String
     Dim csvPath As String
-    Dim stepVAlue As Integer = 0
+    Dim stepValue As Integer = 0
     Private Sub btn_select_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_select.Click
         Try
             Dim fb As New FolderBrowserDialog()
@@ -87,16 +87,16 @@ Public Class frmPrint
                 Exit Sub
             End If
             frmOpenTemplate.SetPrinter(ComboBox1.SelectedItem)
-            Dim indexValue As Boolean = False
+            Dim anySelected As Boolean = False
             For i As Integer = 0 To dgvCSVData.Rows.Count - 1
                 ' A ticked box stores 1, matching the TrueValue set in CreateGrid; Mono's grid stores
                 ' a click's tick as True.
                 If CBool(dgvCSVData.Rows(i).Cells(0).Value) Then
-                    indexValue = True
+                    anySelected = True
                     Exit For
                 End If
             Next
-            If Not indexValue Then
+            If Not anySelected Then
                 MsgBox("Select atleast a recipient")
                 chkAll.Checked = False
                 Exit Sub
@@ -145,9 +145,8 @@ Public Class frmPrint
             End If
         Next
     End Sub
-    Sub CreateGrid(ByVal csvpath As String)
-        Dim CSV_Output As New DataSet
-        Dim cmailColumn As New DataGridViewCheckBoxColumn
+    Sub CreateGrid(ByVal xmlPath As String)
+        Dim ds As New DataSet
         Dim nameColumn, emailColumn As New DataGridViewTextBoxColumn
         Dim chkColumn As New DataGridViewCheckBoxColumn
         Try
@@ -170,14 +169,14 @@ Public Class frmPrint
             For index As Integer = 0 To dgvCSVData.Columns.Count - 1
                 dgvCSVData.Columns(index).SortMode = DataGridViewColumnSortMode.NotSortable
             Next
-            CSV_Output.ReadXml(csvpath)
-            Dim email As String = util.check_mailexist(csvpath)
-            For i As Integer = 0 To CSV_Output.Tables(0).Rows.Count - 1
+            ds.ReadXml(xmlPath)
+            Dim mailColumn As String = util.check_mailexist(xmlPath)
+            For i As Integer = 0 To ds.Tables(0).Rows.Count - 1
                 dgvCSVData.Rows.Add()
-                dgvCSVData.Rows(i).Cells(1).Value = CSV_Output.Tables(0).Rows(i).Item("Name")
-                dgvCSVData.Rows(i).Cells(2).Value = CSV_Output.Tables(0).Rows(i).Item(email)
+                dgvCSVData.Rows(i).Cells(1).Value = ds.Tables(0).Rows(i).Item("Name")
+                dgvCSVData.Rows(i).Cells(2).Value = ds.Tables(0).Rows(i).Item(mailColumn)
             Next
-            CSV_Output.Dispose()
+            ds.Dispose()
         Catch ex As Exception
             util.UpdateLogFile("", "", ex.ToString)
 
@@ -186,81 +185,80 @@ Public Class frmPrint
 
 
     Function writeCSVXML() As Boolean
-        Dim Count As Integer = 0
-        Dim bolColum As Boolean = False
-        Dim linestr As String = String.Empty
-        Dim cells As Array = Nothing
-        Dim lables As Array = Nothing
-        Dim WriteXml As XmlTextWriter = Nothing
-        Dim CSVSR As StreamReader = Nothing
+        Dim rowCount As Integer = 0
+        Dim headerRead As Boolean = False
+        Dim line As String = String.Empty
+        Dim headers As Array = Nothing
+        Dim fields As Array = Nothing
+        Dim writer As XmlTextWriter = Nothing
+        Dim csvReader As StreamReader = Nothing
         Dim nameReader As StreamReader = Nothing
-        Dim isDefaultXSLAvailable As Boolean = False
 
         Try
-            CSVSR = New StreamReader(csvPath, System.Text.Encoding.Default)
+            csvReader = New StreamReader(csvPath, System.Text.Encoding.Default)
             nameReader = New StreamReader(csvPath, System.Text.Encoding.Default)
             If Not frmOpenTemplate.CheckName(nameReader) Then
                 MsgBox("CSV file does't contain Name field")
                 Exit Function
             End If
             Dim path As String = util.defaultDataPath + System.IO.Path.GetFileNameWithoutExtension(csvPath) + ".xml"
-            WriteXml = New XmlTextWriter(path, System.Text.Encoding.UTF8)
-            WriteXml.Formatting = Formatting.Indented
-            WriteXml.WriteProcessingInstruction("xml", "version='1.0' encoding='UTF-8'")
-            WriteXml.Close()
+            writer = New XmlTextWriter(path, System.Text.Encoding.UTF8)
+            writer.Formatting = Formatting.Indented
+            writer.WriteProcessingInstruction("xml", "version='1.0' encoding='UTF-8'")
+            writer.Close()
 
-            WriteXml = New XmlTextWriter(path, Nothing)
-            WriteXml.WriteStartDocument()
+            writer = New XmlTextWriter(path, Nothing)
+            writer.WriteStartDocument()
 
             ' The root element is the CSV file name with spaces removed, made a valid element name
             ' where it is not.
-            WriteXml.WriteStartElement(XmlConvert.EncodeLocalName(System.IO.Path.GetFileNameWithoutExtension(csvPath).ToString().Replace(" ", "")))
+            writer.WriteStartElement(XmlConvert.EncodeLocalName(System.IO.Path.GetFileNameWithoutExtension(csvPath).ToString().Replace(" ", "")))
 
 
             Do
 
-                linestr = CSVSR.ReadLine
+                line = csvReader.ReadLine
 
                 ' The first line is the header. Its fields, with spaces and quotes removed, become
                 ' the element names of every row.
-                If Not bolColum Then
-                    cells = util.controlManipulation.splitCsvLine(linestr)
-                    bolColum = True
+                If Not headerRead Then
+                    headers = util.controlManipulation.splitCsvLine(line)
+                    headerRead = True
                 Else
-                    WriteXml.WriteStartElement("Row")
+                    writer.WriteStartElement("Row")
                     ' Row ids count data rows from 0, skipping the header.
-                    WriteXml.WriteAttributeString("id", Count)
-                    lables = util.controlManipulation.splitCsvLine(linestr)
-                    Dim lablevalue As String
+                    writer.WriteAttributeString("id", rowCount)
+                    fields = util.controlManipulation.splitCsvLine(line)
+                    Dim name As String
                     ' A row with more fields than the header throws here and is logged. A row with
                     ' fewer fields just leaves out the trailing elements. A quoted field keeps its
                     ' commas.
-                    For index = 0 To lables.Length - 1
-                        lablevalue = cells.GetValue(index).ToString().Replace(" ", "")
-                        WriteXml.WriteElementString(lablevalue.Replace("""", ""), lables.GetValue(index))
+                    For index = 0 To fields.Length - 1
+                        name = headers.GetValue(index).ToString().Replace(" ", "")
+                        writer.WriteElementString(name.Replace("""", ""), fields.GetValue(index))
 
                     Next
-                    WriteXml.WriteEndElement()
-                    Count += 1
+                    writer.WriteEndElement()
+                    rowCount += 1
                 End If
-            Loop Until CSVSR.EndOfStream
-            WriteXml.WriteEndElement()
-            WriteXml.WriteEndDocument()
+            Loop Until csvReader.EndOfStream
+            writer.WriteEndElement()
+            writer.WriteEndDocument()
 
-            WriteXml.Close()
-            CSVSR.Dispose()
+            writer.Close()
+            csvReader.Dispose()
             Return True
-        Catch NotDir As IO.IOException
+        Catch ioEx As IO.IOException
 
             MsgBox("File is already in use")
 
         Catch ex As Exception
             util.UpdateLogFile("", "", ex.ToString)
         Finally
-            If WriteXml IsNot Nothing Then WriteXml.Close()
+            If writer IsNot Nothing Then writer.Close()
             If nameReader IsNot Nothing Then nameReader.Close()
-            If CSVSR IsNot Nothing Then CSVSR.Close()
-            CSVSR = Nothing
+            If csvReader IsNot Nothing Then csvReader.Close()
+            csvReader = Nothing
 
         End Try
     End Function
@@ -269,10 +267,10 @@ Public Class frmPrint
             Me.Refresh()
             ' Capped at 99 so the step loop never shows completion; check_selected sets 100 once
             ' every row is done.
-            If pbar.Value + (stepVAlue) >= maximum Then
+            If pbar.Value + (stepValue) >= maximum Then
                 pbar.Value = 99
             Else
-                pbar.Value += (stepVAlue)
+                pbar.Value += (stepValue)
             End If
 
             pbar.Refresh()
@@ -297,7 +295,7 @@ Public Class frmPrint
             Next
             ' Needs at least one ticked row, which btnOK_Click checks first. 100 / selected is a
             ' Double that is rounded on assignment: 3 ticked gives 33, 7 ticked gives 14.
-            stepVAlue = 100 / selected
+            stepValue = 100 / selected
             pbar.Minimum = 0
             pbar.Maximum = 100
             Me.pnlProcess.Visible = True
@@ -308,9 +306,9 @@ Public Class frmPrint
                 If CBool(dgvCSVData.Rows(i).Cells(0).Value) Then
                     ' Grid row i and XML row i are in the same order, because CreateGrid adds one
                     ' grid row per XML row in sequence. That is why i is passed as the row index.
-                    Dim file_to_upload As String = folderPath + "\" + GetFilename(folderPath, util.get_mail(util.defaultDataPath + System.IO.Path.GetFileNameWithoutExtension(csvPath) + ".xml", i))
-                    If System.IO.File.Exists(file_to_upload) Then
-                        RunExecutable(dgvCSVData.Rows(i).Cells(1).Value, file_to_upload)
+                    Dim fileToPrint As String = folderPath + "\" + GetFilename(folderPath, util.get_mail(util.defaultDataPath + System.IO.Path.GetFileNameWithoutExtension(csvPath) + ".xml", i))
+                    If System.IO.File.Exists(fileToPrint) Then
+                        RunExecutable(dgvCSVData.Rows(i).Cells(1).Value, fileToPrint)
                     Else
                         MsgBox("File Does't Exist For " & dgvCSVData.Rows(i).Cells(1).Value)
                     End If
@@ -340,7 +338,6 @@ Public Class frmPrint
         Dim dirInfo As New DirectoryInfo(path)
         ' Get all the files in specified folder
         Dim sMatchValue As String = ""
-        Dim sMatchFilename As String
         For index = 0 To dirInfo.GetFiles.Length - 1
             ' Only the part before the first underscore (or the extension) is compared, so
             ' "abc_x.pdf" and "abc.pdf" match the value "abc" alone.
@@ -354,8 +351,7 @@ Public Class frmPrint
             ' Returns the first match in directory order. If nothing matches, the result is
             ' Nothing, so the caller's path ends in "\" and fails its File.Exists check.
             If sMatchValue = match Then
-                sMatchFilename = dirInfo.GetFiles.GetValue(index).Name
-                Return sMatchFilename
+                Return dirInfo.GetFiles.GetValue(index).Name
             End If
         Next
 
@@ -380,12 +376,11 @@ Public Class frmPrint
         Next
         ComboBox1.Visible = True
         lblPrinter.Visible = True
-        Dim pd As New Drawing.Printing.PrintDocument
         If ComboBox1.Items.Count > 0 Then ComboBox1.SelectedIndex = 0
 
     End Sub
 
-    Sub RunExecutable(ByVal name As String, ByVal documet_name As String)
+    Sub RunExecutable(ByVal name As String, ByVal document_name As String)
 
         Try
 
@@ -396,7 +391,7 @@ Public Class frmPrint
             ' The reader named above is handed the file to print (Mono's shell execution of a
             ' document reaches no application). Mono's argument parsing takes "\" as an escape.
             documentPrint.StartInfo.Verb = "Print"
-            documentPrint.StartInfo.Arguments = """" & documet_name.Replace("\", "/") & """"
+            documentPrint.StartInfo.Arguments = """" & document_name.Replace("\", "/") & """"
             documentPrint.Start()
             ' Waits four seconds so the associated viewer can spool the file before its window is
             ' asked to close. Each printed recipient blocks the UI for about that long.
