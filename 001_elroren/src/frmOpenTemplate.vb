@@ -107,11 +107,11 @@ Public Class frmOpenTemplate
     End Sub
 
     Private Delegate Sub StringParameterDelegate(ByVal value As String)
-    Private Sub playeProgressbar(ByVal maximum As String)
+    Private Sub playProgressbar(ByVal maximum As String)
         ' Called from the PDF thread, this call is queued onto the UI thread and returns without
         ' waiting.
         If Me.InvokeRequired Then
-            Dim d As New StringParameterDelegate(AddressOf playeProgressbar)
+            Dim d As New StringParameterDelegate(AddressOf playProgressbar)
             Dim args(0) As Object
             args(0) = maximum
             Me.BeginInvoke(d, args)
@@ -153,7 +153,6 @@ Public Class frmOpenTemplate
         Dim fieldArray As New ArrayList
         Dim dt As New DataSet
         Dim RowIndex As Integer
-        Dim sourceReader As StreamReader = Nothing
         RowIndex = 0
         Dim PdfFilePath As String
         Dim doc_xml As New Xml.XmlDocument
@@ -166,18 +165,18 @@ Public Class frmOpenTemplate
             For i = 0 To dt.Tables(0).Columns.Count() - 1
                 fieldArray.Add(dt.Tables(0).Columns(i).ColumnName)
             Next
-            Dim FieldS As String
+            Dim mailField As String
             ' The mail column is the first column whose value in the first data row contains "@".
             ' Recipients are matched by that column, and the file names come from it.
-            FieldS = check_mailexist(controlManipulation.defaultDataPath & Path.GetFileNameWithoutExtension(csvPath) & ".xml")
+            mailField = check_mailexist(controlManipulation.defaultDataPath & Path.GetFileNameWithoutExtension(csvPath) & ".xml")
             doc_xml.Load(AppDomain.CurrentDomain.BaseDirectory & "DataFiles\file_report.xml")
-            Dim nodes As Xml.XmlElement = doc_xml.SelectSingleNode("/Report")
+            Dim reportNode As Xml.XmlElement = doc_xml.SelectSingleNode("/Report")
             Dim row_node As Xml.XmlElement = doc_xml.CreateElement("row")
             ' The new row's id is one more than the last row's, so it stays unique after rows are
             ' deleted. For example, runs 0, 1 and 2 give id 3, and so do runs 1 and 2.
-            row_node.SetAttribute("id", controlManipulation.nextRowId(nodes))
+            row_node.SetAttribute("id", controlManipulation.nextRowId(reportNode))
             write_report(row_node, doc_xml)
-            Dim child As Xml.XmlElement = doc_xml.CreateElement("Files")
+            Dim filesNode As Xml.XmlElement = doc_xml.CreateElement("Files")
             ' Assigning to an Integer rounds half to even: 3 recipients give 33, 8 give 12. An
             ' empty list gives infinity, which fails the Integer conversion and sends control to
             ' the catch before any file is written.
@@ -191,7 +190,7 @@ Public Class frmOpenTemplate
 
                 ' Only rows whose mail value exactly equals an entry in the list, case included,
                 ' produce a PDF.
-                If (IsMatched(dt.Tables(0).Rows(RowIndex).Item(FieldS).ToString, selectRecipientList)) Then
+                If (IsMatched(dt.Tables(0).Rows(RowIndex).Item(mailField).ToString, selectRecipientList)) Then
 
 
                     If rt.Rtf Is Nothing Then
@@ -204,22 +203,22 @@ Public Class frmOpenTemplate
                     ' OpenTemplate must have run first.
                     Me.doc = wordApp.Documents.Open(Application.StartupPath & "\copy.docx")
                     For c As Integer = 1 To doc.Paragraphs.Count
-                        Dim Strtest = doc.Paragraphs(c).Range.Text
+                        Dim paragraphText = doc.Paragraphs(c).Range.Text
                         Dim reg As Regex
                         For FieldIndex = 0 To fieldArray.Count() - 1
                             reg = New Regex("\$" & fieldArray(FieldIndex).ToString.ToLower & "\$", RegexOptions.IgnoreCase)
-                            Dim mc As MatchCollection = reg.Matches(Strtest.ToLower)
+                            Dim mc As MatchCollection = reg.Matches(paragraphText.ToLower)
                             If mc.Count > 0 Then
                                 ' The match test ignores case, but Replace only substitutes the
                                 ' placeholder spelled exactly as the column name. The value comes
                                 ' from column FieldIndex of the row, which lines up with
                                 ' fieldArray because both are read from the same table in the same
                                 ' order.
-                                Strtest = Strtest.Replace("$" & fieldArray(FieldIndex) & "$", dt.Tables(0).Rows(RowIndex).Item(FieldIndex).ToString)
-                                ' Strtest keeps the trailing paragraph mark read from Range.Text,
+                                paragraphText = paragraphText.Replace("$" & fieldArray(FieldIndex) & "$", dt.Tables(0).Rows(RowIndex).Item(FieldIndex).ToString)
+                                ' paragraphText keeps the trailing paragraph mark read from Range.Text,
                                 ' so writing it back leaves the paragraph count unchanged for the
                                 ' loop over c.
-                                doc.Paragraphs(c).Range.Text = Strtest
+                                doc.Paragraphs(c).Range.Text = paragraphText
 
                             End If
 
@@ -240,16 +239,16 @@ Public Class frmOpenTemplate
                         doc.SaveAs(destination & "\CDGPDF\" & get_mail(controlManipulation.defaultDataPath & Path.GetFileNameWithoutExtension(csvPath) & ".xml", RowIndex) & ".pdf", Word.WdSaveFormat.wdFormatPDF)
                         PdfFilePath = destination & "\CDGPDF\" & get_mail(controlManipulation.defaultDataPath & Path.GetFileNameWithoutExtension(csvPath) & ".xml", RowIndex) & ".pdf"
                     End If
-                    playeProgressbar(100)
+                    playProgressbar(100)
                     ' The report stores the file name without its folder or the .pdf extension.
-                    write_childnodes(child, Path.GetFileNameWithoutExtension(PdfFilePath), doc_xml)
+                    write_childnodes(filesNode, Path.GetFileNameWithoutExtension(PdfFilePath), doc_xml)
                     doc.Close()
                     doc = Nothing
                     wordApp.Quit()
                     wordApp = Nothing
                 End If
             Next
-            row_node.AppendChild(child)
+            row_node.AppendChild(filesNode)
             doc_xml.DocumentElement.AppendChild(row_node)
             ' The report is saved only once, after all recipients. An exception inside the loop
             ' skips this save, so none of that run's files are recorded.
@@ -325,7 +324,7 @@ Public Class frmOpenTemplate
         Try
 
             Dim fieldName As String
-            Dim Pvalue As Integer = 2
+            Dim percent As Integer = 2
             pnlProgress.Visible = True
             Me.Refresh()
             lblWordTmpl.Text = "Opening CSV File"
@@ -338,11 +337,11 @@ Public Class frmOpenTemplate
             pgBar.Refresh()
             sourceReader = New StreamReader(csvPath, System.Text.Encoding.Default)
             Dim totalRows As Integer
-            Dim csvValue As String = String.Empty
-            Dim targetArray As Array
-            Dim filedsNameArray As Array = Nothing
-            targetArray = Nothing
-            Dim readCSVFile As Boolean = False
+            Dim line As String = String.Empty
+            Dim headers As Array
+            Dim fields As Array = Nothing
+            headers = Nothing
+            Dim headerRead As Boolean = False
 
             Dim resultXmlWriter As XmlTextWriter = Nothing
             Dim xmlFilePath = controlManipulation.defaultDataPath & Path.GetFileNameWithoutExtension(csvPath) & ".xml"
@@ -362,25 +361,25 @@ Public Class frmOpenTemplate
             ' name where it is not (e.g. one starting with a digit or holding parentheses).
             resultXmlDoc.WriteStartElement(XmlConvert.EncodeLocalName(Path.GetFileNameWithoutExtension(csvPath).ToString.Replace(" ", "")))
             Do
-                csvValue = sourceReader.ReadLine()
-                If readCSVFile = False Then
+                line = sourceReader.ReadLine()
+                If headerRead = False Then
                     ' The first line is the header. Values are split on commas outside quotes,
                     ' and lose their enclosing quotes.
-                    targetArray = controlManipulation.splitCsvLine(csvValue)
-                    readCSVFile = True
+                    headers = controlManipulation.splitCsvLine(line)
+                    headerRead = True
                 Else
                     resultXmlDoc.WriteStartElement("Row")
                     resultXmlDoc.WriteAttributeString("id", totalRows)
-                    filedsNameArray = controlManipulation.splitCsvLine(csvValue)
+                    fields = controlManipulation.splitCsvLine(line)
                     ' A data line with more values than the header has names throws, and the
                     ' conversion stops.
-                    For index As Integer = 0 To filedsNameArray.Length - 1
+                    For index As Integer = 0 To fields.Length - 1
                         ' Header names lose quotes and spaces to become XML element names, so a
                         ' column "First Name" becomes FirstName and the template must use
                         ' $FirstName$, in any case.
-                        fieldName = targetArray.GetValue(index).ToString.Replace(ControlChars.Quote, "")
+                        fieldName = headers.GetValue(index).ToString.Replace(ControlChars.Quote, "")
                         fieldName = fieldName.Replace(" ", "")
-                        resultXmlDoc.WriteElementString(fieldName.Replace(ControlChars.Quote, ""), filedsNameArray.GetValue(index))
+                        resultXmlDoc.WriteElementString(fieldName.Replace(ControlChars.Quote, ""), fields.GetValue(index))
                     Next
                     resultXmlDoc.WriteEndElement()
                     totalRows += 1
@@ -388,8 +387,8 @@ Public Class frmOpenTemplate
                 ' Each CSV line advances the bar 2 percent regardless of file length. PerformStep
                 ' stops at the bar's maximum.
                 pgBar.PerformStep()
-                Pvalue += 2
-                lblPerc.Text = Pvalue & "%"
+                percent += 2
+                lblPerc.Text = percent & "%"
                 lblPerc.Refresh()
             Loop Until sourceReader.EndOfStream
             resultXmlDoc.WriteEndElement()
@@ -424,10 +423,10 @@ Public Class frmOpenTemplate
     ''' <summary>
     ''' When no entry matches, the function falls through and returns False, the Boolean default.
     ''' </summary>
-    Public Function IsMatched(ByVal str As String, ByVal selectRecipientList As ArrayList) As Boolean
+    Public Function IsMatched(ByVal mail As String, ByVal selectRecipientList As ArrayList) As Boolean
 
         For i = 0 To selectRecipientList.Count - 1
-            If selectRecipientList(i).ToString = str Then
+            If selectRecipientList(i).ToString = mail Then
                 Return True
             End If
 
@@ -437,10 +436,10 @@ Public Class frmOpenTemplate
     End Function
     Public Function CheckName(ByVal readerCSV As StreamReader) As Boolean
         Dim res As Boolean = False
-        Dim t As String = readerCSV.ReadLine()
-        Dim data As Array = controlManipulation.splitCsvLine(t)
-        For i As Integer = 0 To data.Length - 1
-            If data.GetValue(i).ToString.StartsWith("name", StringComparison.CurrentCultureIgnoreCase) = True Then
+        Dim headerLine As String = readerCSV.ReadLine()
+        Dim headers As Array = controlManipulation.splitCsvLine(headerLine)
+        For i As Integer = 0 To headers.Length - 1
+            If headers.GetValue(i).ToString.StartsWith("name", StringComparison.CurrentCultureIgnoreCase) = True Then
                 res = True
                 readerCSV.Close()
                 Return res
@@ -479,8 +478,8 @@ Public Class frmOpenTemplate
         Try
             dt.ReadXml(data_path)
             For i As Integer = 0 To dt.Tables(0).Columns.Count - 1
-                Dim temp As Array = dt.Tables(0).Rows(index).Item(dt.Tables(0).Columns.IndexOf(check_mailexist(data_path))).ToString.Split("@")
-                Return temp.GetValue(0)
+                Dim mailParts As Array = dt.Tables(0).Rows(index).Item(dt.Tables(0).Columns.IndexOf(check_mailexist(data_path))).ToString.Split("@")
+                Return mailParts.GetValue(0)
             Next
         Catch ex As Exception
         Finally
@@ -549,13 +548,13 @@ Public Class frmOpenTemplate
         Thread.Sleep(1000)
         If csvPath <> "" And csvOpened = True Then
             writeCSVXML()
-            Dim p As String = controlManipulation.defaultDataPath & Path.GetFileNameWithoutExtension(csvPath) & ".xml"
-            If Not File.Exists(p) Then
+            Dim xmlPath As String = controlManipulation.defaultDataPath & Path.GetFileNameWithoutExtension(csvPath) & ".xml"
+            If Not File.Exists(xmlPath) Then
                 csvPath = ""
                 frm_mdides.GeneratePDFToolStripMenuItem.Enabled = False
                 Return
             End If
-            If controlManipulation.check_mailexist(p) = "" Then
+            If controlManipulation.check_mailexist(xmlPath) = "" Then
                 MessageBox.Show("Excel files does't contain Mail ID")
                 csvPath = "" : Return
             End If
