@@ -7,12 +7,12 @@ Imports System.Xml
 ''' </summary>
 Public Class frm_createcsv
 
-    Dim low_score_style As New DataGridViewCellStyle
+    Dim headerStyle As New DataGridViewCellStyle
     Dim readerCSV As StreamReader
     Dim readerDocument As StreamReader
     Dim strFolderPath As String
     Dim csvPath As String
-    Dim ColumHeaderRow As DataGridViewRow
+    Dim ColumnHeaderRow As DataGridViewRow
 
     ''' <summary>
     ''' Closing clears the shared path held on frmDesigner.
@@ -21,12 +21,12 @@ Public Class frm_createcsv
         frmDesigner.csvPath = ""
     End Sub
 
-    Private Sub TestForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_createcsv_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Try
             DataGridView1.AutoGenerateColumns = True
-            low_score_style.ForeColor = SystemColors.WindowText
-            low_score_style.BackColor = SystemColors.ControlDark
+            headerStyle.ForeColor = SystemColors.WindowText
+            headerStyle.BackColor = SystemColors.ControlDark
 
             ' One column and one row form the header row before anything is loaded.
             DataGridView1.Columns.Add("Column1", "")
@@ -142,7 +142,7 @@ Public Class frm_createcsv
             ' fore colour applies to every cell sharing that style.
             DataGridView1.Rows(0).Cells(DataGridView1.Columns.Count - 1).Style = DataGridView1.ColumnHeadersDefaultCellStyle
             DataGridView1.Rows(0).Cells(DataGridView1.Columns.Count - 1).Style.ForeColor = Color.Blue
-            ColumHeaderRow = DataGridView1.Rows(0).Cells(DataGridView1.Columns.Count - 1).OwningRow
+            ColumnHeaderRow = DataGridView1.Rows(0).Cells(DataGridView1.Columns.Count - 1).OwningRow
             DataGridView1.Columns("Column" & DataGridView1.Columns.Count).SortMode = DataGridViewColumnSortMode.NotSortable
         Catch ex As Exception
 
@@ -275,11 +275,11 @@ Public Class frm_createcsv
     End Sub
 
     Private Sub writeXML()
-        Dim intCtr As Integer = 0
-        Dim strArr As String = String.Empty
-        Dim arrSplit As Array = Nothing
-        Dim arrHead As Array = Nothing
-        Dim bln As Boolean = False
+        Dim rowId As Integer = 0
+        Dim line As String = String.Empty
+        Dim fields As Array = Nothing
+        Dim headers As Array = Nothing
+        Dim headerRead As Boolean = False
 
         Dim write As Xml.XmlTextWriter = Nothing
         Dim xmlOut As XmlTextWriter = Nothing
@@ -301,32 +301,32 @@ Public Class frm_createcsv
             xmlOut.WriteStartElement(XmlConvert.EncodeLocalName(Path.GetFileNameWithoutExtension(Me.csvPath).ToString.Replace(" ", "")))
 
             Do
-                strArr = readerCSV.ReadLine()
+                line = readerCSV.ReadLine()
                 ' An empty file ends here before any Row element is written.
-                If strArr Is Nothing Then
+                If line Is Nothing Then
                     MsgBox("File is not not in proper format")
                     Return
                 End If
-                If Not bln Then
+                If Not headerRead Then
                     ' The first line gives the element names for all later lines.
-                    arrHead = util.controlManipulation.splitCsvLine(strArr)
-                    bln = True
+                    headers = util.controlManipulation.splitCsvLine(line)
+                    headerRead = True
                 Else
                     xmlOut.WriteStartElement("Row")
                     ' rid counts data lines from 0, so the first contact is rid 0.
-                    xmlOut.WriteAttributeString("rid", intCtr)
+                    xmlOut.WriteAttributeString("rid", rowId)
                     ' Fields are split on commas outside quotes. A data line with more fields
                     ' than the header throws at GetValue and ends in the format message.
-                    arrSplit = util.controlManipulation.splitCsvLine(strArr)
-                    Dim str As String
-                    For intCtr2 As Integer = 0 To arrSplit.Length - 1
+                    fields = util.controlManipulation.splitCsvLine(line)
+                    Dim name As String
+                    For intCtr2 As Integer = 0 To fields.Length - 1
                         ' Header text loses spaces and double quotes. For example, "First Name" in
                         ' quotes becomes FirstName. Values are written as they stand.
-                        str = arrHead.GetValue(intCtr2).ToString.Replace(" ", "")
-                        xmlOut.WriteElementString(str.Replace("""", ""), arrSplit.GetValue(intCtr2))
+                        name = headers.GetValue(intCtr2).ToString.Replace(" ", "")
+                        xmlOut.WriteElementString(name.Replace("""", ""), fields.GetValue(intCtr2))
                     Next
                     xmlOut.WriteEndElement()
-                    intCtr += 1
+                    rowId += 1
                 End If
             Loop While Not Me.readerCSV.EndOfStream
 
@@ -368,7 +368,7 @@ Public Class frm_createcsv
             For i As Integer = 0 To ds.Tables.Item(0).Columns.Count - 2
                 ' Header cells take the element names read back from the XML.
                 Me.DataGridView1.Rows(0).Cells(i).Value = ds.Tables.Item(0).Columns.Item(i).ColumnName
-                Me.DataGridView1.Rows(0).Cells(i).Style = Me.low_score_style
+                Me.DataGridView1.Rows(0).Cells(i).Style = Me.headerStyle
                 DataGridView1.Rows(0).Cells(i).Style = DataGridView1.ColumnHeadersDefaultCellStyle
             Next
 
@@ -421,9 +421,8 @@ Public Class frm_createcsv
     ''' at its default False, so nothing is saved.
     ''' </summary>
     Protected Function validateCSV() As Boolean
-        Dim bln1 As Boolean = False
-        Dim bln2 As Boolean = False
-        Dim bln3 As Boolean = False
+        Dim hasName As Boolean = False
+        Dim hasEmail As Boolean = False
         Dim arrColText As New ArrayList
 
         Try
@@ -468,10 +467,10 @@ Public Class frm_createcsv
                                 MsgBox("Special characters are not allowed in column text")
                                 validateCSV = False
                                 Exit Function
-                            ElseIf DataGridView1.SelectedCells(i).EditedFormattedValue.ToString.ToLower = "Name".ToLower And bln1 = False Then
-                                bln1 = True
-                            ElseIf DataGridView1.SelectedCells(i).EditedFormattedValue.ToString.ToLower.Contains("EMail".ToLower) And bln2 = False Then
-                                bln2 = True
+                            ElseIf DataGridView1.SelectedCells(i).EditedFormattedValue.ToString.ToLower = "Name".ToLower And hasName = False Then
+                                hasName = True
+                            ElseIf DataGridView1.SelectedCells(i).EditedFormattedValue.ToString.ToLower.Contains("EMail".ToLower) And hasEmail = False Then
+                                hasEmail = True
                                 ' Every data row in that column must contain "@". An empty cell
                                 ' fails.
                                 For j As Integer = 1 To DataGridView1.Rows.Count - 1
@@ -510,11 +509,11 @@ Public Class frm_createcsv
                 MsgBox("Please add minimum one row")
                 validateCSV = False
 
-            ElseIf Not bln1 Then
+            ElseIf Not hasName Then
                 MsgBox("Please enter a column with  text 'Name'")
                 validateCSV = False
 
-            ElseIf Not bln2 Then
+            ElseIf Not hasEmail Then
                 MsgBox("Please enter a column with  text 'EMail'")
                 validateCSV = False
             Else
