@@ -8,7 +8,7 @@ Imports elroren.util
 Public Class frm_filereport
 
     ' Variable declaration and initialization
-    Dim errorMsg As Boolean = False
+    Dim isLoading As Boolean = False
 
     ' This function used to display report in datagridview according to selected month and year in combo box.
     Public Sub display_report()
@@ -17,19 +17,19 @@ Public Class frm_filereport
         Dim doc As XmlDocument
         doc = New XmlDocument
         Dim currentnode As XmlNode
-        Dim col1 As DataGridViewTextBoxColumn
-        Dim col2 As DataGridViewTextBoxColumn
-        Dim col3 As DataGridViewTextBoxColumn
-        Dim col4 As DataGridViewTextBoxColumn
-        Dim col5 As DataGridViewLinkColumn
-        Dim col6 As DataGridViewTextBoxColumn
-        col1 = New DataGridViewTextBoxColumn
-        col2 = New DataGridViewTextBoxColumn
-        col3 = New DataGridViewTextBoxColumn
-        col4 = New DataGridViewTextBoxColumn
-        col5 = New DataGridViewLinkColumn
-        col6 = New DataGridViewTextBoxColumn
-        Dim flag As Boolean = False
+        Dim nameCol As DataGridViewTextBoxColumn
+        Dim keyCol As DataGridViewTextBoxColumn
+        Dim dateCol As DataGridViewTextBoxColumn
+        Dim timeCol As DataGridViewTextBoxColumn
+        Dim detailsCol As DataGridViewLinkColumn
+        Dim srNoCol As DataGridViewTextBoxColumn
+        nameCol = New DataGridViewTextBoxColumn
+        keyCol = New DataGridViewTextBoxColumn
+        dateCol = New DataGridViewTextBoxColumn
+        timeCol = New DataGridViewTextBoxColumn
+        detailsCol = New DataGridViewLinkColumn
+        srNoCol = New DataGridViewTextBoxColumn
+        Dim headerCreated As Boolean = False
         Try
             ' Clears a datagridview
             dgvReport.Columns.Clear()
@@ -46,17 +46,17 @@ Public Class frm_filereport
                 If currentnode.SelectSingleNode("Month").InnerText = cmb_month.SelectedIndex + 1 And currentnode.SelectSingleNode("Year").InnerText = cmb_year.SelectedItem Then
 
                     ' Condition to check whether records found or not
-                    If flag = False Then
+                    If headerCreated = False Then
                         ' Assign datagridtextbox as grid
-                        dgvReport.Columns.Add(col6)
+                        dgvReport.Columns.Add(srNoCol)
                         ' Order matters: index 4 is the Details link and index 5 the hidden key,
                         ' both read by dgvReport_CellContentClick. Columns exist only once a match
                         ' is found.
-                        dgvReport.Columns.Add(col1)
-                        dgvReport.Columns.Add(col3)
-                        dgvReport.Columns.Add(col4)
-                        dgvReport.Columns.Add(col5)
-                        dgvReport.Columns.Add(col2)
+                        dgvReport.Columns.Add(nameCol)
+                        dgvReport.Columns.Add(dateCol)
+                        dgvReport.Columns.Add(timeCol)
+                        dgvReport.Columns.Add(detailsCol)
+                        dgvReport.Columns.Add(keyCol)
                         dgvReport.Columns(0).HeaderText = "Sr.No" 'Name the first column as Sr.No
                         dgvReport.Columns(1).HeaderText = "Document Name" 'Name the second column as Document Name
                         dgvReport.Columns(2).HeaderText = "Creation Date(dd\mm\yyyy)" 'Name the third column as Creation Date(dd\mm\yyyy)
@@ -72,7 +72,7 @@ Public Class frm_filereport
                         dgvReport.Columns(5).Visible = False ' For invisible access
                         ' Set here so later matches reuse these columns and the empty-result
                         ' message is skipped.
-                        flag = True
+                        headerCreated = True
                         'Assign SortMode Not Sortable loop
                         For j As Integer = 0 To dgvReport.Columns.Count - 1
                             dgvReport.Columns.Item(j).SortMode = DataGridViewColumnSortMode.NotSortable
@@ -95,9 +95,9 @@ Public Class frm_filereport
             Next
 
             ' Condition used to check if there is any error
-            If errorMsg = False Then
+            If isLoading = False Then
                 ' Condition to check whether record found or not
-                If flag = False Then
+                If headerCreated = False Then
                     ' Shown only when nothing matched and the form is not loading; a delete that
                     ' empties the month also ends here before its success message.
                     MsgBox("No records found")
@@ -105,8 +105,8 @@ Public Class frm_filereport
             End If
             doc = Nothing
         Catch ex As Exception
-            ' Assign flag to true
-            flag = True
+            ' Assign headerCreated to true
+            headerCreated = True
             'Insert error details to log
             Call controlManipulation.UpdateLogFile("", "", ex.ToString)
         Finally
@@ -152,16 +152,16 @@ Public Class frm_filereport
     End Sub
 
     ' Defines frm_filereport Form Load process
-    Private Sub frm_mailing_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_filereport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Filling the combo boxes fires their change handlers and so display_report. This flag
         ' keeps "No records found" from showing during startup, when the year is selected before
         ' any month exists.
-        errorMsg = True
+        isLoading = True
         ' Load year
         load_yearlist()
         'Load month
         load_monthlist()
-        errorMsg = False
+        isLoading = False
     End Sub
 
     ' Change month
@@ -234,7 +234,7 @@ Public Class frm_filereport
             ' Condition to match column index
             If e.ColumnIndex = 4 Then
                 ' Declaration of variables
-                Dim flag As Boolean = False
+                Dim filesFound As Boolean = False
                 Dim doc As XmlDocument
                 doc = New XmlDocument
                 Dim currentnode As XmlNode
@@ -253,7 +253,7 @@ Public Class frm_filereport
                         currentnode = doc.DocumentElement.ChildNodes(i)
                         ' Loop used to assign value to datagridview
                         For j As Integer = 0 To currentnode.SelectSingleNode("Files").ChildNodes.Count - 1
-                            flag = True
+                            filesFound = True
                             ' Rows(j) relies on CreateGrid having emptied the grid, so row j is
                             ' the one just added.
                             elroren.frm_details.gridDetails.Rows.Add()
@@ -262,8 +262,8 @@ Public Class frm_filereport
                     End If
                 Next
 
-                ' Condition to match whether flag is true or false
-                If flag = True Then
+                ' Condition to match whether filesFound is true or false
+                If filesFound = True Then
                     ' The dialog opens only when the entry has at least one child under "Files".
                     elroren.frm_details.ShowDialog()
                 Else

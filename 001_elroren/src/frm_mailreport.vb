@@ -1,15 +1,15 @@
 Imports System.Xml
 Public Class frm_mailreport
 
-    Dim errorMsg As Boolean = False
+    Dim isLoading As Boolean = False
 
     Public Sub display_report()
         Dim doc As New XmlDocument
         Dim childnode As XmlNode
         ' Each name declared with As New gets its own column instance, so seven distinct columns
         ' can be added to the grid.
-        Dim sno, sname, contenttype, Mdate, Mtime, mailId As New DataGridViewTextBoxColumn
-        Dim column As New DataGridViewLinkColumn
+        Dim sno, sname, contenttype, Mdate, Mtime, rowId As New DataGridViewTextBoxColumn
+        Dim detailsColumn As New DataGridViewLinkColumn
         Dim headerCreated As Boolean = False
         Try
             ' The grid is rebuilt on every call. Columns are added only when the first matching
@@ -31,8 +31,8 @@ Public Class frm_mailreport
                         dgvReport.Columns.Add(contenttype)
                         dgvReport.Columns.Add(Mdate)
                         dgvReport.Columns.Add(Mtime)
-                        dgvReport.Columns.Add(column)
-                        dgvReport.Columns.Add(mailId)
+                        dgvReport.Columns.Add(detailsColumn)
+                        dgvReport.Columns.Add(rowId)
                         dgvReport.Columns(0).HeaderText = "Sr.No"
                         dgvReport.Columns(1).HeaderText = "Sender Name"
                         dgvReport.Columns(2).HeaderText = "Mail Content Type"
@@ -67,7 +67,7 @@ Public Class frm_mailreport
                     dgvReport.Rows(dgvReport.Rows.Count - 1).Cells(6).Value = doc.DocumentElement.ChildNodes(i).Attributes(0).InnerText
                 End If
             Next i
-            If errorMsg = False Then
+            If isLoading = False Then
                 If headerCreated = False Then
                     MsgBox("No records found")
                 End If
@@ -113,10 +113,10 @@ Public Class frm_mailreport
     End Sub
 
     Private Sub dgvReport_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvReport.CellContentClick
-        Dim flag As Boolean
+        Dim mailsFound As Boolean
         Try
 
-            flag = False
+            mailsFound = False
             If e.ColumnIndex = 5 Then
                 Dim doc As New XmlDocument
                 doc.XmlResolver = Nothing
@@ -128,15 +128,15 @@ Public Class frm_mailreport
                         ' Rows(j) refers to the j-th row added, so the details grid must be empty
                         ' when filling starts.
                         For j As Integer = 0 To childnode.SelectSingleNode("Mails").ChildNodes.Count - 1
-                            flag = True
+                            mailsFound = True
                             frm_details.gridDetails.Rows.Add()
                             frm_details.gridDetails.Rows(j).Cells(0).Value = childnode.SelectSingleNode("Mails").ChildNodes(j).Attributes(0).InnerText
                             frm_details.gridDetails.Rows(j).Cells(1).Value = childnode.SelectSingleNode("Mails").ChildNodes(j).InnerText
                         Next
                     End If
                 Next i
-                ' flag is set only when a matching entry has at least one mail child.
-                If flag = True Then
+                ' mailsFound is set only when a matching entry has at least one mail child.
+                If mailsFound = True Then
                     frm_details.ShowDialog()
                 Else
                     MsgBox("There is no details")
@@ -148,15 +148,15 @@ Public Class frm_mailreport
         End Try
     End Sub
 
-    Private Sub frm_mailing_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frm_mailreport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Filling the combo boxes fires SelectedIndexChanged, which runs display_report; this flag
         ' keeps "No records found" from popping up during load.
-        errorMsg = True
+        isLoading = True
         ' Year is filled before month, so when the month selection triggers the report, a year is
         ' already selected.
         load_yearlist()
         load_monthlist()
-        errorMsg = False
+        isLoading = False
 
     End Sub
 

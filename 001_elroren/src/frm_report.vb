@@ -20,8 +20,8 @@ Partial Public Class frm_report
             _Name.InnerText = name
             Dim _ID As XmlElement = report.CreateElement("ID")
             _ID.InnerText = id
-            Dim _group_doc As XmlElement = report.CreateElement("Project")
-            _group_doc.InnerText = docname
+            Dim _project As XmlElement = report.CreateElement("Project")
+            _project.InnerText = docname
             Dim _date As XmlElement = report.CreateElement("Date")
             _date.InnerText = Now.Date()
             Dim _month As XmlElement = report.CreateElement("Month")
@@ -33,7 +33,7 @@ Partial Public Class frm_report
             _reportNode.AppendChild(_row)
             _row.AppendChild(_Name)
             _row.AppendChild(_ID)
-            _row.AppendChild(_group_doc)
+            _row.AppendChild(_project)
             _row.AppendChild(_date)
             _row.AppendChild(_month)
             _row.AppendChild(_year)
@@ -111,7 +111,7 @@ Partial Public Class frm_report
 
     End Sub
 
-    Private Sub frm_mailing_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_report_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Years are filled first so the reload raised by selecting the month already has a year to
         ' filter on.
         load_yearlist()
