@@ -582,8 +582,8 @@ Public Class frmOpenTemplate
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If frm_mdides.threPdf.IsAlive Then
-            frm_mdides.threPdf.Abort()
+        If frm_mdides.pdfThread.IsAlive Then
+            frm_mdides.pdfThread.Abort()
         End If
     End Sub
 

@@ -75,13 +75,12 @@ Public Class frm_mdides
     ''' skipped.
     ''' </summary>
     Public Sub deleteControl()
-        Dim selCon As Panel = New Panel
         Dim con As Control = New Control
-        For pageno1 As Integer = 0 To frmDesigner.pagePanels.Count - 1
-            If (frmDesigner.pagePanels(pageno1) IsNot Nothing) Then
-                For Each con In CType(frmDesigner.pagePanels(pageno1), Panel).Controls
+        For pageNo As Integer = 0 To frmDesigner.pagePanels.Count - 1
+            If (frmDesigner.pagePanels(pageNo) IsNot Nothing) Then
+                For Each con In CType(frmDesigner.pagePanels(pageNo), Panel).Controls
                     If (con.Equals(frmDesigner.currentControl)) Then
-                        frmDesigner.pagePanels(pageno1).Controls.Remove(frmDesigner.currentControl)
+                        frmDesigner.pagePanels(pageNo).Controls.Remove(frmDesigner.currentControl)
                     End If
                 Next
             End If
@@ -142,13 +141,13 @@ Public Class frm_mdides
         ' default instance frmOpenTemplate does not see this one's state.
         If Not regFrm.registered() Then
 
-            Dim CDGtest As New frmOpenTemplate()
-            MakeChild(CDGtest)
+            Dim templateForm As New frmOpenTemplate()
+            MakeChild(templateForm)
             regFrm.ShowDialog(Me)
             ' Under Mono a modal dialog that is hidden rather than closed leaves its owner and the
             ' other open forms disabled.
             Me.Enabled = True
-            CDGtest.Enabled = True
+            templateForm.Enabled = True
 
         Else
             MakeChild(frmOpenTemplate)
@@ -292,7 +291,7 @@ Public Class frm_mdides
 #End Region
 #Region "make pdf"
 
-    Public threPdf As System.Threading.Thread
+    Public pdfThread As System.Threading.Thread
     ''' <summary>
     ''' Runs on the worker thread started from GeneratePDF. Generation is blocking, and the folder
     ''' prompt appears only after every selected recipient is processed.
@@ -319,7 +318,7 @@ Public Class frm_mdides
 
         Try
             ' A run still going holds the recipient list and paths, so no second run starts.
-            If threPdf IsNot Nothing AndAlso threPdf.IsAlive Then Return
+            If pdfThread IsNot Nothing AndAlso pdfThread.IsAlive Then Return
 
             ' Checks the csvPath of the template form, not this form's field. The field is only
             ' copied after a folder is chosen.
@@ -337,7 +336,6 @@ Public Class frm_mdides
                 If (selectRecipientList.Count = 0) Then
                     Return
                 End If
-                Dim strXmlpath As String = controlManipulation.defaultDataPath & Path.GetFileNameWithoutExtension(frmOpenTemplate.csvPath) & ".xml"
 
 
 
@@ -358,14 +356,14 @@ Public Class frm_mdides
                     methodStore.isPdfGen = True
                     isGenerateClick = True
                     frmOpenTemplate.Refresh()
-                    threPdf = New System.Threading.Thread(AddressOf RunThread)
+                    pdfThread = New System.Threading.Thread(AddressOf RunThread)
 
                     ' A foreground thread keeps the process alive until MakePdf returns, even if
                     ' the main window closes. The apartment state must be set before Start; it
                     ' cannot be changed afterwards.
-                    threPdf.IsBackground = False
-                    threPdf.SetApartmentState(System.Threading.ApartmentState.STA)
-                    threPdf.Start()
+                    pdfThread.IsBackground = False
+                    pdfThread.SetApartmentState(System.Threading.ApartmentState.STA)
+                    pdfThread.Start()
                 End If
 
             End If
@@ -415,16 +413,16 @@ Public Class frm_mdides
     ''' Closes whichever MDI child is active first, so at most one child is shown at a time. Any
     ''' error is swallowed.
     ''' </summary>
-    Public Sub MakeChild(ByVal frmName As Form)
+    Public Sub MakeChild(ByVal childForm As Form)
         Try
             If (Me.ActiveMdiChild IsNot Nothing) Then
                 Me.ActiveMdiChild.Close()
             End If
 
-            frmName.MdiParent = Me
-            frmName.BringToFront()
-            frmName.Show()
-            frmName.WindowState = FormWindowState.Maximized
+            childForm.MdiParent = Me
+            childForm.BringToFront()
+            childForm.Show()
+            childForm.WindowState = FormWindowState.Maximized
             m_ChildFormNumber += 1
 
         Catch ex As Exception
@@ -477,8 +475,8 @@ Public Class frm_mdides
 
     Private Sub CreateEditMailTemplateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreateEditMailTemplateToolStripMenuItem.Click
 
-        Dim frm_tmp_mailTemplate As New frm_ManageMailTemplates()
-        frm_tmp_mailTemplate.ShowDialog()
+        Dim mailTemplatesForm As New frm_ManageMailTemplates()
+        mailTemplatesForm.ShowDialog()
     End Sub
 
     Private Sub GeneratePDFToolStripMenuItem_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GeneratePDFToolStripMenuItem.MouseDown

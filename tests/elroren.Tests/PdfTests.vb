@@ -65,7 +65,7 @@ Public Class PdfTests
         Ui.Drive(Sub() main.GeneratePDFToolStripMenuItem.PerformClick(),
                  Function()
                      sawProgress = sawProgress OrElse Application.OpenForms.OfType(Of elroren.frmpgbar)().Any()
-                     Return main.threPdf Is Nothing OrElse Not main.threPdf.IsAlive
+                     Return main.pdfThread Is Nothing OrElse Not main.pdfThread.IsAlive
                  End Function, 90)
         Ui.Paths.Clear()
         messages = Ui.Messages.ToArray()
@@ -94,8 +94,8 @@ Public Class PdfTests
                     End Sub
         Ui.Drive(Sub() main.GeneratePDFToolStripMenuItem.PerformClick(),
                  Function()
-                     If during IsNot Nothing AndAlso main.threPdf.IsAlive Then during() : during = Nothing
-                     Return Not main.threPdf.IsAlive
+                     If during IsNot Nothing AndAlso main.pdfThread.IsAlive Then during() : during = Nothing
+                     Return Not main.pdfThread.IsAlive
                  End Function, 60)
         Ui.Paths.Clear()
         shows = count
