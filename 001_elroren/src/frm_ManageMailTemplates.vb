@@ -11,17 +11,17 @@ Public Class frm_ManageMailTemplates
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Try
-            Dim MyFile As StreamWriter
+            Dim newFile As StreamWriter
             If Me.txtNewTemplate.Text <> "" Then
                 If File.Exists(mailPath & "\" & Me.txtNewTemplate.Text & ".txt") Then
-                    Dim msg As Integer = MsgBox("File Already exists. Do you wants to replace older file", MsgBoxStyle.YesNo, "File Already Exists")
-                    If msg = vbNo Then Exit Sub
+                    Dim answer As Integer = MsgBox("File Already exists. Do you wants to replace older file", MsgBoxStyle.YesNo, "File Already Exists")
+                    If answer = vbNo Then Exit Sub
                 End If
                 ' After a Yes to replace, CreateText leaves an empty file in place of the old one.
                 ' New templates always start empty and get their content through the edit group.
-                MyFile = File.CreateText(mailPath & "\" & Me.txtNewTemplate.Text & ".txt")
+                newFile = File.CreateText(mailPath & "\" & Me.txtNewTemplate.Text & ".txt")
                 MsgBox("New Template Named " & Me.txtNewTemplate.Text & ".txt  Successfully Created")
-                MyFile.Close()
+                newFile.Close()
                 Me.txtTemplateContent.Text = ""
                 loadTemplates()
             Else
@@ -37,15 +37,15 @@ Public Class frm_ManageMailTemplates
         End Try
     End Sub
     Public Sub loadTemplates()
-        Dim obj = CreateObject("Scripting.FileSystemObject")
-        If obj.FolderExists(mailPath) Then
+        Dim fso = CreateObject("Scripting.FileSystemObject")
+        If fso.FolderExists(mailPath) Then
             Dim di As New IO.DirectoryInfo(mailPath)
-            Dim aryFi As IO.FileInfo() = di.GetFiles()
+            Dim files As IO.FileInfo() = di.GetFiles()
             Dim fi As IO.FileInfo
             ' The list is cleared only when the folder exists. Otherwise it keeps whatever entries
             ' it already had.
             Me.cmbMailTemplates.Items.Clear()
-            For Each fi In aryFi
+            For Each fi In files
                 ' The listed name is the name without its extension, so "Offer.v2.txt" is shown as
                 ' "Offer.v2". Every file in the folder is listed, whatever its extension.
                 Me.cmbMailTemplates.Items.Add(Path.GetFileNameWithoutExtension(fi.Name))
@@ -85,13 +85,13 @@ Public Class frm_ManageMailTemplates
     ''' displays as empty.
     ''' </summary>
     Function getMailContent(ByVal FullPath As String)
-        Dim read As StreamReader
-        Dim str As String
+        Dim reader As StreamReader
+        Dim content As String
         Try
-            read = New StreamReader(FullPath)
-            str = read.ReadToEnd()
-            read.Close()
-            Return str
+            reader = New StreamReader(FullPath)
+            content = reader.ReadToEnd()
+            reader.Close()
+            Return content
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
@@ -158,8 +158,8 @@ Public Class frm_ManageMailTemplates
 
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Try
-            Dim msg As Integer = MsgBox("Do you wants to Delete selected file!!!!!!!!!!!!!!!!!!!!", MsgBoxStyle.YesNo, "File Already Exists")
-            If msg = vbYes Then
+            Dim answer As Integer = MsgBox("Do you wants to Delete selected file!!!!!!!!!!!!!!!!!!!!", MsgBoxStyle.YesNo, "File Already Exists")
+            If answer = vbYes Then
                 File.Delete(mailPath & "\" & Me.cmbMailTemplates.Text & ".txt")
                 Me.cmbMailTemplates.Text = ""
                 loadTemplates()
