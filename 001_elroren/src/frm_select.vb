@@ -61,7 +61,7 @@ Public Class frm_select
         Dim txtcolName As New DataGridViewTextBoxColumn
         Dim txtcolEmail As New DataGridViewTextBoxColumn
         Dim ckbcolSelect As New DataGridViewCheckBoxColumn
-        Dim mailID As String
+        Dim mailColumn As String
         Try
             ' Clearing the columns also removes all rows, so row indices below start at 0. The
             ' column order is fixed because OK and All read indices 2 and 3.
@@ -85,8 +85,8 @@ Public Class frm_select
             dgvCSVData.Columns(0).ReadOnly = True
             dgvCSVData.Columns(1).ReadOnly = True
             dgvCSVData.Columns(2).ReadOnly = True
-            For Mycol As Integer = 0 To dgvCSVData.Columns.Count - 1
-                dgvCSVData.Columns(Mycol).SortMode = DataGridViewColumnSortMode.NotSortable
+            For col As Integer = 0 To dgvCSVData.Columns.Count - 1
+                dgvCSVData.Columns(col).SortMode = DataGridViewColumnSortMode.NotSortable
             Next
 
             ' The file is the template's CSV name with ".xml", e.g. "contacts.csv" becomes
@@ -94,14 +94,14 @@ Public Class frm_select
             ' and no rows.
             dsGroupCSV.ReadXml(util.controlManipulation.defaultDataPath & System.IO.Path.GetFileNameWithoutExtension(frmOpenTemplate.csvPath) & ".xml")
 
-            mailID = util.controlManipulation.check_mailexist(util.controlManipulation.defaultDataPath & System.IO.Path.GetFileNameWithoutExtension(frmOpenTemplate.csvPath) & ".xml")
+            mailColumn = util.controlManipulation.check_mailexist(util.controlManipulation.defaultDataPath & System.IO.Path.GetFileNameWithoutExtension(frmOpenTemplate.csvPath) & ".xml")
 
             For cnt As Integer = 0 To dsGroupCSV.Tables(0).Rows.Count - 1
                 dgvCSVData.Rows.Add()
                 dgvCSVData.Rows(cnt).Cells(0).Value = cnt + 1
                 dgvCSVData.Rows(cnt).Cells(1).Value = dsGroupCSV.Tables(0).Rows(cnt).Item("Name")
-                ' mailID is used as the name of the column holding the address.
-                dgvCSVData.Rows(cnt).Cells(2).Value = dsGroupCSV.Tables(0).Rows(cnt).Item(mailID)
+                ' mailColumn is used as the name of the column holding the address.
+                dgvCSVData.Rows(cnt).Cells(2).Value = dsGroupCSV.Tables(0).Rows(cnt).Item(mailColumn)
             Next
 
             dsGroupCSV.Dispose()
