@@ -74,7 +74,7 @@ Public Class frmOpenTemplate
             ' File.Delete does not throw when the file is absent.
             System.IO.File.Delete(Application.StartupPath & "\doc.rtf")
             ' 6 is Word's RTF save format. The RTF file is what the preview box and rt load.
-            doc.SaveAs(Application.StartupPath & "\doc.rtf", 6, , , False, , False)
+            doc.SaveAs(Application.StartupPath & "\doc.rtf", Word.WdSaveFormat.wdFormatRTF, , , False, , False)
             doc.Close()
             doc = Nothing
             wordApp.Quit()
