@@ -359,7 +359,7 @@ Public Class frmOpenTemplate
             resultXmlDoc.WriteStartDocument()
             ' The root element is the CSV file name with spaces removed, made a valid element
             ' name where it is not (e.g. one starting with a digit or holding parentheses).
-            resultXmlDoc.WriteStartElement(XmlConvert.EncodeLocalName(Path.GetFileNameWithoutExtension(csvPath).ToString.Replace(" ", "")))
+            resultXmlDoc.WriteStartElement(XmlConvert.EncodeLocalName(Path.GetFileNameWithoutExtension(csvPath).Replace(" ", "")))
             Do
                 line = sourceReader.ReadLine()
                 If headerRead = False Then

@@ -212,7 +212,7 @@ Public Class frmPrint
 
             ' The root element is the CSV file name with spaces removed, made a valid element name
             ' where it is not.
-            writer.WriteStartElement(XmlConvert.EncodeLocalName(System.IO.Path.GetFileNameWithoutExtension(csvPath).ToString().Replace(" ", "")))
+            writer.WriteStartElement(XmlConvert.EncodeLocalName(System.IO.Path.GetFileNameWithoutExtension(csvPath).Replace(" ", "")))
 
 
             Do
@@ -365,7 +365,7 @@ Public Class frmPrint
         ComboBox1.Items.Clear()
         For Each printer As String In Printing.PrinterSettings.InstalledPrinters
             ' This one printer name is left out of the choices.
-            If printer.ToString = "PDFCreator" Then
+            If printer = "PDFCreator" Then
 
             Else
                 ComboBox1.Items.Add(printer)

@@ -294,7 +294,7 @@ Public Class frm_action
             writer.WriteStartDocument()
             ' The root element is the file name with spaces removed, made a valid element name
             ' where it is not. "Client List.csv" gives <ClientList>.
-            writer.WriteStartElement(Xml.XmlConvert.EncodeLocalName(System.IO.Path.GetFileNameWithoutExtension(csvPath).ToString.Replace(" ", "")))
+            writer.WriteStartElement(Xml.XmlConvert.EncodeLocalName(System.IO.Path.GetFileNameWithoutExtension(csvPath).Replace(" ", "")))
             Dim rowCount As Integer = 0
             Do
                 RowText = csvReader.ReadLine

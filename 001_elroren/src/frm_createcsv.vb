@@ -298,7 +298,7 @@ Public Class frm_createcsv
             'Opens the document    
             xmlOut.WriteStartDocument()
             'Write our root node, the file name made a valid element name (e.g. "2024" or "people(1)")
-            xmlOut.WriteStartElement(XmlConvert.EncodeLocalName(Path.GetFileNameWithoutExtension(Me.csvPath).ToString.Replace(" ", "")))
+            xmlOut.WriteStartElement(XmlConvert.EncodeLocalName(Path.GetFileNameWithoutExtension(Me.csvPath).Replace(" ", "")))
 
             Do
                 line = readerCSV.ReadLine()
