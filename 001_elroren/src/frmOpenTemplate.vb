@@ -87,7 +87,7 @@ Public Class frmOpenTemplate
 
         End Try
     End Sub
-    Public Sub EnumerateProcesses()
+    Public Sub KillProcesses()
         Try
             Dim process_pdf As String = "PDFCreator"
             Dim process_word As String = "WINWORD"
@@ -270,7 +270,7 @@ Public Class frmOpenTemplate
             frmpgbar.Close()
             ' This runs after every PDF run, successful or not, and ends leftover Word and PDF
             ' processes.
-            EnumerateProcesses()
+            KillProcesses()
 
         End Try
     End Sub

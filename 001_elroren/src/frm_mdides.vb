@@ -130,7 +130,7 @@ Public Class frm_mdides
 
     Private Sub frm_mdides_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         save_dialog.deleteTempFile()
-        frmOpenTemplate.EnumerateProcesses()
+        frmOpenTemplate.KillProcesses()
 
 
     End Sub
