@@ -56,7 +56,6 @@ Partial Public Class frm_report
         Try
 
             ds.ReadXml(AppDomain.CurrentDomain.BaseDirectory & "DataFiles\report.xml")
-            Dim ColAry(1) As DataColumn
             ' A report file with no rows gives no table, so the grid is emptied.
             If ds.Tables.Count > 0 Then
 
