@@ -44,7 +44,7 @@ Public Class HeaderUserControl
     Private mSEyOffset As Integer
     Private mSWxOffset As Integer
     Private mSWyOffset As Integer
-    Private mCenteralXOffset As Integer
+    Private mCentralXOffset As Integer
     Private mCentralYOffset As Integer
 
     Private nxOffset As Integer
@@ -178,7 +178,7 @@ Public Class HeaderUserControl
                 storedOposite.Y = Me.Location.Y + Me.Height
             Else
                 ' Keeping the grab point lets a plain move hold that point under the cursor.
-                mCenteralXOffset = e.X
+                mCentralXOffset = e.X
                 mCentralYOffset = e.Y
             End If
         Catch ex As Exception
@@ -379,7 +379,7 @@ Public Class HeaderUserControl
                     'Otherwise the user wants to reposition the control.
                     Dim newTopLeft As Point = Me.Parent.PointToClient(Cursor.Position)
                     ' A plain move applies no clamping to the parent.
-                    newTopLeft = New Point(newTopLeft.X - mCenteralXOffset, newTopLeft.Y - mCentralYOffset)
+                    newTopLeft = New Point(newTopLeft.X - mCentralXOffset, newTopLeft.Y - mCentralYOffset)
                     Me.Location = newTopLeft
 
                 End If

@@ -29,7 +29,7 @@ Partial Public Class UserControl1
     Private mSEyOffset As Integer
     Private mSWxOffset As Integer
     Private mSWyOffset As Integer
-    Private mCenteralXOffset As Integer
+    Private mCentralXOffset As Integer
     Private mCentralYOffset As Integer
     Private nxOffset As Integer
     Private nyOffset As Integer
@@ -170,7 +170,7 @@ Partial Public Class UserControl1
                 storedOposite.X = Me.Location.X + Me.Width
                 storedOposite.Y = Me.Location.Y + Me.Height
             Else
-                mCenteralXOffset = e.X
+                mCentralXOffset = e.X
                 mCentralYOffset = e.Y
             End If
 
@@ -397,7 +397,7 @@ Partial Public Class UserControl1
                     ' A plain drag moves the control without resizing it. Example: offset (20,10)
                     ' and cursor (150,60) give location (130,50). LocationChanged then clamps it.
                     absNewLocation = Me.Parent.PointToClient(Cursor.Position)
-                    newLocation = New Point(absNewLocation.X - mCenteralXOffset, absNewLocation.Y - mCentralYOffset)
+                    newLocation = New Point(absNewLocation.X - mCentralXOffset, absNewLocation.Y - mCentralYOffset)
 
 
                     Me.Location = newLocation

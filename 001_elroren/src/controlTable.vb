@@ -14,7 +14,7 @@ Public Class controlTable
     ''' the edge does not jump onto the cursor.
     ''' </summary>
     Dim mNWxOffset, mNWyOffset, mNExOffset, mNEyOffset, mSExOffset, mSEyOffset As Integer
-    Dim mSWxOffset, mSWyOffset, mCenteralXOffset, mCentralYOffset As Integer
+    Dim mSWxOffset, mSWyOffset, mCentralXOffset, mCentralYOffset As Integer
     Dim nxOffset, nyOffset, sxOffset, syOffset, exOffset, eyOffset, wxOffset, wyOffset As Integer
     ''' <summary>
     ''' Parent-client point of the corner opposite the dragged handle, fixed for the whole drag.
@@ -323,7 +323,7 @@ Public Class controlTable
                 storedOposite.X = Me.Location.X + Me.Width
                 storedOposite.Y = Me.Location.Y + Me.Height
             Else
-                mCenteralXOffset = e.X
+                mCentralXOffset = e.X
                 mCentralYOffset = e.Y
             End If
 
@@ -511,7 +511,7 @@ Public Class controlTable
                     ' A plain move keeps the size and puts the top-left at the pointer minus the
                     ' grab offset.
                     tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(tmpPosition.X - mCenteralXOffset, tmpPosition.Y - mCentralYOffset)
+                    newPosition = New Point(tmpPosition.X - mCentralXOffset, tmpPosition.Y - mCentralYOffset)
                     Me.Location = newPosition
                 End If
                 'Actually resize and handle grid resize as well

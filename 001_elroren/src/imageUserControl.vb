@@ -25,7 +25,7 @@ Public Class imageUserControl
     Dim mSExOffset, mSEyOffset As Integer
     Dim mSWxOffset, mSWyOffset As Integer
 
-    Dim mCenteralXOffset, mCentralYOffset As Integer    ' for dragging
+    Dim mCentralXOffset, mCentralYOffset As Integer    ' for dragging
 
 
     Dim nxOffset, nyOffset, sxOffset, syOffset As Integer   ' For the sides
@@ -191,7 +191,7 @@ Public Class imageUserControl
 
         Else ' Drag frame around the page
 
-            mCenteralXOffset = e.X
+            mCentralXOffset = e.X
             mCentralYOffset = e.Y
 
         End If
@@ -368,7 +368,7 @@ Public Class imageUserControl
             Else ' drag frame
 
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
-                newPoint = New Point(pointInParCoords.X - mCenteralXOffset, pointInParCoords.Y - mCentralYOffset)
+                newPoint = New Point(pointInParCoords.X - mCentralXOffset, pointInParCoords.Y - mCentralYOffset)
                 Me.Location = newPoint
             End If
             ' Handles are redrawn after every drag step, since moving the control repaints it

@@ -16,7 +16,7 @@ Public Class lineControl
     Dim wSelected As Boolean = False
 
     Dim nyOffset, syOffset, exOffset, wxOffset As Integer   ' For the ends being dragged
-    Dim mCenteralXOffset, mCentralYOffset As Integer    ' for dragging
+    Dim mCentralXOffset, mCentralYOffset As Integer    ' for dragging
 
     Dim storedOposite As Point ' end opposite the end being dragged.
     Dim userCon1 As New UserControl1
@@ -83,7 +83,7 @@ Public Class lineControl
             sSelected = True
             syOffset = Me.Height - e.Y
         Else ' Drag the line around the page
-            mCenteralXOffset = e.X
+            mCentralXOffset = e.X
             mCentralYOffset = e.Y
         End If
 
@@ -138,7 +138,7 @@ Public Class lineControl
                 newLength = pointInParCoords.Y + syOffset - Me.Location.Y
                 If newLength > 25 Then Me.Height = newLength
             Else ' drag the line
-                Me.Location = New Point(pointInParCoords.X - mCenteralXOffset, pointInParCoords.Y - mCentralYOffset)
+                Me.Location = New Point(pointInParCoords.X - mCentralXOffset, pointInParCoords.Y - mCentralYOffset)
             End If
             userCon1.eraseInactiveBorder()
         End If

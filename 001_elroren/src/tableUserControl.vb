@@ -59,7 +59,7 @@ Partial Public Class tableUserControl
     Dim mSWxOffset As Integer
     Dim mSWyOffset As Integer
     'x and y offsets for the cursor when clicked in the center of the usercontrol
-    Dim mCenteralXOffset As Integer
+    Dim mCentralXOffset As Integer
     Dim mCentralYOffset As Integer
 
     ''' <summary>
@@ -161,7 +161,7 @@ Partial Public Class tableUserControl
             storedOposite.Y = Me.Location.Y + Me.Height
         Else
             ' A press outside every handle records the grab point for a plain move.
-            mCenteralXOffset = e.X
+            mCentralXOffset = e.X
             mCentralYOffset = e.Y
         End If
 
@@ -361,7 +361,7 @@ Partial Public Class tableUserControl
 
                 Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point((globalCoords.X - mCenteralXOffset), (globalCoords.Y - mCentralYOffset))
+                    New System.Drawing.Point((globalCoords.X - mCentralXOffset), (globalCoords.Y - mCentralYOffset))
                 Me.Location = newPoint
 
             End If
