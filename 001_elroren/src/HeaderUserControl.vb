@@ -56,7 +56,7 @@ Public Class HeaderUserControl
     Private wxOffset As Integer
     Private wyOffset As Integer
 
-    Private storedOposite As Point
+    Private storedOpposite As Point
 #End Region
 
     Private Sub HeaderUserControl_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click
@@ -128,22 +128,22 @@ Public Class HeaderUserControl
                 mNWSelected = True
                 mNWxOffset = e.X
                 mNWyOffset = e.Y
-                ' storedOposite is the corner opposite the one grabbed, in parent coordinates. It
+                ' storedOpposite is the corner opposite the one grabbed, in parent coordinates. It
                 ' stays fixed while the size is measured against it.
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf mNERect.Contains(e.Location) Then
                 mNESelected = True
                 mNExOffset = Me.Width - e.X
                 mNEyOffset = e.Y
-                storedOposite.X = Me.Location.X
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf mSWRect.Contains(e.Location) Then
                 mSWSelected = True
                 mSWxOffset = e.X
                 mSWyOffset = Me.Height - e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y
             ElseIf mSERect.Contains(e.Location) Then
                 ' The top-left does not move here, so no opposite point is stored and MouseMove
                 ' sizes from e directly.
@@ -156,26 +156,26 @@ Public Class HeaderUserControl
                 ' reads those same fields.
                 mNWxOffset = e.X
                 mNWyOffset = e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf sRect.Contains(e.Location) Or sRect.Contains(New Point(e.X - 4, e.Y - 4)) Or sRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
                 sSelected = True
                 sxOffset = e.X
                 syOffset = Me.Height - e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y
             ElseIf eRect.Contains(e.Location) Or eRect.Contains(New Point(e.X - 4, e.Y - 4)) Or eRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
                 eSelected = True
                 exOffset = Me.Width - e.X
                 eyOffset = e.Y
-                storedOposite.X = Me.Location.X
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf wRect.Contains(e.Location) Or wRect.Contains(New Point(e.X - 4, e.Y - 4)) Or wRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
                 wSelected = True
                 wxOffset = e.X
                 wyOffset = e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y + Me.Height
             Else
                 ' Keeping the grab point lets a plain move hold that point under the cursor.
                 mCentralXOffset = e.X
@@ -236,8 +236,8 @@ Public Class HeaderUserControl
 
                     ' Size is measured to the fixed opposite corner. For example, an opposite
                     ' corner of (600,160) with a top-left of (97,48) gives 503x112.
-                    Dim newWidth As Integer = storedOposite.X - newTopLeft.X
-                    Dim newHeight As Integer = storedOposite.Y - newTopLeft.Y
+                    Dim newWidth As Integer = storedOpposite.X - newTopLeft.X
+                    Dim newHeight As Integer = storedOpposite.Y - newTopLeft.Y
 
                     ' Both sides must exceed 25 px. Otherwise this mouse move changes nothing.
                     If newWidth > 25 And newHeight > 25 Then
@@ -263,7 +263,7 @@ Public Class HeaderUserControl
                     ' For example, Location.X 5 with the cursor at 400 and an offset of 4 gives a
                     ' width of 399.
                     Dim newWidth As Integer = cursorPoint.X + mNExOffset - Me.Location.X
-                    Dim newHeight As Integer = storedOposite.Y - newTopRight.Y
+                    Dim newHeight As Integer = storedOpposite.Y - newTopRight.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         ' When the right edge would pass the parent's right, the width is cut to
@@ -282,7 +282,7 @@ Public Class HeaderUserControl
                     Dim cursorPoint As Point = Me.Parent.PointToClient(Cursor.Position)
                     Dim newLowerLeft As Point = New Point(cursorPoint.X - mSWxOffset, Me.Location.Y)
 
-                    Dim newWidth As Integer = storedOposite.X + mSWxOffset - cursorPoint.X
+                    Dim newWidth As Integer = storedOpposite.X + mSWxOffset - cursorPoint.X
                     Dim newHeight As Integer = cursorPoint.Y + mSWyOffset - Me.Location.Y
 
                     If newWidth > 25 And newHeight > 25 Then
@@ -311,8 +311,8 @@ Public Class HeaderUserControl
                     Dim newTopLeft As Point = Me.Parent.PointToClient(Cursor.Position)
                     newTopLeft = New Point(Me.Location.X, newTopLeft.Y - mNWyOffset)
 
-                    Dim newWidth As Integer = storedOposite.X - newTopLeft.X
-                    Dim newHeight As Integer = storedOposite.Y - newTopLeft.Y
+                    Dim newWidth As Integer = storedOpposite.X - newTopLeft.X
+                    Dim newHeight As Integer = storedOpposite.Y - newTopLeft.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         If newTopLeft.X < 0 Then newTopLeft.X = 0
@@ -328,7 +328,7 @@ Public Class HeaderUserControl
                     Dim cursorPoint As Point = Me.Parent.PointToClient(Cursor.Position)
                     Dim newLowerLeft As Point = New Point(Me.Location.X, Me.Location.Y)
 
-                    Dim newWidth As Integer = storedOposite.X - Me.Location.X
+                    Dim newWidth As Integer = storedOpposite.X - Me.Location.X
                     Dim newHeight As Integer = cursorPoint.Y + syOffset - Me.Location.Y
 
                     If newWidth > 25 And newHeight > 25 Then
@@ -345,7 +345,7 @@ Public Class HeaderUserControl
                     Dim newTopRight As Point = New Point(Me.Location.X, Me.Location.Y)
 
                     Dim newWidth As Integer = cursorPoint.X + exOffset - Me.Location.X
-                    Dim newHeight As Integer = storedOposite.Y - newTopRight.Y
+                    Dim newHeight As Integer = storedOpposite.Y - newTopRight.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         If newTopRight.X + newWidth > Me.Parent.ClientSize.Width Then newWidth = Me.Parent.ClientSize.Width - newTopRight.X
@@ -363,8 +363,8 @@ Public Class HeaderUserControl
                     Dim newTopRight As Point = Me.Parent.PointToClient(Cursor.Position)
                     Dim newTopLeft As Point = New Point(newTopRight.X - wxOffset, Me.Location.Y)
 
-                    Dim newWidth As Integer = storedOposite.X - newTopLeft.X
-                    Dim newHeight As Integer = storedOposite.Y - newTopLeft.Y
+                    Dim newWidth As Integer = storedOpposite.X - newTopLeft.X
+                    Dim newHeight As Integer = storedOpposite.Y - newTopLeft.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         If newTopLeft.X < 0 Then newTopLeft.X = 0

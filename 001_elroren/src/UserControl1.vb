@@ -43,7 +43,7 @@ Partial Public Class UserControl1
     ''' This is the fixed corner or edge during a resize, in parent client coordinates. Example:
     ''' location (100,50) and size 93 x 37 give (193,87) for an NW drag.
     ''' </summary>
-    Private storedOposite As Point
+    Private storedOpposite As Point
     Private pObject As System.Windows.Forms.PaintEventArgs
     Private gtFocus As Boolean = False
     Private frmdesLoad As Boolean = False
@@ -121,22 +121,22 @@ Partial Public Class UserControl1
                 mNWSelected = True
                 mNWxOffset = e.X
                 mNWyOffset = e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf mNERect.Contains(e.Location) Then
                 mNESelected = True
                 ' This stores the distance from the right edge, not from the left, because the
                 ' right edge is the one that follows the cursor.
                 mNExOffset = Me.Width - e.X
                 mNEyOffset = e.Y
-                storedOposite.X = Me.Location.X
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf mSWRect.Contains(e.Location) Then
                 mSWSelected = True
                 mSWxOffset = e.X
                 mSWyOffset = Me.Height - e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y
             ElseIf mSERect.Contains(e.Location) Then
                 ' No opposite point is stored here, because the SE branch in MouseMove works from
                 ' e and the current Location.
@@ -149,26 +149,26 @@ Partial Public Class UserControl1
                 ' them, so both places must change together.
                 mNWxOffset = e.X
                 mNWyOffset = e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf sRect.Contains(e.Location) Or sRect.Contains(New Point(e.X - 4, e.Y - 4)) Or sRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
                 sSelected = True
                 sxOffset = e.X
                 syOffset = Me.Height - e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y
             ElseIf eRect.Contains(e.Location) Or eRect.Contains(New Point(e.X - 4, e.Y - 4)) Or eRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
                 eSelected = True
                 exOffset = Me.Width - e.X
                 eyOffset = e.Y
-                storedOposite.X = Me.Location.X
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf wRect.Contains(e.Location) Or wRect.Contains(New Point(e.X - 4, e.Y - 4)) Or wRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
                 wSelected = True
                 wxOffset = e.X
                 wyOffset = e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y + Me.Height
             Else
                 mCentralXOffset = e.X
                 mCentralYOffset = e.Y
@@ -242,8 +242,8 @@ Partial Public Class UserControl1
                     ' corner (193,87), cursor (80,40), offsets (3,2) give location (77,38) and
                     ' size 116 x 49.
                     newLocation = New Point(absLocation.X - mNWxOffset, absLocation.Y - mNWyOffset)
-                    newWidth = storedOposite.X - newLocation.X
-                    newHeight = storedOposite.Y - newLocation.Y
+                    newWidth = storedOpposite.X - newLocation.X
+                    newHeight = storedOpposite.Y - newLocation.Y
                     ' If either side would be 25 pixels or less, the whole step is dropped rather
                     ' than clamped, so the control keeps its last valid size.
                     If newWidth > 25 And newHeight > 25 Then
@@ -267,7 +267,7 @@ Partial Public Class UserControl1
                     ' New width is the cursor X plus the grab distance from the right edge, minus
                     ' the fixed left edge. Example: left 100, cursor 210, offset 4 gives 114.
                     newWidth = absNewLocation.X + mNExOffset - Me.Location.X
-                    newHeight = storedOposite.Y - newLocation.Y
+                    newHeight = storedOpposite.Y - newLocation.Y
                     If newWidth > 25 And newHeight > 25 Then
                         If newLocation.X + newWidth > Me.Parent.ClientSize.Width Then
                             newWidth = Me.Parent.ClientSize.Width - newLocation.X
@@ -289,7 +289,7 @@ Partial Public Class UserControl1
                     newLocation = New Point(ttlxOffset, Me.Location.Y)
                     ' absTtlXOffset holds the whole cursor point, not just an X offset. Width
                     ' grows as the cursor moves left of the stored right edge.
-                    newWidth = storedOposite.X + mSWxOffset - absTtlXOffset.X
+                    newWidth = storedOpposite.X + mSWxOffset - absTtlXOffset.X
                     absTtlYOffset = absTtlXOffset.Y + mSWyOffset
                     newHeight = absTtlYOffset - Me.Location.Y
                     If newWidth > 25 And newHeight > 25 Then
@@ -320,8 +320,8 @@ Partial Public Class UserControl1
                     ' top follows the cursor; Location.X and Width are left as they are.
                     absLocation = Me.Parent.PointToClient(Cursor.Position)
                     newLocation = New Point(Me.Location.X, absLocation.Y - mNWyOffset)
-                    newWidth = storedOposite.X - newLocation.X
-                    newHeight = storedOposite.Y - newLocation.Y
+                    newWidth = storedOpposite.X - newLocation.X
+                    newHeight = storedOpposite.Y - newLocation.Y
                     If newWidth > 25 And newHeight > 25 Then
                         If newLocation.X < 0 Then
                             newLocation.X = 0
@@ -340,7 +340,7 @@ Partial Public Class UserControl1
                     ' Only Height follows the cursor; Location and Width stay.
                     absTtlXOffset = Me.Parent.PointToClient(Cursor.Position)
                     newLocation = New Point(Me.Location.X, Me.Location.Y)
-                    newWidth = storedOposite.X - Me.Location.X
+                    newWidth = storedOpposite.X - Me.Location.X
                     absTtlYOffset = absTtlXOffset.Y + syOffset
                     newHeight = absTtlYOffset - Me.Location.Y
                     If newWidth > 25 And newHeight > 25 Then
@@ -359,7 +359,7 @@ Partial Public Class UserControl1
                     absNewLocation = Me.Parent.PointToClient(Cursor.Position)
                     newLocation = New Point(Me.Location.X, Me.Location.Y)
                     newWidth = absNewLocation.X + exOffset - Me.Location.X
-                    newHeight = storedOposite.Y - newLocation.Y
+                    newHeight = storedOpposite.Y - newLocation.Y
                     If newWidth > 25 And newHeight > 25 Then
                         If newLocation.X + newWidth > Me.Parent.ClientSize.Width Then
                             newWidth = Me.Parent.ClientSize.Width - newLocation.X
@@ -375,8 +375,8 @@ Partial Public Class UserControl1
                 ElseIf wSelected Then
                     absNewLocation = Me.Parent.PointToClient(Cursor.Position)
                     newLocation = New Point(absNewLocation.X - wxOffset, Me.Location.Y)
-                    newWidth = storedOposite.X - newLocation.X
-                    newHeight = storedOposite.Y - newLocation.Y
+                    newWidth = storedOpposite.X - newLocation.X
+                    newHeight = storedOpposite.Y - newLocation.Y
                     If newWidth > 25 And newHeight > 25 Then
 
                         If newLocation.X < 0 Then

@@ -21,7 +21,7 @@ Public Class controlTable
     ''' Size is that point minus the new top-left. Example: Location (100,50), size 200x80, NW grab
     ''' gives (300,130); pointer at (90,40) with offset (5,5) moves to (85,35) with size 215x95.
     ''' </summary>
-    Dim storedOposite As Point
+    Dim storedOpposite As Point
     Dim pObject As PaintEventArgs
     Dim contextMenuTable As New ContextMenuStrip
     Dim gtFocus As Boolean = False
@@ -276,22 +276,22 @@ Public Class controlTable
                 mNWSelected = True
                 mNWxOffset = e.X
                 mNWyOffset = e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf mNERect.Contains(e.Location) Then
                 mNESelected = True
                 ' The right-edge offset is measured from the right side. Example: width 200, press
                 ' at x=195 gives 5, so the right edge stays 5 px past the pointer.
                 mNExOffset = Me.Width - e.X
                 mNEyOffset = e.Y
-                storedOposite.X = Me.Location.X
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf mSWRect.Contains(e.Location) Then
                 mSWSelected = True
                 mSWxOffset = e.X
                 mSWyOffset = Me.Height - e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y
             ElseIf mSERect.Contains(e.Location) Then
                 ' The south-east drag keeps the top-left fixed, so it needs no opposite point and
                 ' MouseMove reads e.X/e.Y directly.
@@ -302,26 +302,26 @@ Public Class controlTable
                 nSelected = True
                 mNWxOffset = e.X
                 mNWyOffset = e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf sRect.Contains(e.Location) Or sRect.Contains(New Point(e.X - 4, e.Y - 4)) Or sRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
                 sSelected = True
                 sxOffset = e.X
                 syOffset = Me.Height - e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y
             ElseIf eRect.Contains(e.Location) Or eRect.Contains(New Point(e.X - 4, e.Y - 4)) Or eRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
                 eSelected = True
                 exOffset = Me.Width - e.X
                 eyOffset = e.Y
-                storedOposite.X = Me.Location.X
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf wRect.Contains(e.Location) Or wRect.Contains(New Point(e.X - 4, e.Y - 4)) Or wRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
                 wSelected = True
                 wxOffset = e.X
                 wyOffset = e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y + Me.Height
             Else
                 mCentralXOffset = e.X
                 mCentralYOffset = e.Y
@@ -381,8 +381,8 @@ Public Class controlTable
                 If mNWSelected Then
                     tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                     newPosition = New Point(tmpPosition.X - mNWxOffset, tmpPosition.Y - mNWyOffset)
-                    newWidth = storedOposite.X - newPosition.X
-                    newHeight = storedOposite.Y - newPosition.Y
+                    newWidth = storedOpposite.X - newPosition.X
+                    newHeight = storedOpposite.Y - newPosition.Y
 
                     ' Both sizes must exceed 25 px (at least 26x26). Otherwise the whole step is
                     ' dropped and location and size both stay as they were.
@@ -397,7 +397,7 @@ Public Class controlTable
                     tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                     newPosition = New Point(Me.Location.X, tmpPosition.Y - mNEyOffset)
                     newWidth = tmpPosition.X + mNExOffset - Me.Location.X
-                    newHeight = storedOposite.Y - newPosition.Y
+                    newHeight = storedOpposite.Y - newPosition.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         Me.Location = newPosition
@@ -409,7 +409,7 @@ Public Class controlTable
                 ElseIf mSWSelected Then
                     tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                     newPosition = New Point(tmpPosition.X - mSWxOffset, Me.Location.Y)
-                    newWidth = storedOposite.X + mSWxOffset - tmpPosition.X
+                    newWidth = storedOpposite.X + mSWxOffset - tmpPosition.X
                     newHeight = tmpPosition.Y + mSWyOffset - Me.Location.Y
 
                     If newWidth > 25 And newHeight > 25 Then
@@ -435,8 +435,8 @@ Public Class controlTable
                     ' edge stays.
                     tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                     newPosition = New Point(Me.Location.X, tmpPosition.Y - mNWyOffset)
-                    newWidth = storedOposite.X - newPosition.X
-                    newHeight = storedOposite.Y - newPosition.Y
+                    newWidth = storedOpposite.X - newPosition.X
+                    newHeight = storedOpposite.Y - newPosition.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         If newPosition.X < 0 Then
@@ -456,7 +456,7 @@ Public Class controlTable
                 ElseIf sSelected Then
                     tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                     newPosition = New Point(Me.Location.X, Me.Location.Y)
-                    newWidth = storedOposite.X - Me.Location.X
+                    newWidth = storedOpposite.X - Me.Location.X
                     newHeight = tmpPosition.Y + syOffset - Me.Location.Y
 
                     If newWidth > 25 And newHeight > 25 Then
@@ -473,7 +473,7 @@ Public Class controlTable
                     tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                     newPosition = New Point(Me.Location.X, Me.Location.Y)
                     newWidth = tmpPosition.X + exOffset - Me.Location.X
-                    newHeight = storedOposite.Y - newPosition.Y
+                    newHeight = storedOpposite.Y - newPosition.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         If newPosition.X + newWidth > Me.Parent.ClientSize.Width Then
@@ -491,8 +491,8 @@ Public Class controlTable
                 ElseIf wSelected Then
                     tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                     newPosition = New Point(tmpPosition.X - wxOffset, Me.Location.Y)
-                    newWidth = storedOposite.X - newPosition.X
-                    newHeight = storedOposite.Y - newPosition.Y
+                    newWidth = storedOpposite.X - newPosition.X
+                    newHeight = storedOpposite.Y - newPosition.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         If newPosition.X < 0 Then

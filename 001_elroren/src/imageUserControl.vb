@@ -31,7 +31,7 @@ Public Class imageUserControl
     Dim nxOffset, nyOffset, sxOffset, syOffset As Integer   ' For the sides
     Dim exOffset, eyOffset, wxOffset, wyOffset As Integer   ' resizing selected
 
-    Dim storedOposite As Point ' corner opposite the corner being selected.
+    Dim storedOpposite As Point ' corner opposite the corner being selected.
     Dim pObject As PaintEventArgs
     Dim userCon1 As New UserControl1
     Dim head As HeaderUserControl ' used for test
@@ -123,8 +123,8 @@ Public Class imageUserControl
             mNWyOffset = e.Y
             ' The opposite corner is held fixed in parent coordinates; the new width and height
             ' are measured back from it.
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y + Me.Height
 
         ElseIf mNERect.Contains(e.Location) Then
             mNESelected = True
@@ -133,8 +133,8 @@ Public Class imageUserControl
             mNExOffset = Me.Width - e.X
             mNEyOffset = e.Y
 
-            storedOposite.X = Me.Location.X
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X
+            storedOpposite.Y = Me.Location.Y + Me.Height
 
 
         ElseIf mSWRect.Contains(e.Location) Then
@@ -142,8 +142,8 @@ Public Class imageUserControl
             mSWxOffset = e.X
             mSWyOffset = Me.Height - e.Y
 
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y
 
 
         ElseIf mSERect.Contains(e.Location) Then
@@ -161,23 +161,23 @@ Public Class imageUserControl
             mNWxOffset = e.X
             mNWyOffset = e.Y
 
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y + Me.Height
 
         ElseIf sRect.Contains(e.Location) Or sRect.Contains(New Point(e.X - 4, e.Y - 4)) Or sRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
             sSelected = True
             sxOffset = e.X
             syOffset = Me.Height - e.Y
 
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y
         ElseIf eRect.Contains(e.Location) Or eRect.Contains(New Point(e.X - 4, e.Y - 4)) Or eRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
             eSelected = True
             exOffset = Me.Width - e.X
             eyOffset = e.Y
 
-            storedOposite.X = Me.Location.X
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X
+            storedOpposite.Y = Me.Location.Y + Me.Height
 
 
         ElseIf wRect.Contains(e.Location) Or wRect.Contains(New Point(e.X - 4, e.Y - 4)) Or wRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
@@ -185,8 +185,8 @@ Public Class imageUserControl
             wxOffset = e.X
             wyOffset = e.Y
 
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y + Me.Height
 
 
         Else ' Drag frame around the page
@@ -253,8 +253,8 @@ Public Class imageUserControl
                 ' Parent point (200, 150) with offsets (5, 5) gives a top-left of (195, 145). With
                 ' the opposite corner at (344, 279), that is 149 wide and 134 high.
                 newPoint = New Point(pointInParCoords.X - mNWxOffset, pointInParCoords.Y - mNWyOffset)
-                newWidth = storedOposite.X - newPoint.X
-                newHeight = storedOposite.Y - newPoint.Y
+                newWidth = storedOpposite.X - newPoint.X
+                newHeight = storedOpposite.Y - newPoint.Y
 
                 ' Below 26 pixels in either direction the move is ignored entirely, so the box
                 ' stops changing rather than shrinking to a clamped size.
@@ -272,7 +272,7 @@ Public Class imageUserControl
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
                 newPoint = New Point(Me.Location.X, pointInParCoords.Y - mNEyOffset)
                 newWidth = pointInParCoords.X + mNExOffset - Me.Location.X
-                newHeight = storedOposite.Y - newPoint.Y
+                newHeight = storedOpposite.Y - newPoint.Y
                 If newWidth > 25 And newHeight > 25 Then
                     If newPoint.X + newWidth > Me.Parent.ClientSize.Width Then newWidth = Me.Parent.ClientSize.Width - newPoint.X
                     If newPoint.Y < 0 Then newPoint.Y = 0
@@ -286,7 +286,7 @@ Public Class imageUserControl
             ElseIf mSWSelected Then
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
                 newPoint = New Point(pointInParCoords.X - mSWxOffset, Me.Location.Y)
-                newWidth = storedOposite.X + mSWxOffset - pointInParCoords.X
+                newWidth = storedOpposite.X + mSWxOffset - pointInParCoords.X
                 newHeight = pointInParCoords.Y + mSWyOffset - Me.Location.Y
                 If newWidth > 25 And newHeight > 25 Then
                     If newPoint.X < 0 Then newPoint.X = 0
@@ -311,8 +311,8 @@ Public Class imageUserControl
             ElseIf nSelected Then '
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
                 newPoint = New Point(Me.Location.X, pointInParCoords.Y - mNWyOffset)
-                newWidth = storedOposite.X - newPoint.X
-                newHeight = storedOposite.Y - newPoint.Y
+                newWidth = storedOpposite.X - newPoint.X
+                newHeight = storedOpposite.Y - newPoint.Y
 
                 If newWidth > 25 And newHeight > 25 Then
                     If newPoint.X < 0 Then newPoint.X = 0
@@ -328,7 +328,7 @@ Public Class imageUserControl
             ElseIf sSelected Then
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
                 newPoint = New Point(Me.Location.X, Me.Location.Y)
-                newWidth = storedOposite.X - Me.Location.X
+                newWidth = storedOpposite.X - Me.Location.X
                 newHeight = pointInParCoords.Y + syOffset - Me.Location.Y
                 If newWidth > 25 And newHeight > 25 Then
                     If newPoint.X < 0 Then newPoint.X = 0
@@ -341,7 +341,7 @@ Public Class imageUserControl
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
                 newPoint = New Point(Me.Location.X, Me.Location.Y)
                 newWidth = pointInParCoords.X + exOffset - Me.Location.X
-                newHeight = storedOposite.Y - newPoint.Y
+                newHeight = storedOpposite.Y - newPoint.Y
 
                 If newWidth > 25 And newHeight > 25 Then
                     If newPoint.X + newWidth > Me.Parent.ClientSize.Width Then newWidth = Me.Parent.ClientSize.Width - newPoint.X
@@ -355,8 +355,8 @@ Public Class imageUserControl
             ElseIf wSelected Then
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
                 newPoint = New Point(pointInParCoords.X - wxOffset, Me.Location.Y)
-                newWidth = storedOposite.X - newPoint.X
-                newHeight = storedOposite.Y - newPoint.Y
+                newWidth = storedOpposite.X - newPoint.X
+                newHeight = storedOpposite.Y - newPoint.Y
                 If newWidth > 25 And newHeight > 25 Then
                     If newPoint.X < 0 Then newPoint.X = 0
                     If newPoint.Y < 0 Then newPoint.Y = 0

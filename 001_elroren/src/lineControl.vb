@@ -18,7 +18,7 @@ Public Class lineControl
     Dim nyOffset, syOffset, exOffset, wxOffset As Integer   ' For the ends being dragged
     Dim mCentralXOffset, mCentralYOffset As Integer    ' for dragging
 
-    Dim storedOposite As Point ' end opposite the end being dragged.
+    Dim storedOpposite As Point ' end opposite the end being dragged.
     Dim userCon1 As New UserControl1
 
     Private Sub lineControl_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
@@ -71,14 +71,14 @@ Public Class lineControl
         If wRect.Contains(e.Location) Then
             wSelected = True
             wxOffset = e.X
-            storedOposite.X = Me.Location.X + Me.Width
+            storedOpposite.X = Me.Location.X + Me.Width
         ElseIf eRect.Contains(e.Location) Then
             eSelected = True
             exOffset = Me.Width - e.X
         ElseIf nRect.Contains(e.Location) Then
             nSelected = True
             nyOffset = e.Y
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.Y = Me.Location.Y + Me.Height
         ElseIf sRect.Contains(e.Location) Then
             sSelected = True
             syOffset = Me.Height - e.Y
@@ -120,7 +120,7 @@ Public Class lineControl
             Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
             ' As on the other page elements, a step that would leave 25 pixels or less is dropped.
             If wSelected Then
-                newLength = storedOposite.X - (pointInParCoords.X - wxOffset)
+                newLength = storedOpposite.X - (pointInParCoords.X - wxOffset)
                 If newLength > 25 Then
                     Me.Location = New Point(pointInParCoords.X - wxOffset, Me.Location.Y)
                     Me.Width = newLength
@@ -129,7 +129,7 @@ Public Class lineControl
                 newLength = pointInParCoords.X + exOffset - Me.Location.X
                 If newLength > 25 Then Me.Width = newLength
             ElseIf nSelected Then
-                newLength = storedOposite.Y - (pointInParCoords.Y - nyOffset)
+                newLength = storedOpposite.Y - (pointInParCoords.Y - nyOffset)
                 If newLength > 25 Then
                     Me.Location = New Point(Me.Location.X, pointInParCoords.Y - nyOffset)
                     Me.Height = newLength

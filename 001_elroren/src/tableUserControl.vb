@@ -75,7 +75,7 @@ Partial Public Class tableUserControl
     Private wxOffset As Integer
     Private wyOffset As Integer
     'point at the opposite side of selected side to remain fixed during resizeing
-    Dim storedOposite As System.Drawing.Point
+    Dim storedOpposite As System.Drawing.Point
     'varible to hold the pobject of the paint eventhandeler
     Dim pObject As System.Windows.Forms.PaintEventArgs
     'user control to paint selection handles
@@ -106,23 +106,23 @@ Partial Public Class tableUserControl
             mNWyOffset = e.Y
             ' The corner opposite the grabbed one is stored in parent coordinates and stays fixed
             ' while resizing. At Location (10,20) and size 200x50 it is (210,70).
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y + Me.Height
         ElseIf (mNERect.Contains(e.Location)) Then
             mNESelected = True
             ' This offset is measured from the right edge, so that edge keeps its distance to the
             ' cursor. Width 200 clicked at x 195 gives 5.
             mNExOffset = Me.Width - e.X
             mNEyOffset = e.Y
-            storedOposite.X = Me.Location.X
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X
+            storedOpposite.Y = Me.Location.Y + Me.Height
 
         ElseIf (mSWRect.Contains(e.Location)) Then
             mSWSelected = True
             mSWxOffset = e.X
             mSWyOffset = Me.Height - e.Y
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y
         ElseIf (mSERect.Contains(e.Location)) Then
             ' No opposite point is stored here. The SE resize keeps Location and reads only local
             ' mouse coordinates.
@@ -137,28 +137,28 @@ Partial Public Class tableUserControl
             ' both places must change together.
             mNWxOffset = e.X
             mNWyOffset = e.Y
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y + Me.Height
         ElseIf (sRect.Contains(e.Location) Or sRect.Contains(New System.Drawing.Point(e.X - 4, e.Y - 4)) Or sRect.Contains(New System.Drawing.Point(e.X + 4, e.Y + 4))) Then
             sSelected = True
             sxOffset = e.X
             syOffset = Me.Height - e.Y
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y
 
         ElseIf (eRect.Contains(e.Location) Or eRect.Contains(New System.Drawing.Point(e.X - 4, e.Y - 4)) Or eRect.Contains(New System.Drawing.Point(e.X + 4, e.Y + 4))) Then
             eSelected = True
             exOffset = Me.Width - e.X
             eyOffset = e.Y
-            storedOposite.X = Me.Location.X
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X
+            storedOpposite.Y = Me.Location.Y + Me.Height
 
         ElseIf (wRect.Contains(e.Location) Or wRect.Contains(New System.Drawing.Point(e.X - 4, e.Y - 4)) Or wRect.Contains(New System.Drawing.Point(e.X + 4, e.Y + 4))) Then
             wSelected = True
             wxOffset = e.X
             wyOffset = e.Y
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y + Me.Height
         Else
             ' A press outside every handle records the grab point for a plain move.
             mCentralXOffset = e.X
@@ -235,8 +235,8 @@ Partial Public Class tableUserControl
                     New System.Drawing.Point((globalCoords.X - (mNWxOffset)), (globalCoords.Y - (mNWyOffset)))
                 ' With opposite (210,70), cursor (60,40) and offset (5,5), newPoint is (55,35),
                 ' giving a width of 155 and a height of 35.
-                Dim newW As Integer = storedOposite.X - newPoint.X
-                Dim newH As Integer = storedOposite.Y - newPoint.Y
+                Dim newW As Integer = storedOpposite.X - newPoint.X
+                Dim newH As Integer = storedOpposite.Y - newPoint.Y
                 ' Both sides must stay above 25 pixels. A step that would go smaller is dropped
                 ' whole, not clamped.
                 If (newW > 25) And (newH > 25) Then
@@ -251,7 +251,7 @@ Partial Public Class tableUserControl
                 Dim newPoint As  _
                     New System.Drawing.Point(Me.Location.X, (globalCoords.Y - (mNEyOffset)))
                 Dim newW As Integer = globalCoords.X + mNExOffset - Me.Location.X
-                Dim newH As Integer = storedOposite.Y - newPoint.Y
+                Dim newH As Integer = storedOpposite.Y - newPoint.Y
                 If (newW > 25) And (newH > 25) Then
                     Me.Location = newPoint
                     Me.Width = newW
@@ -263,7 +263,7 @@ Partial Public Class tableUserControl
                 Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
                     New System.Drawing.Point((globalCoords.X - mSWxOffset), Me.Location.Y)
-                Dim newW As Integer = storedOposite.X + mSWxOffset - globalCoords.X
+                Dim newW As Integer = storedOpposite.X + mSWxOffset - globalCoords.X
                 Dim newH As Integer = globalCoords.Y + mSWyOffset - Me.Location.Y
                 If (newW > 25) And (newH > 25) Then
                     Me.Location = newPoint
@@ -286,8 +286,8 @@ Partial Public Class tableUserControl
                 Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
                     New System.Drawing.Point(Me.Location.X, (globalCoords.Y - (mNWyOffset)))
-                Dim newW As Integer = storedOposite.X - newPoint.X
-                Dim newH As Integer = storedOposite.Y - newPoint.Y
+                Dim newW As Integer = storedOpposite.X - newPoint.X
+                Dim newH As Integer = storedOpposite.Y - newPoint.Y
                 If (newW > 25) And (newH > 25) Then
                     ' The size check above uses the point before this clamp.
                     If (newPoint.X < 0) Then
@@ -307,7 +307,7 @@ Partial Public Class tableUserControl
                 Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
                     New System.Drawing.Point(Me.Location.X, Me.Location.Y)
-                Dim newW As Integer = storedOposite.X - Me.Location.X
+                Dim newW As Integer = storedOpposite.X - Me.Location.X
                 Dim newH As Integer = globalCoords.Y + syOffset - Me.Location.Y
                 If (newW > 25) And (newH > 25) Then
                     If (newPoint.X < 0) Then
@@ -324,7 +324,7 @@ Partial Public Class tableUserControl
                 Dim newPoint As  _
                     New System.Drawing.Point(Me.Location.X, Me.Location.Y)
                 Dim newW As Integer = globalCoords.X + exOffset - Me.Location.X
-                Dim newH As Integer = storedOposite.Y - newPoint.Y
+                Dim newH As Integer = storedOpposite.Y - newPoint.Y
                 If (newW > 25) And (newH > 25) Then
                     ' The width is cut so the right edge stays inside the parent's client area.
                     If (newPoint.X + newW > Parent.ClientSize.Width) Then
@@ -343,8 +343,8 @@ Partial Public Class tableUserControl
                 Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
                     New System.Drawing.Point((globalCoords.X - wxOffset), Me.Location.Y)
-                Dim newW As Integer = storedOposite.X - newPoint.X
-                Dim newH As Integer = storedOposite.Y - newPoint.Y
+                Dim newW As Integer = storedOpposite.X - newPoint.X
+                Dim newH As Integer = storedOpposite.Y - newPoint.Y
                 If (newW > 25) And (newH > 25) Then
                     If (newPoint.X < 0) Then
                         newPoint.X = 0
