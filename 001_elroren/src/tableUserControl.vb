@@ -374,7 +374,7 @@ Partial Public Class tableUserControl
     ''' <summary>
     ''' shows the context menu when a cell is right-clicked
     ''' </summary>
-    Private Sub AddEventHandelers()
+    Private Sub AddEventHandlers()
         ' One handler per cell, so a right-click on any of the four opens the table menu.
         AddHandler rtbR0C0.MouseUp, AddressOf showMenu
         AddHandler rtbR0C1.MouseUp, AddressOf showMenu
