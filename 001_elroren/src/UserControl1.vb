@@ -208,10 +208,10 @@ Partial Public Class UserControl1
             Dim absNewWidth As Integer
             Dim absNewHeight As Integer
             Dim ttlyOffset As Integer
-            Dim ttlxOffset As Integer
+            Dim newLeft As Integer
             Dim absNewLocation As Point
-            Dim absTtlYOffset As Integer
-            Dim absTtlXOffset As Point
+            Dim newBottom As Integer
+            Dim absCursor As Point
             If mNWRect.Contains(e.Location) Then
                 Me.Cursor = Cursors.PanNW
             ElseIf mNERect.Contains(e.Location) Then
@@ -284,14 +284,14 @@ Partial Public Class UserControl1
                         Me.Invalidate()
                     End If
                 ElseIf mSWSelected Then
-                    absTtlXOffset = Me.Parent.PointToClient(Cursor.Position)
-                    ttlxOffset = absTtlXOffset.X - mSWxOffset
-                    newLocation = New Point(ttlxOffset, Me.Location.Y)
-                    ' absTtlXOffset holds the whole cursor point, not just an X offset. Width
+                    absCursor = Me.Parent.PointToClient(Cursor.Position)
+                    newLeft = absCursor.X - mSWxOffset
+                    newLocation = New Point(newLeft, Me.Location.Y)
+                    ' absCursor holds the whole cursor point, not just an X offset. Width
                     ' grows as the cursor moves left of the stored right edge.
-                    newWidth = storedOpposite.X + mSWxOffset - absTtlXOffset.X
-                    absTtlYOffset = absTtlXOffset.Y + mSWyOffset
-                    newHeight = absTtlYOffset - Me.Location.Y
+                    newWidth = storedOpposite.X + mSWxOffset - absCursor.X
+                    newBottom = absCursor.Y + mSWyOffset
+                    newHeight = newBottom - Me.Location.Y
                     If newWidth > 25 And newHeight > 25 Then
                         If newLocation.X < 0 Then
                             newLocation.X = 0
@@ -338,11 +338,11 @@ Partial Public Class UserControl1
                 ElseIf sSelected Then
 
                     ' Only Height follows the cursor; Location and Width stay.
-                    absTtlXOffset = Me.Parent.PointToClient(Cursor.Position)
+                    absCursor = Me.Parent.PointToClient(Cursor.Position)
                     newLocation = New Point(Me.Location.X, Me.Location.Y)
                     newWidth = storedOpposite.X - Me.Location.X
-                    absTtlYOffset = absTtlXOffset.Y + syOffset
-                    newHeight = absTtlYOffset - Me.Location.Y
+                    newBottom = absCursor.Y + syOffset
+                    newHeight = newBottom - Me.Location.Y
                     If newWidth > 25 And newHeight > 25 Then
                         If newLocation.X < 0 Then
                             newLocation.X = 0
