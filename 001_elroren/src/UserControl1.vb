@@ -587,7 +587,7 @@ Partial Public Class UserControl1
     ''' </summary>
     Private Sub Control_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Control.KeyUp
         Try
-            If e.KeyValue = 46 Then
+            If e.KeyValue = Keys.Delete Then
                 frm_mdides.deleteControl()
             End If
 
