@@ -442,8 +442,8 @@ Partial Public Class UserControl1
                 ' through CreateGraphics is not kept, so the next paint of that control replaces
                 ' it.
                 If myControl.GetType.FullName = "elroren.imageUserControl" Then
-                    Dim new1 As New imageUserControl
-                    new1 = myControl
+                    Dim imageCon As imageUserControl
+                    imageCon = myControl
                     If Not myControl.Focused Then
                         myControl.Refresh()
                     Else
@@ -451,17 +451,17 @@ Partial Public Class UserControl1
                         Dim grfxForErase As System.Drawing.Graphics
 
                         grfxForErase = myControl.CreateGraphics
-                        grfxForErase.DrawRectangle(p, new1.mNWRect)
-                        grfxForErase.DrawRectangle(p, new1.mNERect)
+                        grfxForErase.DrawRectangle(p, imageCon.mNWRect)
+                        grfxForErase.DrawRectangle(p, imageCon.mNERect)
 
-                        grfxForErase.DrawRectangle(p, new1.mSWRect)
-                        grfxForErase.DrawRectangle(p, new1.mSERect)
+                        grfxForErase.DrawRectangle(p, imageCon.mSWRect)
+                        grfxForErase.DrawRectangle(p, imageCon.mSERect)
 
-                        grfxForErase.DrawRectangle(p, new1.nRect)
-                        grfxForErase.DrawRectangle(p, new1.sRect)
+                        grfxForErase.DrawRectangle(p, imageCon.nRect)
+                        grfxForErase.DrawRectangle(p, imageCon.sRect)
 
-                        grfxForErase.DrawRectangle(p, new1.eRect)
-                        grfxForErase.DrawRectangle(p, new1.wRect)
+                        grfxForErase.DrawRectangle(p, imageCon.eRect)
+                        grfxForErase.DrawRectangle(p, imageCon.wRect)
                         grfxForErase.Dispose()
                     End If
                 End If
@@ -469,8 +469,8 @@ Partial Public Class UserControl1
             Next
             For Each myControl As System.Windows.Forms.Control In frmDesigner.currentPanel.Controls
                 If myControl.GetType.FullName = "elroren.HeaderUserControl" Then
-                    Dim new2 As New HeaderUserControl
-                    new2 = myControl
+                    Dim headerCon As HeaderUserControl
+                    headerCon = myControl
                     If Not myControl.Focused Then
                         myControl.Refresh()
                     Else
@@ -497,8 +497,8 @@ Partial Public Class UserControl1
 
             For Each myControl As System.Windows.Forms.Control In frmDesigner.currentPanel.Controls
                 If myControl.GetType.FullName = "elroren.lineControl" Then
-                    Dim new3 As New lineControl
-                    new3 = myControl
+                    Dim lineCon As lineControl
+                    lineCon = myControl
                     If Not myControl.Focused Then
                         myControl.Refresh()
                     Else
@@ -506,25 +506,25 @@ Partial Public Class UserControl1
                         Dim grfxForErase As System.Drawing.Graphics
 
                         grfxForErase = myControl.CreateGraphics
-                        grfxForErase.DrawRectangle(p, new3.mNWRect)
-                        grfxForErase.DrawRectangle(p, new3.mNERect)
+                        grfxForErase.DrawRectangle(p, lineCon.mNWRect)
+                        grfxForErase.DrawRectangle(p, lineCon.mNERect)
 
-                        grfxForErase.DrawRectangle(p, new3.mSWRect)
-                        grfxForErase.DrawRectangle(p, new3.mSERect)
+                        grfxForErase.DrawRectangle(p, lineCon.mSWRect)
+                        grfxForErase.DrawRectangle(p, lineCon.mSERect)
 
-                        grfxForErase.DrawRectangle(p, new3.nRect)
-                        grfxForErase.DrawRectangle(p, new3.wRect)
+                        grfxForErase.DrawRectangle(p, lineCon.nRect)
+                        grfxForErase.DrawRectangle(p, lineCon.wRect)
 
-                        grfxForErase.DrawRectangle(p, new3.sRect)
-                        grfxForErase.DrawRectangle(p, new3.eRect)
+                        grfxForErase.DrawRectangle(p, lineCon.sRect)
+                        grfxForErase.DrawRectangle(p, lineCon.eRect)
                         grfxForErase.Dispose()
                     End If
                 End If
             Next
             For Each myControl As System.Windows.Forms.Control In frmDesigner.currentPanel.Controls
                 If myControl.GetType.FullName = "elroren.controlTable" Then
-                    Dim new4 As New controlTable
-                    new4 = myControl
+                    Dim tableCon As controlTable
+                    tableCon = myControl
                     If Not myControl.Focused Then
                         myControl.Refresh()
                     Else
@@ -532,17 +532,17 @@ Partial Public Class UserControl1
                         Dim grfxForErase As System.Drawing.Graphics
 
                         grfxForErase = myControl.CreateGraphics
-                        grfxForErase.DrawRectangle(p, new4.mNWRect)
-                        grfxForErase.DrawRectangle(p, new4.mNERect)
+                        grfxForErase.DrawRectangle(p, tableCon.mNWRect)
+                        grfxForErase.DrawRectangle(p, tableCon.mNERect)
 
-                        grfxForErase.DrawRectangle(p, new4.mSWRect)
-                        grfxForErase.DrawRectangle(p, new4.mSERect)
+                        grfxForErase.DrawRectangle(p, tableCon.mSWRect)
+                        grfxForErase.DrawRectangle(p, tableCon.mSERect)
 
-                        grfxForErase.DrawRectangle(p, new4.nRect)
-                        grfxForErase.DrawRectangle(p, new4.sRect)
+                        grfxForErase.DrawRectangle(p, tableCon.nRect)
+                        grfxForErase.DrawRectangle(p, tableCon.sRect)
 
-                        grfxForErase.DrawRectangle(p, new4.eRect)
-                        grfxForErase.DrawRectangle(p, new4.wRect)
+                        grfxForErase.DrawRectangle(p, tableCon.eRect)
+                        grfxForErase.DrawRectangle(p, tableCon.wRect)
                         grfxForErase.Dispose()
                     End If
                 End If
