@@ -53,29 +53,28 @@ Public Class imageUserControl
     ''' is by full type name, so renaming the namespace or class stops it matching.
     ''' </summary>
     Public Sub eraseInactiveBorder()
-        Dim iProperties As imageUserControl
+        Dim imageCon As imageUserControl
         Dim gControls As System.Drawing.Graphics = Me.CreateGraphics
 
         Dim backColorPen As New Pen(Color.Black, 8)
 
-        For Each controlNames As control In frmDesigner.currentPanel.Controls
-            If controlNames.GetType.FullName = "elroren.imageUserControl" Then
-                iProperties = New imageUserControl
-                iProperties = controlNames
+        For Each child As control In frmDesigner.currentPanel.Controls
+            If child.GetType.FullName = "elroren.imageUserControl" Then
+                imageCon = child
 
-                If Not controlNames.Focused Then
-                    controlNames.Refresh()
+                If Not child.Focused Then
+                    child.Refresh()
                 Else
 
-                    Dim sCanvas As System.Drawing.Graphics = controlNames.CreateGraphics
-                    sCanvas.DrawRectangle(backColorPen, iProperties.mNWRect)
-                    sCanvas.DrawRectangle(backColorPen, iProperties.mNERect)
-                    sCanvas.DrawRectangle(backColorPen, iProperties.mSWRect)
-                    sCanvas.DrawRectangle(backColorPen, iProperties.mSERect)
-                    sCanvas.DrawRectangle(backColorPen, iProperties.nRect)
-                    sCanvas.DrawRectangle(backColorPen, iProperties.sRect)
-                    sCanvas.DrawRectangle(backColorPen, iProperties.eRect)
-                    sCanvas.DrawRectangle(backColorPen, iProperties.wRect)
+                    Dim sCanvas As System.Drawing.Graphics = child.CreateGraphics
+                    sCanvas.DrawRectangle(backColorPen, imageCon.mNWRect)
+                    sCanvas.DrawRectangle(backColorPen, imageCon.mNERect)
+                    sCanvas.DrawRectangle(backColorPen, imageCon.mSWRect)
+                    sCanvas.DrawRectangle(backColorPen, imageCon.mSERect)
+                    sCanvas.DrawRectangle(backColorPen, imageCon.nRect)
+                    sCanvas.DrawRectangle(backColorPen, imageCon.sRect)
+                    sCanvas.DrawRectangle(backColorPen, imageCon.eRect)
+                    sCanvas.DrawRectangle(backColorPen, imageCon.wRect)
                     sCanvas.Dispose()
                 End If
             End If
