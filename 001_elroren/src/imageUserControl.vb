@@ -390,7 +390,6 @@ Public Class imageUserControl
 
         Dim aSource As String
         Dim openDocument As New OpenFileDialog
-        Dim immc As New imageUserControl
         openDocument.Title = "RTE - Insert Image File"
         openDocument.DefaultExt = "rtf"
         openDocument.Filter = "JPEG|*.jpg|Bitmap|*.bmp|GIF|*.gif|All Image Files|*.jpg;*.bmp;*.gif"
