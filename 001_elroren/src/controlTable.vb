@@ -33,69 +33,69 @@ Public Class controlTable
     ''' </summary>
     Private Sub initTblContextMenu()
         Try
-            Dim ingredient As New ToolStripMenuItem
+            Dim menuItem As New ToolStripMenuItem
             contextMenuTable.BackColor = System.Drawing.Color.LemonChiffon
 
             'Add column insertion items
-            ingredient.Text = "Add Column"
+            menuItem.Text = "Add Column"
             ' "Add Column" and "Add Row" open submenus and have no click action of their own.
-            contextMenuTable.Items.Add(ingredient)
-            ingredient.DropDown.Items.Add("Left", Nothing, AddressOf insertColLeft)
-            ingredient.DropDown.Items.Add("Right", Nothing, AddressOf insertColRight)
+            contextMenuTable.Items.Add(menuItem)
+            menuItem.DropDown.Items.Add("Left", Nothing, AddressOf insertColLeft)
+            menuItem.DropDown.Items.Add("Right", Nothing, AddressOf insertColRight)
 
             'Add row insertion items
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Add Row"
-            contextMenuTable.Items.Add(ingredient)
-            ingredient.DropDown.Items.Add("Above", Nothing, AddressOf insertRowAbove)
-            ingredient.DropDown.Items.Add("Below", Nothing, AddressOf insertRowBelow)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Add Row"
+            contextMenuTable.Items.Add(menuItem)
+            menuItem.DropDown.Items.Add("Above", Nothing, AddressOf insertRowAbove)
+            menuItem.DropDown.Items.Add("Below", Nothing, AddressOf insertRowBelow)
 
             'Delete column
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Delete Column"
-            AddHandler ingredient.Click, AddressOf deleteColumn
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Delete Column"
+            AddHandler menuItem.Click, AddressOf deleteColumn
+            contextMenuTable.Items.Add(menuItem)
 
             'Delete row
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Delete Row"
-            AddHandler ingredient.Click, AddressOf deleteRow
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Delete Row"
+            AddHandler menuItem.Click, AddressOf deleteRow
+            contextMenuTable.Items.Add(menuItem)
 
             'Set table font
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Font"
-            AddHandler ingredient.Click, AddressOf setFontTbl
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Font"
+            AddHandler menuItem.Click, AddressOf setFontTbl
+            contextMenuTable.Items.Add(menuItem)
 
             'Set Cell Font
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Cell Font"
-            AddHandler ingredient.Click, AddressOf setCellFontTbl
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Cell Font"
+            AddHandler menuItem.Click, AddressOf setCellFontTbl
+            contextMenuTable.Items.Add(menuItem)
 
             'Set Cell Image
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Cell Image"
-            AddHandler ingredient.Click, AddressOf cellImg
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Cell Image"
+            AddHandler menuItem.Click, AddressOf cellImg
+            contextMenuTable.Items.Add(menuItem)
 
             'Send To back
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Send To Back"
-            AddHandler ingredient.Click, AddressOf sendToBck
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Send To Back"
+            AddHandler menuItem.Click, AddressOf sendToBck
+            contextMenuTable.Items.Add(menuItem)
 
             'Send to front
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Bring To Front"
-            AddHandler ingredient.Click, AddressOf bringFront
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Bring To Front"
+            AddHandler menuItem.Click, AddressOf bringFront
+            contextMenuTable.Items.Add(menuItem)
 
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Delete Table"
-            AddHandler ingredient.Click, AddressOf delTbl
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Delete Table"
+            AddHandler menuItem.Click, AddressOf delTbl
+            contextMenuTable.Items.Add(menuItem)
         Catch ex As Exception
 
         End Try
