@@ -241,11 +241,10 @@ Public Class controlTable
         control.AllowUserToAddRows = False
 
         'init Last row
-        Dim tmpstr As String = frmDesigner.tablesize
-        Dim splitstr As Array = tmpstr.Split("x"c)
+        Dim sizeParts As Array = frmDesigner.tablesize.Split("x"c)
 
         'create initial table size
-        For x As Integer = 0 To (splitstr(0) - 1)
+        For x As Integer = 0 To (sizeParts(0) - 1)
             control.Rows.Add()
         Next
 
