@@ -599,7 +599,7 @@ Public Class controlTable
                 ' The type is matched by full name string, so renaming the class or namespace
                 ' makes this test silently fail.
                 If objChild.GetType.FullName = "elroren.imageUserControl" Then
-                    Dim img As New imageUserControl
+                    Dim img As imageUserControl
                     img = objChild
                     If objChild.Focused = False Then
                         objChild.Refresh()
