@@ -223,7 +223,7 @@ Public Class controlTable
         Me.BringToFront()
     End Sub
 
-    Private Sub UserControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Click
+    Private Sub controlTable_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Click
         eraseInactiveBorder()
     End Sub
 
@@ -231,7 +231,7 @@ Public Class controlTable
     ''' The grid is left a few pixels smaller than the control. That border is where this control's
     ''' own mouse handlers receive presses for moving and resizing.
     ''' </summary>
-    Private Sub UserControl1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub controlTable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Control size and scaling
         control.Size = Me.Size
         control.Height -= 4
@@ -255,14 +255,14 @@ Public Class controlTable
         initTblContextMenu()
     End Sub
 
-    Private Sub UserControl1_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
+    Private Sub controlTable_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
         'Size and scale when resized
         control.Size = Me.Size
         control.Height -= 5
         control.Width -= 5
     End Sub
 
-    Private Sub UserControl1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub controlTable_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         Try
             ' Store the location of the mouse  
             ' And temporarily disable the parent's design panel.
@@ -335,7 +335,7 @@ Public Class controlTable
     ''' <summary>
     ''' Clears every drag flag so a later move does not continue a finished drag.
     ''' </summary>
-    Private Sub UserControl1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
+    Private Sub controlTable_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
         mNWSelected = False
         mNESelected = False
         mSWSelected = False
@@ -348,7 +348,7 @@ Public Class controlTable
         Me.Parent.ResumeLayout()
     End Sub
 
-    Private Sub UserControl1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub controlTable_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         Try
             If mNWRect.Contains(e.Location) Then
                 Me.Cursor = Cursors.PanNW
