@@ -458,7 +458,6 @@ Public Class HeaderUserControl
     End Sub
 
     Private Sub remove(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim methodStore As New Object()
         ' These clear the designer's header slot. Dispose also takes the control off its parent.
         frmDesigner.pnlHeader = Nothing
         frmDesigner.setHeader = False
