@@ -67,11 +67,11 @@ Public Class HeaderUserControl
         userCon1.eraseInactiveBorder()
         If frmDesigner.SetHeaderCon = True Then
             ' Each flag that is set gets its box updated, so both boxes can receive the value.
-            frmDesigner.HeaderHgt.Text = Val(Me.Height.ToString())
+            frmDesigner.HeaderHgt.Text = Me.Height.ToString()
         End If
 
         If frmDesigner.SetFooterCon = True Then
-            frmDesigner.FooterHgt.Text = Val(Me.Height.ToString())
+            frmDesigner.FooterHgt.Text = Me.Height.ToString()
         End If
 
     End Sub
@@ -100,11 +100,11 @@ Public Class HeaderUserControl
         Panel1.Width -= 6
 
         If frmDesigner.SetHeaderCon = True Then
-            frmDesigner.HeaderHgt.Text = Val(Me.Height.ToString())
+            frmDesigner.HeaderHgt.Text = Me.Height.ToString()
         End If
 
         If frmDesigner.SetFooterCon = True Then
-            frmDesigner.FooterHgt.Text = Val(Me.Height.ToString())
+            frmDesigner.FooterHgt.Text = Me.Height.ToString()
         End If
 
         LocationX = LocationX
@@ -454,7 +454,7 @@ Public Class HeaderUserControl
             Me.Width = frmDesigner.pnlPageDes.Width - 10
         End If
         ' Only a header being edited writes its height, the control's, to HeaderHgt.
-        If frmDesigner.SetHeaderCon = True Then frmDesigner.HeaderHgt.Text = Val(Me.Height.ToString())
+        If frmDesigner.SetHeaderCon = True Then frmDesigner.HeaderHgt.Text = Me.Height.ToString()
     End Sub
 
     Private Sub remove(ByVal sender As Object, ByVal e As System.EventArgs)
