@@ -27,7 +27,6 @@ Module methodStore
         ' only supplies the type to compare.
         If frmDesigner.currentControl.GetType.Equals(linCon.GetType) Then
             linCon = DirectCast(frmDesigner.currentControl, lineControl)
-            linCon = DirectCast(frmDesigner.currentControl, lineControl)
             linCon.makeLine()
         End If
     End Sub
