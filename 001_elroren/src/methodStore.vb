@@ -17,7 +17,7 @@ Module methodStore
     ''' <summary>
     ''' Boolean value indicating if the pdf generation has finished
     ''' </summary>
-    Public isPDFGEnhasFisnish As Boolean = False
+    Public isPdfGenFinished As Boolean = False
 
     ''' <summary>
     ''' Redraws the currently selected line control
