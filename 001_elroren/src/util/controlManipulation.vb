@@ -101,7 +101,7 @@ Module controlManipulation
         Dim datafile_header_array As New ArrayList
         Dim ds As New DataSet
         Dim missing_header_list As String = ""
-        Dim flag As Boolean = False
+        Dim found As Boolean = False
 
         'template header array
         Dim template_header_array As New ArrayList
@@ -115,14 +115,14 @@ Module controlManipulation
             Next
             'check one by one for missing cols
             For i As Integer = 0 To template_header_array.Count - 1
-                flag = False
+                found = False
                 For j As Integer = 0 To datafile_header_array.Count - 1
                     If template_header_array(i) = datafile_header_array(j) Then
-                        flag = True
+                        found = True
                         Exit For
                     End If
                 Next
-                If Not flag Then
+                If Not found Then
                     'if missing col not found then add
                     If missing_header_list = "" Then
                         ' Missing template headers are joined with commas, so template Name,
