@@ -266,18 +266,18 @@ Module controlManipulation
     ''' <param name="strheader">requires string </param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function headerExist(ByVal HeaderArr As ArrayList, ByVal strheader As String) As Boolean
-        Dim flag As Boolean = True
+    Public Function headerMissing(ByVal HeaderArr As ArrayList, ByVal strheader As String) As Boolean
+        Dim missing As Boolean = True
         If HeaderArr.Count > 0 Then
             For i As Integer = 0 To HeaderArr.Count - 1
                 If strheader = HeaderArr(i) Then
-                    flag = False
+                    missing = False
                     Exit For
                 End If
             Next
-            Return flag
+            Return missing
         Else
-            Return flag
+            Return missing
         End If
 
 
