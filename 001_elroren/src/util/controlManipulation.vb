@@ -148,7 +148,6 @@ Module controlManipulation
     ''' <returns>mail value</returns>
     ''' <remarks></remarks>
     Public Function get_mail(ByVal data_path As String, ByVal index As Integer) As String
-        Dim temp_arr As New ArrayList
         Dim ds As New DataSet
         Dim mail_value As String = ""
         Try
@@ -156,13 +155,13 @@ Module controlManipulation
             'loops tb count
             For col As Integer = 0 To ds.Tables(0).Columns.Count - 1
                 'matching col
-                Dim assign_arr As Array
+                Dim mailParts As Array
                 'assign 
-                assign_arr = ds.Tables(0).Rows(index)(ds.Tables(0).Columns.IndexOf(check_mailexist(data_path))).ToString().Split("@")
+                mailParts = ds.Tables(0).Rows(index)(ds.Tables(0).Columns.IndexOf(check_mailexist(data_path))).ToString().Split("@")
                 ' The loop body runs only once: the value's text before its first "@" is returned.
                 ' A value with no "@" comes back whole, and a table with no columns returns
                 ' Nothing.
-                get_mail = assign_arr.GetValue(0)
+                get_mail = mailParts.GetValue(0)
                 Exit Function
             Next
         Catch ex As Exception
@@ -183,13 +182,13 @@ Module controlManipulation
     Public Function assign_datavalue(ByVal ds As DataSet, ByVal name As String, ByVal index As Integer) As String
         Try
             'splitting value
-            Dim temp_arr As Array = name.Split("_")
+            Dim nameParts As Array = name.Split("_")
             Dim data_value As String
             If ds.Tables.Count > 0 Then
                 ' The column name is the part of name before the first "_", so "Dept_1" reads
                 ' column "Dept". A missing column or a null cell throws, which is logged and
                 ' returns Nothing.
-                data_value = Trim(temp_arr.GetValue(0))
+                data_value = Trim(nameParts.GetValue(0))
                 'assign field value
                 data_value = ds.Tables(0).Rows(index)(ds.Tables(0).Columns.IndexOf(data_value))
                 Return data_value
