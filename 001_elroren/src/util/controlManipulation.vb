@@ -398,7 +398,7 @@ Module controlManipulation
         Return result
     End Function
 
-    Public Sub send_mail(ByVal name As String, ByVal empid As String, ByVal mail As String, ByVal documet_name As String, ByVal subject As String, ByVal content As String)
+    Public Sub send_mail(ByVal name As String, ByVal empid As String, ByVal mail As String, ByVal document_name As String, ByVal subject As String, ByVal content As String)
         Dim file_name As String = ""
         Dim ds_settings As DataSet = frm_settings.readXml
 
@@ -409,7 +409,7 @@ Module controlManipulation
             ' after the first "@" becomes the host name. A sender without "@" makes GetValue(1)
             ' throw, which is logged, and no mail is sent.
             Dim assignarr_item As Array = ds_settings.Tables(0).Rows(0)(0).ToString().Split("@")
-            Dim attachemnt_filepath As String
+            Dim attachment_filepath As String
             Dim client As New Net.Mail.SmtpClient(assignarr_item.GetValue(1))
             Dim TO_ID As String = mail
             Dim message As New Net.Mail.MailMessage(ds_settings.Tables(0).Rows(0)(0).ToString(), TO_ID, subject, content)
@@ -417,16 +417,16 @@ Module controlManipulation
             ' The attachment must already exist as CDGPDF\<mail>.pdf, using the full address
             ' passed in. If the file is missing, the exception is logged and nothing is sent or
             ' reported.
-            attachemnt_filepath = System.AppDomain.CurrentDomain.BaseDirectory & "CDGPDF\" & mail & ".pdf"
-            Dim attachemnt As Net.Mail.Attachment = New Net.Mail.Attachment(attachemnt_filepath)
-            message.Attachments.Add(attachemnt)
+            attachment_filepath = System.AppDomain.CurrentDomain.BaseDirectory & "CDGPDF\" & mail & ".pdf"
+            Dim attachment As Net.Mail.Attachment = New Net.Mail.Attachment(attachment_filepath)
+            message.Attachments.Add(attachment)
             client.Send(message)
 
             file_name = ""
 
             ' Runs only after Send returns, so report.xml lists only mails that were handed to the
             ' server.
-            write_report(name, empid, documet_name)
+            write_report(name, empid, document_name)
         Catch ex As Exception
             'logs error 
             UpdateLogFile("", "", ex.ToString)
