@@ -408,11 +408,10 @@ Module controlManipulation
             ' The sender address in settings row 0, column 0 also supplies the SMTP host: the text
             ' after the first "@" becomes the host name. A sender without "@" makes GetValue(1)
             ' throw, which is logged, and no mail is sent.
-            Dim assignarr_item As Array = ds_settings.Tables(0).Rows(0)(0).ToString().Split("@")
+            Dim senderParts As Array = ds_settings.Tables(0).Rows(0)(0).ToString().Split("@")
             Dim attachment_filepath As String
-            Dim client As New Net.Mail.SmtpClient(assignarr_item.GetValue(1))
-            Dim TO_ID As String = mail
-            Dim message As New Net.Mail.MailMessage(ds_settings.Tables(0).Rows(0)(0).ToString(), TO_ID, subject, content)
+            Dim client As New Net.Mail.SmtpClient(senderParts.GetValue(1))
+            Dim message As New Net.Mail.MailMessage(ds_settings.Tables(0).Rows(0)(0).ToString(), mail, subject, content)
             message.Priority = Net.Mail.MailPriority.High
             ' The attachment must already exist as CDGPDF\<mail>.pdf, using the full address
             ' passed in. If the file is missing, the exception is logged and nothing is sent or
