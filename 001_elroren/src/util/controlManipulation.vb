@@ -317,7 +317,6 @@ Module controlManipulation
             'logs error 
             UpdateLogFile("", "", ex.ToString)
             blnReturn = True
-            Dim psi As New ProcessStartInfo(strFullFileName)
         End Try
         Return blnReturn
     End Function
