@@ -236,13 +236,13 @@ Module controlManipulation
     ''' <returns>true hieds alphanumeric values if invalid returns false</returns>
     ''' <remarks></remarks>
     Public Function validateHeader(ByVal header_text As String) As Boolean
-        Dim validate As Boolean = True
+        Dim valid As Boolean = True
 
         If IsNumeric(header_text) Then
-            validate = False
+            valid = False
         End If
         If (header_text.StartsWith(" ")) Then
-            validate = False
+            valid = False
         End If
 
         ' Underscore is rejected because assign_datavalue splits field names on "_" and looks up
@@ -253,9 +253,9 @@ Module controlManipulation
            Or header_text.Contains("_") Or header_text.Contains("*") Or header_text.Contains("^") Or header_text.Contains("{") Or header_text.Contains("}") Or header_text.Contains("[") Or header_text.Contains("]") _
             Or header_text.Contains("?") Or header_text.Contains("<") Or header_text.Contains(">") Or header_text.Contains("$") Or header_text.Contains("+") Or header_text.Contains("=") Or header_text.Contains("\") _
              Or header_text.Contains("|") Or header_text.Contains("!") Or header_text.Contains("@") Or header_text.Contains(")") Or header_text.Contains("(")) Then
-            validate = False
+            valid = False
         End If
-        Return validate
+        Return valid
     End Function
 
     ''' <summary>
