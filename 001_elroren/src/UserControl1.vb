@@ -205,9 +205,6 @@ Partial Public Class UserControl1
             Dim absLocation As Point
             Dim newWidth As Integer
             Dim newHeight As Integer
-            Dim absNewWidth As Integer
-            Dim absNewHeight As Integer
-            Dim ttlyOffset As Integer
             Dim newLeft As Integer
             Dim absNewLocation As Point
             Dim newBottom As Integer
