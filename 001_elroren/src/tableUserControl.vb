@@ -230,9 +230,9 @@ Partial Public Class tableUserControl
 
                 ' The cursor is converted to parent coordinates because e.X and e.Y shift as the
                 ' control itself moves during the drag.
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point((globalCoords.X - (mNWxOffset)), (globalCoords.Y - (mNWyOffset)))
+                    New System.Drawing.Point((parentCoords.X - (mNWxOffset)), (parentCoords.Y - (mNWyOffset)))
                 ' With opposite (210,70), cursor (60,40) and offset (5,5), newPoint is (55,35),
                 ' giving a width of 155 and a height of 35.
                 Dim newW As Integer = storedOpposite.X - newPoint.X
@@ -247,10 +247,10 @@ Partial Public Class tableUserControl
                 End If
             ElseIf (mNESelected = True) Then
 
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point(Me.Location.X, (globalCoords.Y - (mNEyOffset)))
-                Dim newW As Integer = globalCoords.X + mNExOffset - Me.Location.X
+                    New System.Drawing.Point(Me.Location.X, (parentCoords.Y - (mNEyOffset)))
+                Dim newW As Integer = parentCoords.X + mNExOffset - Me.Location.X
                 Dim newH As Integer = storedOpposite.Y - newPoint.Y
                 If (newW > 25) And (newH > 25) Then
                     Me.Location = newPoint
@@ -260,11 +260,11 @@ Partial Public Class tableUserControl
                 End If
             ElseIf (mSWSelected = True) Then
 
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point((globalCoords.X - mSWxOffset), Me.Location.Y)
-                Dim newW As Integer = storedOpposite.X + mSWxOffset - globalCoords.X
-                Dim newH As Integer = globalCoords.Y + mSWyOffset - Me.Location.Y
+                    New System.Drawing.Point((parentCoords.X - mSWxOffset), Me.Location.Y)
+                Dim newW As Integer = storedOpposite.X + mSWxOffset - parentCoords.X
+                Dim newH As Integer = parentCoords.Y + mSWyOffset - Me.Location.Y
                 If (newW > 25) And (newH > 25) Then
                     Me.Location = newPoint
                     Me.Width = newW
@@ -283,9 +283,9 @@ Partial Public Class tableUserControl
                 End If
             ElseIf (nSelected = True) Then
 
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point(Me.Location.X, (globalCoords.Y - (mNWyOffset)))
+                    New System.Drawing.Point(Me.Location.X, (parentCoords.Y - (mNWyOffset)))
                 Dim newW As Integer = storedOpposite.X - newPoint.X
                 Dim newH As Integer = storedOpposite.Y - newPoint.Y
                 If (newW > 25) And (newH > 25) Then
@@ -304,11 +304,11 @@ Partial Public Class tableUserControl
                 End If
             ElseIf (sSelected = True) Then
 
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
                     New System.Drawing.Point(Me.Location.X, Me.Location.Y)
                 Dim newW As Integer = storedOpposite.X - Me.Location.X
-                Dim newH As Integer = globalCoords.Y + syOffset - Me.Location.Y
+                Dim newH As Integer = parentCoords.Y + syOffset - Me.Location.Y
                 If (newW > 25) And (newH > 25) Then
                     If (newPoint.X < 0) Then
                         newPoint.X = 0
@@ -320,10 +320,10 @@ Partial Public Class tableUserControl
                 End If
             ElseIf (eSelected = True) Then
 
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
                     New System.Drawing.Point(Me.Location.X, Me.Location.Y)
-                Dim newW As Integer = globalCoords.X + exOffset - Me.Location.X
+                Dim newW As Integer = parentCoords.X + exOffset - Me.Location.X
                 Dim newH As Integer = storedOpposite.Y - newPoint.Y
                 If (newW > 25) And (newH > 25) Then
                     ' The width is cut so the right edge stays inside the parent's client area.
@@ -340,9 +340,9 @@ Partial Public Class tableUserControl
                 End If
             ElseIf (wSelected = True) Then
 
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point((globalCoords.X - wxOffset), Me.Location.Y)
+                    New System.Drawing.Point((parentCoords.X - wxOffset), Me.Location.Y)
                 Dim newW As Integer = storedOpposite.X - newPoint.X
                 Dim newH As Integer = storedOpposite.Y - newPoint.Y
                 If (newW > 25) And (newH > 25) Then
@@ -359,9 +359,9 @@ Partial Public Class tableUserControl
                 End If
             Else
 
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point((globalCoords.X - mCentralXOffset), (globalCoords.Y - mCentralYOffset))
+                    New System.Drawing.Point((parentCoords.X - mCentralXOffset), (parentCoords.Y - mCentralYOffset))
                 Me.Location = newPoint
 
             End If
