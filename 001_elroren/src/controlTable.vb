@@ -374,12 +374,12 @@ Public Class controlTable
             ' the left button is held.
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 Dim newPosition As Point
-                Dim tmpPosition As Point
+                Dim cursorPoint As Point
                 Dim newHeight As Integer, newWidth As Integer
 
                 If mNWSelected Then
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(tmpPosition.X - mNWxOffset, tmpPosition.Y - mNWyOffset)
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    newPosition = New Point(cursorPoint.X - mNWxOffset, cursorPoint.Y - mNWyOffset)
                     newWidth = storedOpposite.X - newPosition.X
                     newHeight = storedOpposite.Y - newPosition.Y
 
@@ -393,9 +393,9 @@ Public Class controlTable
                     End If
 
                 ElseIf mNESelected Then
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(Me.Location.X, tmpPosition.Y - mNEyOffset)
-                    newWidth = tmpPosition.X + mNExOffset - Me.Location.X
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    newPosition = New Point(Me.Location.X, cursorPoint.Y - mNEyOffset)
+                    newWidth = cursorPoint.X + mNExOffset - Me.Location.X
                     newHeight = storedOpposite.Y - newPosition.Y
 
                     If newWidth > 25 And newHeight > 25 Then
@@ -406,10 +406,10 @@ Public Class controlTable
                     End If
 
                 ElseIf mSWSelected Then
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(tmpPosition.X - mSWxOffset, Me.Location.Y)
-                    newWidth = storedOpposite.X + mSWxOffset - tmpPosition.X
-                    newHeight = tmpPosition.Y + mSWyOffset - Me.Location.Y
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    newPosition = New Point(cursorPoint.X - mSWxOffset, Me.Location.Y)
+                    newWidth = storedOpposite.X + mSWxOffset - cursorPoint.X
+                    newHeight = cursorPoint.Y + mSWyOffset - Me.Location.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         Me.Location = newPosition
@@ -432,8 +432,8 @@ Public Class controlTable
                 ElseIf nSelected Then
                     ' The north edge reuses the NW y offset that MouseDown stored for it; the left
                     ' edge stays.
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(Me.Location.X, tmpPosition.Y - mNWyOffset)
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    newPosition = New Point(Me.Location.X, cursorPoint.Y - mNWyOffset)
                     newWidth = storedOpposite.X - newPosition.X
                     newHeight = storedOpposite.Y - newPosition.Y
 
@@ -453,10 +453,10 @@ Public Class controlTable
                     End If
 
                 ElseIf sSelected Then
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                     newPosition = New Point(Me.Location.X, Me.Location.Y)
                     newWidth = storedOpposite.X - Me.Location.X
-                    newHeight = tmpPosition.Y + syOffset - Me.Location.Y
+                    newHeight = cursorPoint.Y + syOffset - Me.Location.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         If newPosition.X < 0 Then
@@ -469,9 +469,9 @@ Public Class controlTable
 
                     End If
                 ElseIf eSelected Then
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                     newPosition = New Point(Me.Location.X, Me.Location.Y)
-                    newWidth = tmpPosition.X + exOffset - Me.Location.X
+                    newWidth = cursorPoint.X + exOffset - Me.Location.X
                     newHeight = storedOpposite.Y - newPosition.Y
 
                     If newWidth > 25 And newHeight > 25 Then
@@ -488,8 +488,8 @@ Public Class controlTable
 
                     End If
                 ElseIf wSelected Then
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(tmpPosition.X - wxOffset, Me.Location.Y)
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    newPosition = New Point(cursorPoint.X - wxOffset, Me.Location.Y)
                     newWidth = storedOpposite.X - newPosition.X
                     newHeight = storedOpposite.Y - newPosition.Y
 
@@ -509,8 +509,8 @@ Public Class controlTable
                 Else
                     ' A plain move keeps the size and puts the top-left at the pointer minus the
                     ' grab offset.
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(tmpPosition.X - mCentralXOffset, tmpPosition.Y - mCentralYOffset)
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    newPosition = New Point(cursorPoint.X - mCentralXOffset, cursorPoint.Y - mCentralYOffset)
                     Me.Location = newPosition
                 End If
                 'Actually resize and handle grid resize as well
