@@ -360,8 +360,8 @@ Public Class HeaderUserControl
                     End If
 
                 ElseIf wSelected = True Then
-                    Dim newTopRight As Point = Me.Parent.PointToClient(Cursor.Position)
-                    Dim newTopLeft As Point = New Point(newTopRight.X - wxOffset, Me.Location.Y)
+                    Dim cursorPoint As Point = Me.Parent.PointToClient(Cursor.Position)
+                    Dim newTopLeft As Point = New Point(cursorPoint.X - wxOffset, Me.Location.Y)
 
                     Dim newWidth As Integer = storedOpposite.X - newTopLeft.X
                     Dim newHeight As Integer = storedOpposite.Y - newTopLeft.Y
