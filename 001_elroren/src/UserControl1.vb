@@ -29,7 +29,7 @@ Partial Public Class UserControl1
     Private mSEyOffset As Integer
     Private mSWxOffset As Integer
     Private mSWyOffset As Integer
-    Private mCenteralXOffset As Integer
+    Private mCentralXOffset As Integer
     Private mCentralYOffset As Integer
     Private nxOffset As Integer
     Private nyOffset As Integer
@@ -43,7 +43,7 @@ Partial Public Class UserControl1
     ''' This is the fixed corner or edge during a resize, in parent client coordinates. Example:
     ''' location (100,50) and size 93 x 37 give (193,87) for an NW drag.
     ''' </summary>
-    Private storedOposite As Point
+    Private storedOpposite As Point
     Private pObject As System.Windows.Forms.PaintEventArgs
     Private gtFocus As Boolean = False
     Private frmdesLoad As Boolean = False
@@ -121,22 +121,22 @@ Partial Public Class UserControl1
                 mNWSelected = True
                 mNWxOffset = e.X
                 mNWyOffset = e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf mNERect.Contains(e.Location) Then
                 mNESelected = True
                 ' This stores the distance from the right edge, not from the left, because the
                 ' right edge is the one that follows the cursor.
                 mNExOffset = Me.Width - e.X
                 mNEyOffset = e.Y
-                storedOposite.X = Me.Location.X
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf mSWRect.Contains(e.Location) Then
                 mSWSelected = True
                 mSWxOffset = e.X
                 mSWyOffset = Me.Height - e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y
             ElseIf mSERect.Contains(e.Location) Then
                 ' No opposite point is stored here, because the SE branch in MouseMove works from
                 ' e and the current Location.
@@ -149,28 +149,28 @@ Partial Public Class UserControl1
                 ' them, so both places must change together.
                 mNWxOffset = e.X
                 mNWyOffset = e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf sRect.Contains(e.Location) Or sRect.Contains(New Point(e.X - 4, e.Y - 4)) Or sRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
                 sSelected = True
                 sxOffset = e.X
                 syOffset = Me.Height - e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y
             ElseIf eRect.Contains(e.Location) Or eRect.Contains(New Point(e.X - 4, e.Y - 4)) Or eRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
                 eSelected = True
                 exOffset = Me.Width - e.X
                 eyOffset = e.Y
-                storedOposite.X = Me.Location.X
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf wRect.Contains(e.Location) Or wRect.Contains(New Point(e.X - 4, e.Y - 4)) Or wRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
                 wSelected = True
                 wxOffset = e.X
                 wyOffset = e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y + Me.Height
             Else
-                mCenteralXOffset = e.X
+                mCentralXOffset = e.X
                 mCentralYOffset = e.Y
             End If
 
@@ -205,13 +205,10 @@ Partial Public Class UserControl1
             Dim absLocation As Point
             Dim newWidth As Integer
             Dim newHeight As Integer
-            Dim absNewWidth As Integer
-            Dim absNewHeight As Integer
-            Dim ttlyOffset As Integer
-            Dim ttlxOffset As Integer
+            Dim newLeft As Integer
             Dim absNewLocation As Point
-            Dim absTtlYOffset As Integer
-            Dim absTtlXOffset As Point
+            Dim newBottom As Integer
+            Dim absCursor As Point
             If mNWRect.Contains(e.Location) Then
                 Me.Cursor = Cursors.PanNW
             ElseIf mNERect.Contains(e.Location) Then
@@ -242,8 +239,8 @@ Partial Public Class UserControl1
                     ' corner (193,87), cursor (80,40), offsets (3,2) give location (77,38) and
                     ' size 116 x 49.
                     newLocation = New Point(absLocation.X - mNWxOffset, absLocation.Y - mNWyOffset)
-                    newWidth = storedOposite.X - newLocation.X
-                    newHeight = storedOposite.Y - newLocation.Y
+                    newWidth = storedOpposite.X - newLocation.X
+                    newHeight = storedOpposite.Y - newLocation.Y
                     ' If either side would be 25 pixels or less, the whole step is dropped rather
                     ' than clamped, so the control keeps its last valid size.
                     If newWidth > 25 And newHeight > 25 Then
@@ -267,7 +264,7 @@ Partial Public Class UserControl1
                     ' New width is the cursor X plus the grab distance from the right edge, minus
                     ' the fixed left edge. Example: left 100, cursor 210, offset 4 gives 114.
                     newWidth = absNewLocation.X + mNExOffset - Me.Location.X
-                    newHeight = storedOposite.Y - newLocation.Y
+                    newHeight = storedOpposite.Y - newLocation.Y
                     If newWidth > 25 And newHeight > 25 Then
                         If newLocation.X + newWidth > Me.Parent.ClientSize.Width Then
                             newWidth = Me.Parent.ClientSize.Width - newLocation.X
@@ -284,14 +281,14 @@ Partial Public Class UserControl1
                         Me.Invalidate()
                     End If
                 ElseIf mSWSelected Then
-                    absTtlXOffset = Me.Parent.PointToClient(Cursor.Position)
-                    ttlxOffset = absTtlXOffset.X - mSWxOffset
-                    newLocation = New Point(ttlxOffset, Me.Location.Y)
-                    ' absTtlXOffset holds the whole cursor point, not just an X offset. Width
+                    absCursor = Me.Parent.PointToClient(Cursor.Position)
+                    newLeft = absCursor.X - mSWxOffset
+                    newLocation = New Point(newLeft, Me.Location.Y)
+                    ' absCursor holds the whole cursor point, not just an X offset. Width
                     ' grows as the cursor moves left of the stored right edge.
-                    newWidth = storedOposite.X + mSWxOffset - absTtlXOffset.X
-                    absTtlYOffset = absTtlXOffset.Y + mSWyOffset
-                    newHeight = absTtlYOffset - Me.Location.Y
+                    newWidth = storedOpposite.X + mSWxOffset - absCursor.X
+                    newBottom = absCursor.Y + mSWyOffset
+                    newHeight = newBottom - Me.Location.Y
                     If newWidth > 25 And newHeight > 25 Then
                         If newLocation.X < 0 Then
                             newLocation.X = 0
@@ -320,8 +317,8 @@ Partial Public Class UserControl1
                     ' top follows the cursor; Location.X and Width are left as they are.
                     absLocation = Me.Parent.PointToClient(Cursor.Position)
                     newLocation = New Point(Me.Location.X, absLocation.Y - mNWyOffset)
-                    newWidth = storedOposite.X - newLocation.X
-                    newHeight = storedOposite.Y - newLocation.Y
+                    newWidth = storedOpposite.X - newLocation.X
+                    newHeight = storedOpposite.Y - newLocation.Y
                     If newWidth > 25 And newHeight > 25 Then
                         If newLocation.X < 0 Then
                             newLocation.X = 0
@@ -338,11 +335,11 @@ Partial Public Class UserControl1
                 ElseIf sSelected Then
 
                     ' Only Height follows the cursor; Location and Width stay.
-                    absTtlXOffset = Me.Parent.PointToClient(Cursor.Position)
+                    absCursor = Me.Parent.PointToClient(Cursor.Position)
                     newLocation = New Point(Me.Location.X, Me.Location.Y)
-                    newWidth = storedOposite.X - Me.Location.X
-                    absTtlYOffset = absTtlXOffset.Y + syOffset
-                    newHeight = absTtlYOffset - Me.Location.Y
+                    newWidth = storedOpposite.X - Me.Location.X
+                    newBottom = absCursor.Y + syOffset
+                    newHeight = newBottom - Me.Location.Y
                     If newWidth > 25 And newHeight > 25 Then
                         If newLocation.X < 0 Then
                             newLocation.X = 0
@@ -359,7 +356,7 @@ Partial Public Class UserControl1
                     absNewLocation = Me.Parent.PointToClient(Cursor.Position)
                     newLocation = New Point(Me.Location.X, Me.Location.Y)
                     newWidth = absNewLocation.X + exOffset - Me.Location.X
-                    newHeight = storedOposite.Y - newLocation.Y
+                    newHeight = storedOpposite.Y - newLocation.Y
                     If newWidth > 25 And newHeight > 25 Then
                         If newLocation.X + newWidth > Me.Parent.ClientSize.Width Then
                             newWidth = Me.Parent.ClientSize.Width - newLocation.X
@@ -375,8 +372,8 @@ Partial Public Class UserControl1
                 ElseIf wSelected Then
                     absNewLocation = Me.Parent.PointToClient(Cursor.Position)
                     newLocation = New Point(absNewLocation.X - wxOffset, Me.Location.Y)
-                    newWidth = storedOposite.X - newLocation.X
-                    newHeight = storedOposite.Y - newLocation.Y
+                    newWidth = storedOpposite.X - newLocation.X
+                    newHeight = storedOpposite.Y - newLocation.Y
                     If newWidth > 25 And newHeight > 25 Then
 
                         If newLocation.X < 0 Then
@@ -397,7 +394,7 @@ Partial Public Class UserControl1
                     ' A plain drag moves the control without resizing it. Example: offset (20,10)
                     ' and cursor (150,60) give location (130,50). LocationChanged then clamps it.
                     absNewLocation = Me.Parent.PointToClient(Cursor.Position)
-                    newLocation = New Point(absNewLocation.X - mCenteralXOffset, absNewLocation.Y - mCentralYOffset)
+                    newLocation = New Point(absNewLocation.X - mCentralXOffset, absNewLocation.Y - mCentralYOffset)
 
 
                     Me.Location = newLocation
@@ -442,8 +439,8 @@ Partial Public Class UserControl1
                 ' through CreateGraphics is not kept, so the next paint of that control replaces
                 ' it.
                 If myControl.GetType.FullName = "elroren.imageUserControl" Then
-                    Dim new1 As New imageUserControl
-                    new1 = myControl
+                    Dim imageCon As imageUserControl
+                    imageCon = myControl
                     If Not myControl.Focused Then
                         myControl.Refresh()
                     Else
@@ -451,17 +448,17 @@ Partial Public Class UserControl1
                         Dim grfxForErase As System.Drawing.Graphics
 
                         grfxForErase = myControl.CreateGraphics
-                        grfxForErase.DrawRectangle(p, new1.mNWRect)
-                        grfxForErase.DrawRectangle(p, new1.mNERect)
+                        grfxForErase.DrawRectangle(p, imageCon.mNWRect)
+                        grfxForErase.DrawRectangle(p, imageCon.mNERect)
 
-                        grfxForErase.DrawRectangle(p, new1.mSWRect)
-                        grfxForErase.DrawRectangle(p, new1.mSERect)
+                        grfxForErase.DrawRectangle(p, imageCon.mSWRect)
+                        grfxForErase.DrawRectangle(p, imageCon.mSERect)
 
-                        grfxForErase.DrawRectangle(p, new1.nRect)
-                        grfxForErase.DrawRectangle(p, new1.sRect)
+                        grfxForErase.DrawRectangle(p, imageCon.nRect)
+                        grfxForErase.DrawRectangle(p, imageCon.sRect)
 
-                        grfxForErase.DrawRectangle(p, new1.eRect)
-                        grfxForErase.DrawRectangle(p, new1.wRect)
+                        grfxForErase.DrawRectangle(p, imageCon.eRect)
+                        grfxForErase.DrawRectangle(p, imageCon.wRect)
                         grfxForErase.Dispose()
                     End If
                 End If
@@ -469,8 +466,8 @@ Partial Public Class UserControl1
             Next
             For Each myControl As System.Windows.Forms.Control In frmDesigner.currentPanel.Controls
                 If myControl.GetType.FullName = "elroren.HeaderUserControl" Then
-                    Dim new2 As New HeaderUserControl
-                    new2 = myControl
+                    Dim headerCon As HeaderUserControl
+                    headerCon = myControl
                     If Not myControl.Focused Then
                         myControl.Refresh()
                     Else
@@ -497,8 +494,8 @@ Partial Public Class UserControl1
 
             For Each myControl As System.Windows.Forms.Control In frmDesigner.currentPanel.Controls
                 If myControl.GetType.FullName = "elroren.lineControl" Then
-                    Dim new3 As New lineControl
-                    new3 = myControl
+                    Dim lineCon As lineControl
+                    lineCon = myControl
                     If Not myControl.Focused Then
                         myControl.Refresh()
                     Else
@@ -506,25 +503,25 @@ Partial Public Class UserControl1
                         Dim grfxForErase As System.Drawing.Graphics
 
                         grfxForErase = myControl.CreateGraphics
-                        grfxForErase.DrawRectangle(p, new3.mNWRect)
-                        grfxForErase.DrawRectangle(p, new3.mNERect)
+                        grfxForErase.DrawRectangle(p, lineCon.mNWRect)
+                        grfxForErase.DrawRectangle(p, lineCon.mNERect)
 
-                        grfxForErase.DrawRectangle(p, new3.mSWRect)
-                        grfxForErase.DrawRectangle(p, new3.mSERect)
+                        grfxForErase.DrawRectangle(p, lineCon.mSWRect)
+                        grfxForErase.DrawRectangle(p, lineCon.mSERect)
 
-                        grfxForErase.DrawRectangle(p, new3.nRect)
-                        grfxForErase.DrawRectangle(p, new3.wRect)
+                        grfxForErase.DrawRectangle(p, lineCon.nRect)
+                        grfxForErase.DrawRectangle(p, lineCon.wRect)
 
-                        grfxForErase.DrawRectangle(p, new3.sRect)
-                        grfxForErase.DrawRectangle(p, new3.eRect)
+                        grfxForErase.DrawRectangle(p, lineCon.sRect)
+                        grfxForErase.DrawRectangle(p, lineCon.eRect)
                         grfxForErase.Dispose()
                     End If
                 End If
             Next
             For Each myControl As System.Windows.Forms.Control In frmDesigner.currentPanel.Controls
                 If myControl.GetType.FullName = "elroren.controlTable" Then
-                    Dim new4 As New controlTable
-                    new4 = myControl
+                    Dim tableCon As controlTable
+                    tableCon = myControl
                     If Not myControl.Focused Then
                         myControl.Refresh()
                     Else
@@ -532,17 +529,17 @@ Partial Public Class UserControl1
                         Dim grfxForErase As System.Drawing.Graphics
 
                         grfxForErase = myControl.CreateGraphics
-                        grfxForErase.DrawRectangle(p, new4.mNWRect)
-                        grfxForErase.DrawRectangle(p, new4.mNERect)
+                        grfxForErase.DrawRectangle(p, tableCon.mNWRect)
+                        grfxForErase.DrawRectangle(p, tableCon.mNERect)
 
-                        grfxForErase.DrawRectangle(p, new4.mSWRect)
-                        grfxForErase.DrawRectangle(p, new4.mSERect)
+                        grfxForErase.DrawRectangle(p, tableCon.mSWRect)
+                        grfxForErase.DrawRectangle(p, tableCon.mSERect)
 
-                        grfxForErase.DrawRectangle(p, new4.nRect)
-                        grfxForErase.DrawRectangle(p, new4.sRect)
+                        grfxForErase.DrawRectangle(p, tableCon.nRect)
+                        grfxForErase.DrawRectangle(p, tableCon.sRect)
 
-                        grfxForErase.DrawRectangle(p, new4.eRect)
-                        grfxForErase.DrawRectangle(p, new4.wRect)
+                        grfxForErase.DrawRectangle(p, tableCon.eRect)
+                        grfxForErase.DrawRectangle(p, tableCon.wRect)
                         grfxForErase.Dispose()
                     End If
                 End If
@@ -587,7 +584,7 @@ Partial Public Class UserControl1
     ''' </summary>
     Private Sub Control_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Control.KeyUp
         Try
-            If e.KeyValue = 46 Then
+            If e.KeyValue = Keys.Delete Then
                 frm_mdides.deleteControl()
             End If
 

@@ -14,14 +14,14 @@ Public Class controlTable
     ''' the edge does not jump onto the cursor.
     ''' </summary>
     Dim mNWxOffset, mNWyOffset, mNExOffset, mNEyOffset, mSExOffset, mSEyOffset As Integer
-    Dim mSWxOffset, mSWyOffset, mCenteralXOffset, mCentralYOffset As Integer
+    Dim mSWxOffset, mSWyOffset, mCentralXOffset, mCentralYOffset As Integer
     Dim nxOffset, nyOffset, sxOffset, syOffset, exOffset, eyOffset, wxOffset, wyOffset As Integer
     ''' <summary>
     ''' Parent-client point of the corner opposite the dragged handle, fixed for the whole drag.
     ''' Size is that point minus the new top-left. Example: Location (100,50), size 200x80, NW grab
     ''' gives (300,130); pointer at (90,40) with offset (5,5) moves to (85,35) with size 215x95.
     ''' </summary>
-    Dim storedOposite As Point
+    Dim storedOpposite As Point
     Dim pObject As PaintEventArgs
     Dim contextMenuTable As New ContextMenuStrip
     Dim gtFocus As Boolean = False
@@ -33,69 +33,69 @@ Public Class controlTable
     ''' </summary>
     Private Sub initTblContextMenu()
         Try
-            Dim ingredient As New ToolStripMenuItem
+            Dim menuItem As New ToolStripMenuItem
             contextMenuTable.BackColor = System.Drawing.Color.LemonChiffon
 
             'Add column insertion items
-            ingredient.Text = "Add Column"
+            menuItem.Text = "Add Column"
             ' "Add Column" and "Add Row" open submenus and have no click action of their own.
-            contextMenuTable.Items.Add(ingredient)
-            ingredient.DropDown.Items.Add("Left", Nothing, AddressOf insertColLeft)
-            ingredient.DropDown.Items.Add("Right", Nothing, AddressOf insertColRight)
+            contextMenuTable.Items.Add(menuItem)
+            menuItem.DropDown.Items.Add("Left", Nothing, AddressOf insertColLeft)
+            menuItem.DropDown.Items.Add("Right", Nothing, AddressOf insertColRight)
 
             'Add row insertion items
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Add Row"
-            contextMenuTable.Items.Add(ingredient)
-            ingredient.DropDown.Items.Add("Above", Nothing, AddressOf insertRowAbove)
-            ingredient.DropDown.Items.Add("Below", Nothing, AddressOf insertRowBelow)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Add Row"
+            contextMenuTable.Items.Add(menuItem)
+            menuItem.DropDown.Items.Add("Above", Nothing, AddressOf insertRowAbove)
+            menuItem.DropDown.Items.Add("Below", Nothing, AddressOf insertRowBelow)
 
             'Delete column
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Delete Column"
-            AddHandler ingredient.Click, AddressOf deleteColumn
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Delete Column"
+            AddHandler menuItem.Click, AddressOf deleteColumn
+            contextMenuTable.Items.Add(menuItem)
 
             'Delete row
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Delete Row"
-            AddHandler ingredient.Click, AddressOf deleteRow
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Delete Row"
+            AddHandler menuItem.Click, AddressOf deleteRow
+            contextMenuTable.Items.Add(menuItem)
 
             'Set table font
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Font"
-            AddHandler ingredient.Click, AddressOf setFontTbl
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Font"
+            AddHandler menuItem.Click, AddressOf setFontTbl
+            contextMenuTable.Items.Add(menuItem)
 
             'Set Cell Font
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Cell Font"
-            AddHandler ingredient.Click, AddressOf setCellFontTbl
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Cell Font"
+            AddHandler menuItem.Click, AddressOf setCellFontTbl
+            contextMenuTable.Items.Add(menuItem)
 
             'Set Cell Image
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Cell Image"
-            AddHandler ingredient.Click, AddressOf cellImg
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Cell Image"
+            AddHandler menuItem.Click, AddressOf cellImg
+            contextMenuTable.Items.Add(menuItem)
 
             'Send To back
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Send To Back"
-            AddHandler ingredient.Click, AddressOf sendToBck
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Send To Back"
+            AddHandler menuItem.Click, AddressOf sendToBck
+            contextMenuTable.Items.Add(menuItem)
 
             'Send to front
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Bring To Front"
-            AddHandler ingredient.Click, AddressOf bringFront
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Bring To Front"
+            AddHandler menuItem.Click, AddressOf bringFront
+            contextMenuTable.Items.Add(menuItem)
 
-            ingredient = New ToolStripMenuItem
-            ingredient.Text = "Delete Table"
-            AddHandler ingredient.Click, AddressOf delTbl
-            contextMenuTable.Items.Add(ingredient)
+            menuItem = New ToolStripMenuItem
+            menuItem.Text = "Delete Table"
+            AddHandler menuItem.Click, AddressOf delTbl
+            contextMenuTable.Items.Add(menuItem)
         Catch ex As Exception
 
         End Try
@@ -223,7 +223,7 @@ Public Class controlTable
         Me.BringToFront()
     End Sub
 
-    Private Sub UserControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Click
+    Private Sub controlTable_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Click
         eraseInactiveBorder()
     End Sub
 
@@ -231,7 +231,7 @@ Public Class controlTable
     ''' The grid is left a few pixels smaller than the control. That border is where this control's
     ''' own mouse handlers receive presses for moving and resizing.
     ''' </summary>
-    Private Sub UserControl1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub controlTable_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Control size and scaling
         control.Size = Me.Size
         control.Height -= 4
@@ -241,11 +241,10 @@ Public Class controlTable
         control.AllowUserToAddRows = False
 
         'init Last row
-        Dim tmpstr As String = frmDesigner.tablesize
-        Dim splitstr As Array = tmpstr.Split("x"c)
+        Dim sizeParts As Array = frmDesigner.tablesize.Split("x"c)
 
         'create initial table size
-        For x As Integer = 0 To (splitstr(0) - 1)
+        For x As Integer = 0 To (sizeParts(0) - 1)
             control.Rows.Add()
         Next
 
@@ -256,14 +255,14 @@ Public Class controlTable
         initTblContextMenu()
     End Sub
 
-    Private Sub UserControl1_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
+    Private Sub controlTable_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
         'Size and scale when resized
         control.Size = Me.Size
         control.Height -= 5
         control.Width -= 5
     End Sub
 
-    Private Sub UserControl1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub controlTable_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         Try
             ' Store the location of the mouse  
             ' And temporarily disable the parent's design panel.
@@ -276,22 +275,22 @@ Public Class controlTable
                 mNWSelected = True
                 mNWxOffset = e.X
                 mNWyOffset = e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf mNERect.Contains(e.Location) Then
                 mNESelected = True
                 ' The right-edge offset is measured from the right side. Example: width 200, press
                 ' at x=195 gives 5, so the right edge stays 5 px past the pointer.
                 mNExOffset = Me.Width - e.X
                 mNEyOffset = e.Y
-                storedOposite.X = Me.Location.X
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf mSWRect.Contains(e.Location) Then
                 mSWSelected = True
                 mSWxOffset = e.X
                 mSWyOffset = Me.Height - e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y
             ElseIf mSERect.Contains(e.Location) Then
                 ' The south-east drag keeps the top-left fixed, so it needs no opposite point and
                 ' MouseMove reads e.X/e.Y directly.
@@ -302,28 +301,28 @@ Public Class controlTable
                 nSelected = True
                 mNWxOffset = e.X
                 mNWyOffset = e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf sRect.Contains(e.Location) Or sRect.Contains(New Point(e.X - 4, e.Y - 4)) Or sRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
                 sSelected = True
                 sxOffset = e.X
                 syOffset = Me.Height - e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y
             ElseIf eRect.Contains(e.Location) Or eRect.Contains(New Point(e.X - 4, e.Y - 4)) Or eRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
                 eSelected = True
                 exOffset = Me.Width - e.X
                 eyOffset = e.Y
-                storedOposite.X = Me.Location.X
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X
+                storedOpposite.Y = Me.Location.Y + Me.Height
             ElseIf wRect.Contains(e.Location) Or wRect.Contains(New Point(e.X - 4, e.Y - 4)) Or wRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
                 wSelected = True
                 wxOffset = e.X
                 wyOffset = e.Y
-                storedOposite.X = Me.Location.X + Me.Width
-                storedOposite.Y = Me.Location.Y + Me.Height
+                storedOpposite.X = Me.Location.X + Me.Width
+                storedOpposite.Y = Me.Location.Y + Me.Height
             Else
-                mCenteralXOffset = e.X
+                mCentralXOffset = e.X
                 mCentralYOffset = e.Y
             End If
 
@@ -336,7 +335,7 @@ Public Class controlTable
     ''' <summary>
     ''' Clears every drag flag so a later move does not continue a finished drag.
     ''' </summary>
-    Private Sub UserControl1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
+    Private Sub controlTable_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
         mNWSelected = False
         mNESelected = False
         mSWSelected = False
@@ -349,7 +348,7 @@ Public Class controlTable
         Me.Parent.ResumeLayout()
     End Sub
 
-    Private Sub UserControl1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub controlTable_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         Try
             If mNWRect.Contains(e.Location) Then
                 Me.Cursor = Cursors.PanNW
@@ -375,14 +374,14 @@ Public Class controlTable
             ' the left button is held.
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 Dim newPosition As Point
-                Dim tmpPosition As Point
+                Dim cursorPoint As Point
                 Dim newHeight As Integer, newWidth As Integer
 
                 If mNWSelected Then
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(tmpPosition.X - mNWxOffset, tmpPosition.Y - mNWyOffset)
-                    newWidth = storedOposite.X - newPosition.X
-                    newHeight = storedOposite.Y - newPosition.Y
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    newPosition = New Point(cursorPoint.X - mNWxOffset, cursorPoint.Y - mNWyOffset)
+                    newWidth = storedOpposite.X - newPosition.X
+                    newHeight = storedOpposite.Y - newPosition.Y
 
                     ' Both sizes must exceed 25 px (at least 26x26). Otherwise the whole step is
                     ' dropped and location and size both stay as they were.
@@ -394,10 +393,10 @@ Public Class controlTable
                     End If
 
                 ElseIf mNESelected Then
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(Me.Location.X, tmpPosition.Y - mNEyOffset)
-                    newWidth = tmpPosition.X + mNExOffset - Me.Location.X
-                    newHeight = storedOposite.Y - newPosition.Y
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    newPosition = New Point(Me.Location.X, cursorPoint.Y - mNEyOffset)
+                    newWidth = cursorPoint.X + mNExOffset - Me.Location.X
+                    newHeight = storedOpposite.Y - newPosition.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         Me.Location = newPosition
@@ -407,10 +406,10 @@ Public Class controlTable
                     End If
 
                 ElseIf mSWSelected Then
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(tmpPosition.X - mSWxOffset, Me.Location.Y)
-                    newWidth = storedOposite.X + mSWxOffset - tmpPosition.X
-                    newHeight = tmpPosition.Y + mSWyOffset - Me.Location.Y
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    newPosition = New Point(cursorPoint.X - mSWxOffset, Me.Location.Y)
+                    newWidth = storedOpposite.X + mSWxOffset - cursorPoint.X
+                    newHeight = cursorPoint.Y + mSWyOffset - Me.Location.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         Me.Location = newPosition
@@ -433,10 +432,10 @@ Public Class controlTable
                 ElseIf nSelected Then
                     ' The north edge reuses the NW y offset that MouseDown stored for it; the left
                     ' edge stays.
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(Me.Location.X, tmpPosition.Y - mNWyOffset)
-                    newWidth = storedOposite.X - newPosition.X
-                    newHeight = storedOposite.Y - newPosition.Y
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    newPosition = New Point(Me.Location.X, cursorPoint.Y - mNWyOffset)
+                    newWidth = storedOpposite.X - newPosition.X
+                    newHeight = storedOpposite.Y - newPosition.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         If newPosition.X < 0 Then
@@ -454,10 +453,10 @@ Public Class controlTable
                     End If
 
                 ElseIf sSelected Then
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                     newPosition = New Point(Me.Location.X, Me.Location.Y)
-                    newWidth = storedOposite.X - Me.Location.X
-                    newHeight = tmpPosition.Y + syOffset - Me.Location.Y
+                    newWidth = storedOpposite.X - Me.Location.X
+                    newHeight = cursorPoint.Y + syOffset - Me.Location.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         If newPosition.X < 0 Then
@@ -470,10 +469,10 @@ Public Class controlTable
 
                     End If
                 ElseIf eSelected Then
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                     newPosition = New Point(Me.Location.X, Me.Location.Y)
-                    newWidth = tmpPosition.X + exOffset - Me.Location.X
-                    newHeight = storedOposite.Y - newPosition.Y
+                    newWidth = cursorPoint.X + exOffset - Me.Location.X
+                    newHeight = storedOpposite.Y - newPosition.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         If newPosition.X + newWidth > Me.Parent.ClientSize.Width Then
@@ -489,10 +488,10 @@ Public Class controlTable
 
                     End If
                 ElseIf wSelected Then
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(tmpPosition.X - wxOffset, Me.Location.Y)
-                    newWidth = storedOposite.X - newPosition.X
-                    newHeight = storedOposite.Y - newPosition.Y
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    newPosition = New Point(cursorPoint.X - wxOffset, Me.Location.Y)
+                    newWidth = storedOpposite.X - newPosition.X
+                    newHeight = storedOpposite.Y - newPosition.Y
 
                     If newWidth > 25 And newHeight > 25 Then
                         If newPosition.X < 0 Then
@@ -510,8 +509,8 @@ Public Class controlTable
                 Else
                     ' A plain move keeps the size and puts the top-left at the pointer minus the
                     ' grab offset.
-                    tmpPosition = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
-                    newPosition = New Point(tmpPosition.X - mCenteralXOffset, tmpPosition.Y - mCentralYOffset)
+                    cursorPoint = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                    newPosition = New Point(cursorPoint.X - mCentralXOffset, cursorPoint.Y - mCentralYOffset)
                     Me.Location = newPosition
                 End If
                 'Actually resize and handle grid resize as well
@@ -600,7 +599,7 @@ Public Class controlTable
                 ' The type is matched by full name string, so renaming the class or namespace
                 ' makes this test silently fail.
                 If objChild.GetType.FullName = "elroren.imageUserControl" Then
-                    Dim img As New imageUserControl
+                    Dim img As imageUserControl
                     img = objChild
                     If objChild.Focused = False Then
                         objChild.Refresh()

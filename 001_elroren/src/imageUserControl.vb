@@ -25,13 +25,13 @@ Public Class imageUserControl
     Dim mSExOffset, mSEyOffset As Integer
     Dim mSWxOffset, mSWyOffset As Integer
 
-    Dim mCenteralXOffset, mCentralYOffset As Integer    ' for dragging
+    Dim mCentralXOffset, mCentralYOffset As Integer    ' for dragging
 
 
     Dim nxOffset, nyOffset, sxOffset, syOffset As Integer   ' For the sides
     Dim exOffset, eyOffset, wxOffset, wyOffset As Integer   ' resizing selected
 
-    Dim storedOposite As Point ' corner opposite the corner being selected.
+    Dim storedOpposite As Point ' corner opposite the corner being selected.
     Dim pObject As PaintEventArgs
     Dim userCon1 As New UserControl1
     Dim head As HeaderUserControl ' used for test
@@ -53,29 +53,28 @@ Public Class imageUserControl
     ''' is by full type name, so renaming the namespace or class stops it matching.
     ''' </summary>
     Public Sub eraseInactiveBorder()
-        Dim iProperties As imageUserControl
+        Dim imageCon As imageUserControl
         Dim gControls As System.Drawing.Graphics = Me.CreateGraphics
 
         Dim backColorPen As New Pen(Color.Black, 8)
 
-        For Each controlNames As control In frmDesigner.currentPanel.Controls
-            If controlNames.GetType.FullName = "elroren.imageUserControl" Then
-                iProperties = New imageUserControl
-                iProperties = controlNames
+        For Each child As control In frmDesigner.currentPanel.Controls
+            If child.GetType.FullName = "elroren.imageUserControl" Then
+                imageCon = child
 
-                If Not controlNames.Focused Then
-                    controlNames.Refresh()
+                If Not child.Focused Then
+                    child.Refresh()
                 Else
 
-                    Dim sCanvas As System.Drawing.Graphics = controlNames.CreateGraphics
-                    sCanvas.DrawRectangle(backColorPen, iProperties.mNWRect)
-                    sCanvas.DrawRectangle(backColorPen, iProperties.mNERect)
-                    sCanvas.DrawRectangle(backColorPen, iProperties.mSWRect)
-                    sCanvas.DrawRectangle(backColorPen, iProperties.mSERect)
-                    sCanvas.DrawRectangle(backColorPen, iProperties.nRect)
-                    sCanvas.DrawRectangle(backColorPen, iProperties.sRect)
-                    sCanvas.DrawRectangle(backColorPen, iProperties.eRect)
-                    sCanvas.DrawRectangle(backColorPen, iProperties.wRect)
+                    Dim sCanvas As System.Drawing.Graphics = child.CreateGraphics
+                    sCanvas.DrawRectangle(backColorPen, imageCon.mNWRect)
+                    sCanvas.DrawRectangle(backColorPen, imageCon.mNERect)
+                    sCanvas.DrawRectangle(backColorPen, imageCon.mSWRect)
+                    sCanvas.DrawRectangle(backColorPen, imageCon.mSERect)
+                    sCanvas.DrawRectangle(backColorPen, imageCon.nRect)
+                    sCanvas.DrawRectangle(backColorPen, imageCon.sRect)
+                    sCanvas.DrawRectangle(backColorPen, imageCon.eRect)
+                    sCanvas.DrawRectangle(backColorPen, imageCon.wRect)
                     sCanvas.Dispose()
                 End If
             End If
@@ -123,8 +122,8 @@ Public Class imageUserControl
             mNWyOffset = e.Y
             ' The opposite corner is held fixed in parent coordinates; the new width and height
             ' are measured back from it.
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y + Me.Height
 
         ElseIf mNERect.Contains(e.Location) Then
             mNESelected = True
@@ -133,8 +132,8 @@ Public Class imageUserControl
             mNExOffset = Me.Width - e.X
             mNEyOffset = e.Y
 
-            storedOposite.X = Me.Location.X
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X
+            storedOpposite.Y = Me.Location.Y + Me.Height
 
 
         ElseIf mSWRect.Contains(e.Location) Then
@@ -142,8 +141,8 @@ Public Class imageUserControl
             mSWxOffset = e.X
             mSWyOffset = Me.Height - e.Y
 
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y
 
 
         ElseIf mSERect.Contains(e.Location) Then
@@ -161,23 +160,23 @@ Public Class imageUserControl
             mNWxOffset = e.X
             mNWyOffset = e.Y
 
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y + Me.Height
 
         ElseIf sRect.Contains(e.Location) Or sRect.Contains(New Point(e.X - 4, e.Y - 4)) Or sRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
             sSelected = True
             sxOffset = e.X
             syOffset = Me.Height - e.Y
 
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y
         ElseIf eRect.Contains(e.Location) Or eRect.Contains(New Point(e.X - 4, e.Y - 4)) Or eRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
             eSelected = True
             exOffset = Me.Width - e.X
             eyOffset = e.Y
 
-            storedOposite.X = Me.Location.X
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X
+            storedOpposite.Y = Me.Location.Y + Me.Height
 
 
         ElseIf wRect.Contains(e.Location) Or wRect.Contains(New Point(e.X - 4, e.Y - 4)) Or wRect.Contains(New Point(e.X + 4, e.Y + 4)) Then
@@ -185,13 +184,13 @@ Public Class imageUserControl
             wxOffset = e.X
             wyOffset = e.Y
 
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y + Me.Height
 
 
         Else ' Drag frame around the page
 
-            mCenteralXOffset = e.X
+            mCentralXOffset = e.X
             mCentralYOffset = e.Y
 
         End If
@@ -253,8 +252,8 @@ Public Class imageUserControl
                 ' Parent point (200, 150) with offsets (5, 5) gives a top-left of (195, 145). With
                 ' the opposite corner at (344, 279), that is 149 wide and 134 high.
                 newPoint = New Point(pointInParCoords.X - mNWxOffset, pointInParCoords.Y - mNWyOffset)
-                newWidth = storedOposite.X - newPoint.X
-                newHeight = storedOposite.Y - newPoint.Y
+                newWidth = storedOpposite.X - newPoint.X
+                newHeight = storedOpposite.Y - newPoint.Y
 
                 ' Below 26 pixels in either direction the move is ignored entirely, so the box
                 ' stops changing rather than shrinking to a clamped size.
@@ -272,7 +271,7 @@ Public Class imageUserControl
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
                 newPoint = New Point(Me.Location.X, pointInParCoords.Y - mNEyOffset)
                 newWidth = pointInParCoords.X + mNExOffset - Me.Location.X
-                newHeight = storedOposite.Y - newPoint.Y
+                newHeight = storedOpposite.Y - newPoint.Y
                 If newWidth > 25 And newHeight > 25 Then
                     If newPoint.X + newWidth > Me.Parent.ClientSize.Width Then newWidth = Me.Parent.ClientSize.Width - newPoint.X
                     If newPoint.Y < 0 Then newPoint.Y = 0
@@ -286,7 +285,7 @@ Public Class imageUserControl
             ElseIf mSWSelected Then
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
                 newPoint = New Point(pointInParCoords.X - mSWxOffset, Me.Location.Y)
-                newWidth = storedOposite.X + mSWxOffset - pointInParCoords.X
+                newWidth = storedOpposite.X + mSWxOffset - pointInParCoords.X
                 newHeight = pointInParCoords.Y + mSWyOffset - Me.Location.Y
                 If newWidth > 25 And newHeight > 25 Then
                     If newPoint.X < 0 Then newPoint.X = 0
@@ -311,8 +310,8 @@ Public Class imageUserControl
             ElseIf nSelected Then '
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
                 newPoint = New Point(Me.Location.X, pointInParCoords.Y - mNWyOffset)
-                newWidth = storedOposite.X - newPoint.X
-                newHeight = storedOposite.Y - newPoint.Y
+                newWidth = storedOpposite.X - newPoint.X
+                newHeight = storedOpposite.Y - newPoint.Y
 
                 If newWidth > 25 And newHeight > 25 Then
                     If newPoint.X < 0 Then newPoint.X = 0
@@ -328,7 +327,7 @@ Public Class imageUserControl
             ElseIf sSelected Then
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
                 newPoint = New Point(Me.Location.X, Me.Location.Y)
-                newWidth = storedOposite.X - Me.Location.X
+                newWidth = storedOpposite.X - Me.Location.X
                 newHeight = pointInParCoords.Y + syOffset - Me.Location.Y
                 If newWidth > 25 And newHeight > 25 Then
                     If newPoint.X < 0 Then newPoint.X = 0
@@ -341,7 +340,7 @@ Public Class imageUserControl
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
                 newPoint = New Point(Me.Location.X, Me.Location.Y)
                 newWidth = pointInParCoords.X + exOffset - Me.Location.X
-                newHeight = storedOposite.Y - newPoint.Y
+                newHeight = storedOpposite.Y - newPoint.Y
 
                 If newWidth > 25 And newHeight > 25 Then
                     If newPoint.X + newWidth > Me.Parent.ClientSize.Width Then newWidth = Me.Parent.ClientSize.Width - newPoint.X
@@ -355,8 +354,8 @@ Public Class imageUserControl
             ElseIf wSelected Then
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
                 newPoint = New Point(pointInParCoords.X - wxOffset, Me.Location.Y)
-                newWidth = storedOposite.X - newPoint.X
-                newHeight = storedOposite.Y - newPoint.Y
+                newWidth = storedOpposite.X - newPoint.X
+                newHeight = storedOpposite.Y - newPoint.Y
                 If newWidth > 25 And newHeight > 25 Then
                     If newPoint.X < 0 Then newPoint.X = 0
                     If newPoint.Y < 0 Then newPoint.Y = 0
@@ -368,7 +367,7 @@ Public Class imageUserControl
             Else ' drag frame
 
                 Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
-                newPoint = New Point(pointInParCoords.X - mCenteralXOffset, pointInParCoords.Y - mCentralYOffset)
+                newPoint = New Point(pointInParCoords.X - mCentralXOffset, pointInParCoords.Y - mCentralYOffset)
                 Me.Location = newPoint
             End If
             ' Handles are redrawn after every drag step, since moving the control repaints it
@@ -391,7 +390,6 @@ Public Class imageUserControl
 
         Dim aSource As String
         Dim openDocument As New OpenFileDialog
-        Dim immc As New imageUserControl
         openDocument.Title = "RTE - Insert Image File"
         openDocument.DefaultExt = "rtf"
         openDocument.Filter = "JPEG|*.jpg|Bitmap|*.bmp|GIF|*.gif|All Image Files|*.jpg;*.bmp;*.gif"

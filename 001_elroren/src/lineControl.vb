@@ -16,9 +16,9 @@ Public Class lineControl
     Dim wSelected As Boolean = False
 
     Dim nyOffset, syOffset, exOffset, wxOffset As Integer   ' For the ends being dragged
-    Dim mCenteralXOffset, mCentralYOffset As Integer    ' for dragging
+    Dim mCentralXOffset, mCentralYOffset As Integer    ' for dragging
 
-    Dim storedOposite As Point ' end opposite the end being dragged.
+    Dim storedOpposite As Point ' end opposite the end being dragged.
     Dim userCon1 As New UserControl1
 
     Private Sub lineControl_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
@@ -71,19 +71,19 @@ Public Class lineControl
         If wRect.Contains(e.Location) Then
             wSelected = True
             wxOffset = e.X
-            storedOposite.X = Me.Location.X + Me.Width
+            storedOpposite.X = Me.Location.X + Me.Width
         ElseIf eRect.Contains(e.Location) Then
             eSelected = True
             exOffset = Me.Width - e.X
         ElseIf nRect.Contains(e.Location) Then
             nSelected = True
             nyOffset = e.Y
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.Y = Me.Location.Y + Me.Height
         ElseIf sRect.Contains(e.Location) Then
             sSelected = True
             syOffset = Me.Height - e.Y
         Else ' Drag the line around the page
-            mCenteralXOffset = e.X
+            mCentralXOffset = e.X
             mCentralYOffset = e.Y
         End If
 
@@ -120,7 +120,7 @@ Public Class lineControl
             Dim pointInParCoords As Point = Me.Parent.PointToClient(Cursor.Position)
             ' As on the other page elements, a step that would leave 25 pixels or less is dropped.
             If wSelected Then
-                newLength = storedOposite.X - (pointInParCoords.X - wxOffset)
+                newLength = storedOpposite.X - (pointInParCoords.X - wxOffset)
                 If newLength > 25 Then
                     Me.Location = New Point(pointInParCoords.X - wxOffset, Me.Location.Y)
                     Me.Width = newLength
@@ -129,7 +129,7 @@ Public Class lineControl
                 newLength = pointInParCoords.X + exOffset - Me.Location.X
                 If newLength > 25 Then Me.Width = newLength
             ElseIf nSelected Then
-                newLength = storedOposite.Y - (pointInParCoords.Y - nyOffset)
+                newLength = storedOpposite.Y - (pointInParCoords.Y - nyOffset)
                 If newLength > 25 Then
                     Me.Location = New Point(Me.Location.X, pointInParCoords.Y - nyOffset)
                     Me.Height = newLength
@@ -138,7 +138,7 @@ Public Class lineControl
                 newLength = pointInParCoords.Y + syOffset - Me.Location.Y
                 If newLength > 25 Then Me.Height = newLength
             Else ' drag the line
-                Me.Location = New Point(pointInParCoords.X - mCenteralXOffset, pointInParCoords.Y - mCentralYOffset)
+                Me.Location = New Point(pointInParCoords.X - mCentralXOffset, pointInParCoords.Y - mCentralYOffset)
             End If
             userCon1.eraseInactiveBorder()
         End If

@@ -17,7 +17,7 @@ Module methodStore
     ''' <summary>
     ''' Boolean value indicating if the pdf generation has finished
     ''' </summary>
-    Public isPDFGEnhasFisnish As Boolean = False
+    Public isPdfGenFinished As Boolean = False
 
     ''' <summary>
     ''' Redraws the currently selected line control
@@ -26,7 +26,6 @@ Module methodStore
         ' Exact type match, so subclasses of lineControl are skipped. The field's initial instance
         ' only supplies the type to compare.
         If frmDesigner.currentControl.GetType.Equals(linCon.GetType) Then
-            linCon = DirectCast(frmDesigner.currentControl, lineControl)
             linCon = DirectCast(frmDesigner.currentControl, lineControl)
             linCon.makeLine()
         End If

@@ -59,7 +59,7 @@ Partial Public Class tableUserControl
     Dim mSWxOffset As Integer
     Dim mSWyOffset As Integer
     'x and y offsets for the cursor when clicked in the center of the usercontrol
-    Dim mCenteralXOffset As Integer
+    Dim mCentralXOffset As Integer
     Dim mCentralYOffset As Integer
 
     ''' <summary>
@@ -75,7 +75,7 @@ Partial Public Class tableUserControl
     Private wxOffset As Integer
     Private wyOffset As Integer
     'point at the opposite side of selected side to remain fixed during resizeing
-    Dim storedOposite As System.Drawing.Point
+    Dim storedOpposite As System.Drawing.Point
     'varible to hold the pobject of the paint eventhandeler
     Dim pObject As System.Windows.Forms.PaintEventArgs
     'user control to paint selection handles
@@ -106,23 +106,23 @@ Partial Public Class tableUserControl
             mNWyOffset = e.Y
             ' The corner opposite the grabbed one is stored in parent coordinates and stays fixed
             ' while resizing. At Location (10,20) and size 200x50 it is (210,70).
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y + Me.Height
         ElseIf (mNERect.Contains(e.Location)) Then
             mNESelected = True
             ' This offset is measured from the right edge, so that edge keeps its distance to the
             ' cursor. Width 200 clicked at x 195 gives 5.
             mNExOffset = Me.Width - e.X
             mNEyOffset = e.Y
-            storedOposite.X = Me.Location.X
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X
+            storedOpposite.Y = Me.Location.Y + Me.Height
 
         ElseIf (mSWRect.Contains(e.Location)) Then
             mSWSelected = True
             mSWxOffset = e.X
             mSWyOffset = Me.Height - e.Y
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y
         ElseIf (mSERect.Contains(e.Location)) Then
             ' No opposite point is stored here. The SE resize keeps Location and reads only local
             ' mouse coordinates.
@@ -137,31 +137,31 @@ Partial Public Class tableUserControl
             ' both places must change together.
             mNWxOffset = e.X
             mNWyOffset = e.Y
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y + Me.Height
         ElseIf (sRect.Contains(e.Location) Or sRect.Contains(New System.Drawing.Point(e.X - 4, e.Y - 4)) Or sRect.Contains(New System.Drawing.Point(e.X + 4, e.Y + 4))) Then
             sSelected = True
             sxOffset = e.X
             syOffset = Me.Height - e.Y
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y
 
         ElseIf (eRect.Contains(e.Location) Or eRect.Contains(New System.Drawing.Point(e.X - 4, e.Y - 4)) Or eRect.Contains(New System.Drawing.Point(e.X + 4, e.Y + 4))) Then
             eSelected = True
             exOffset = Me.Width - e.X
             eyOffset = e.Y
-            storedOposite.X = Me.Location.X
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X
+            storedOpposite.Y = Me.Location.Y + Me.Height
 
         ElseIf (wRect.Contains(e.Location) Or wRect.Contains(New System.Drawing.Point(e.X - 4, e.Y - 4)) Or wRect.Contains(New System.Drawing.Point(e.X + 4, e.Y + 4))) Then
             wSelected = True
             wxOffset = e.X
             wyOffset = e.Y
-            storedOposite.X = Me.Location.X + Me.Width
-            storedOposite.Y = Me.Location.Y + Me.Height
+            storedOpposite.X = Me.Location.X + Me.Width
+            storedOpposite.Y = Me.Location.Y + Me.Height
         Else
             ' A press outside every handle records the grab point for a plain move.
-            mCenteralXOffset = e.X
+            mCentralXOffset = e.X
             mCentralYOffset = e.Y
         End If
 
@@ -230,13 +230,13 @@ Partial Public Class tableUserControl
 
                 ' The cursor is converted to parent coordinates because e.X and e.Y shift as the
                 ' control itself moves during the drag.
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point((globalCoords.X - (mNWxOffset)), (globalCoords.Y - (mNWyOffset)))
+                    New System.Drawing.Point((parentCoords.X - (mNWxOffset)), (parentCoords.Y - (mNWyOffset)))
                 ' With opposite (210,70), cursor (60,40) and offset (5,5), newPoint is (55,35),
                 ' giving a width of 155 and a height of 35.
-                Dim newW As Integer = storedOposite.X - newPoint.X
-                Dim newH As Integer = storedOposite.Y - newPoint.Y
+                Dim newW As Integer = storedOpposite.X - newPoint.X
+                Dim newH As Integer = storedOpposite.Y - newPoint.Y
                 ' Both sides must stay above 25 pixels. A step that would go smaller is dropped
                 ' whole, not clamped.
                 If (newW > 25) And (newH > 25) Then
@@ -247,11 +247,11 @@ Partial Public Class tableUserControl
                 End If
             ElseIf (mNESelected = True) Then
 
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point(Me.Location.X, (globalCoords.Y - (mNEyOffset)))
-                Dim newW As Integer = globalCoords.X + mNExOffset - Me.Location.X
-                Dim newH As Integer = storedOposite.Y - newPoint.Y
+                    New System.Drawing.Point(Me.Location.X, (parentCoords.Y - (mNEyOffset)))
+                Dim newW As Integer = parentCoords.X + mNExOffset - Me.Location.X
+                Dim newH As Integer = storedOpposite.Y - newPoint.Y
                 If (newW > 25) And (newH > 25) Then
                     Me.Location = newPoint
                     Me.Width = newW
@@ -260,11 +260,11 @@ Partial Public Class tableUserControl
                 End If
             ElseIf (mSWSelected = True) Then
 
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point((globalCoords.X - mSWxOffset), Me.Location.Y)
-                Dim newW As Integer = storedOposite.X + mSWxOffset - globalCoords.X
-                Dim newH As Integer = globalCoords.Y + mSWyOffset - Me.Location.Y
+                    New System.Drawing.Point((parentCoords.X - mSWxOffset), Me.Location.Y)
+                Dim newW As Integer = storedOpposite.X + mSWxOffset - parentCoords.X
+                Dim newH As Integer = parentCoords.Y + mSWyOffset - Me.Location.Y
                 If (newW > 25) And (newH > 25) Then
                     Me.Location = newPoint
                     Me.Width = newW
@@ -283,11 +283,11 @@ Partial Public Class tableUserControl
                 End If
             ElseIf (nSelected = True) Then
 
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point(Me.Location.X, (globalCoords.Y - (mNWyOffset)))
-                Dim newW As Integer = storedOposite.X - newPoint.X
-                Dim newH As Integer = storedOposite.Y - newPoint.Y
+                    New System.Drawing.Point(Me.Location.X, (parentCoords.Y - (mNWyOffset)))
+                Dim newW As Integer = storedOpposite.X - newPoint.X
+                Dim newH As Integer = storedOpposite.Y - newPoint.Y
                 If (newW > 25) And (newH > 25) Then
                     ' The size check above uses the point before this clamp.
                     If (newPoint.X < 0) Then
@@ -304,11 +304,11 @@ Partial Public Class tableUserControl
                 End If
             ElseIf (sSelected = True) Then
 
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
                     New System.Drawing.Point(Me.Location.X, Me.Location.Y)
-                Dim newW As Integer = storedOposite.X - Me.Location.X
-                Dim newH As Integer = globalCoords.Y + syOffset - Me.Location.Y
+                Dim newW As Integer = storedOpposite.X - Me.Location.X
+                Dim newH As Integer = parentCoords.Y + syOffset - Me.Location.Y
                 If (newW > 25) And (newH > 25) Then
                     If (newPoint.X < 0) Then
                         newPoint.X = 0
@@ -320,11 +320,11 @@ Partial Public Class tableUserControl
                 End If
             ElseIf (eSelected = True) Then
 
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
                     New System.Drawing.Point(Me.Location.X, Me.Location.Y)
-                Dim newW As Integer = globalCoords.X + exOffset - Me.Location.X
-                Dim newH As Integer = storedOposite.Y - newPoint.Y
+                Dim newW As Integer = parentCoords.X + exOffset - Me.Location.X
+                Dim newH As Integer = storedOpposite.Y - newPoint.Y
                 If (newW > 25) And (newH > 25) Then
                     ' The width is cut so the right edge stays inside the parent's client area.
                     If (newPoint.X + newW > Parent.ClientSize.Width) Then
@@ -340,11 +340,11 @@ Partial Public Class tableUserControl
                 End If
             ElseIf (wSelected = True) Then
 
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point((globalCoords.X - wxOffset), Me.Location.Y)
-                Dim newW As Integer = storedOposite.X - newPoint.X
-                Dim newH As Integer = storedOposite.Y - newPoint.Y
+                    New System.Drawing.Point((parentCoords.X - wxOffset), Me.Location.Y)
+                Dim newW As Integer = storedOpposite.X - newPoint.X
+                Dim newH As Integer = storedOpposite.Y - newPoint.Y
                 If (newW > 25) And (newH > 25) Then
                     If (newPoint.X < 0) Then
                         newPoint.X = 0
@@ -359,9 +359,9 @@ Partial Public Class tableUserControl
                 End If
             Else
 
-                Dim globalCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
+                Dim parentCoords As System.Drawing.Point = Me.Parent.PointToClient(System.Windows.Forms.Cursor.Position)
                 Dim newPoint As  _
-                    New System.Drawing.Point((globalCoords.X - mCenteralXOffset), (globalCoords.Y - mCentralYOffset))
+                    New System.Drawing.Point((parentCoords.X - mCentralXOffset), (parentCoords.Y - mCentralYOffset))
                 Me.Location = newPoint
 
             End If
@@ -374,7 +374,7 @@ Partial Public Class tableUserControl
     ''' <summary>
     ''' shows the context menu when a cell is right-clicked
     ''' </summary>
-    Private Sub AddEventHandelers()
+    Private Sub AddEventHandlers()
         ' One handler per cell, so a right-click on any of the four opens the table menu.
         AddHandler rtbR0C0.MouseUp, AddressOf showMenu
         AddHandler rtbR0C1.MouseUp, AddressOf showMenu

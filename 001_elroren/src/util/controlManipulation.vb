@@ -101,7 +101,7 @@ Module controlManipulation
         Dim datafile_header_array As New ArrayList
         Dim ds As New DataSet
         Dim missing_header_list As String = ""
-        Dim flag As Boolean = False
+        Dim found As Boolean = False
 
         'template header array
         Dim template_header_array As New ArrayList
@@ -115,14 +115,14 @@ Module controlManipulation
             Next
             'check one by one for missing cols
             For i As Integer = 0 To template_header_array.Count - 1
-                flag = False
+                found = False
                 For j As Integer = 0 To datafile_header_array.Count - 1
                     If template_header_array(i) = datafile_header_array(j) Then
-                        flag = True
+                        found = True
                         Exit For
                     End If
                 Next
-                If Not flag Then
+                If Not found Then
                     'if missing col not found then add
                     If missing_header_list = "" Then
                         ' Missing template headers are joined with commas, so template Name,
@@ -148,7 +148,6 @@ Module controlManipulation
     ''' <returns>mail value</returns>
     ''' <remarks></remarks>
     Public Function get_mail(ByVal data_path As String, ByVal index As Integer) As String
-        Dim temp_arr As New ArrayList
         Dim ds As New DataSet
         Dim mail_value As String = ""
         Try
@@ -156,13 +155,13 @@ Module controlManipulation
             'loops tb count
             For col As Integer = 0 To ds.Tables(0).Columns.Count - 1
                 'matching col
-                Dim assign_arr As Array
+                Dim mailParts As Array
                 'assign 
-                assign_arr = ds.Tables(0).Rows(index)(ds.Tables(0).Columns.IndexOf(check_mailexist(data_path))).ToString().Split("@")
+                mailParts = ds.Tables(0).Rows(index)(ds.Tables(0).Columns.IndexOf(check_mailexist(data_path))).ToString().Split("@")
                 ' The loop body runs only once: the value's text before its first "@" is returned.
                 ' A value with no "@" comes back whole, and a table with no columns returns
                 ' Nothing.
-                get_mail = assign_arr.GetValue(0)
+                get_mail = mailParts.GetValue(0)
                 Exit Function
             Next
         Catch ex As Exception
@@ -183,13 +182,13 @@ Module controlManipulation
     Public Function assign_datavalue(ByVal ds As DataSet, ByVal name As String, ByVal index As Integer) As String
         Try
             'splitting value
-            Dim temp_arr As Array = name.Split("_")
+            Dim nameParts As Array = name.Split("_")
             Dim data_value As String
             If ds.Tables.Count > 0 Then
                 ' The column name is the part of name before the first "_", so "Dept_1" reads
                 ' column "Dept". A missing column or a null cell throws, which is logged and
                 ' returns Nothing.
-                data_value = Trim(temp_arr.GetValue(0))
+                data_value = Trim(nameParts.GetValue(0))
                 'assign field value
                 data_value = ds.Tables(0).Rows(index)(ds.Tables(0).Columns.IndexOf(data_value))
                 Return data_value
@@ -237,13 +236,13 @@ Module controlManipulation
     ''' <returns>true hieds alphanumeric values if invalid returns false</returns>
     ''' <remarks></remarks>
     Public Function validateHeader(ByVal header_text As String) As Boolean
-        Dim validate As Boolean = True
+        Dim valid As Boolean = True
 
         If IsNumeric(header_text) Then
-            validate = False
+            valid = False
         End If
         If (header_text.StartsWith(" ")) Then
-            validate = False
+            valid = False
         End If
 
         ' Underscore is rejected because assign_datavalue splits field names on "_" and looks up
@@ -254,9 +253,9 @@ Module controlManipulation
            Or header_text.Contains("_") Or header_text.Contains("*") Or header_text.Contains("^") Or header_text.Contains("{") Or header_text.Contains("}") Or header_text.Contains("[") Or header_text.Contains("]") _
             Or header_text.Contains("?") Or header_text.Contains("<") Or header_text.Contains(">") Or header_text.Contains("$") Or header_text.Contains("+") Or header_text.Contains("=") Or header_text.Contains("\") _
              Or header_text.Contains("|") Or header_text.Contains("!") Or header_text.Contains("@") Or header_text.Contains(")") Or header_text.Contains("(")) Then
-            validate = False
+            valid = False
         End If
-        Return validate
+        Return valid
     End Function
 
     ''' <summary>
@@ -266,18 +265,18 @@ Module controlManipulation
     ''' <param name="strheader">requires string </param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function headerExist(ByVal HeaderArr As ArrayList, ByVal strheader As String) As Boolean
-        Dim flag As Boolean = True
+    Public Function headerMissing(ByVal HeaderArr As ArrayList, ByVal strheader As String) As Boolean
+        Dim missing As Boolean = True
         If HeaderArr.Count > 0 Then
             For i As Integer = 0 To HeaderArr.Count - 1
                 If strheader = HeaderArr(i) Then
-                    flag = False
+                    missing = False
                     Exit For
                 End If
             Next
-            Return flag
+            Return missing
         Else
-            Return flag
+            Return missing
         End If
 
 
@@ -318,7 +317,6 @@ Module controlManipulation
             'logs error 
             UpdateLogFile("", "", ex.ToString)
             blnReturn = True
-            Dim psi As New ProcessStartInfo(strFullFileName)
         End Try
         Return blnReturn
     End Function
@@ -399,7 +397,7 @@ Module controlManipulation
         Return result
     End Function
 
-    Public Sub send_mail(ByVal name As String, ByVal empid As String, ByVal mail As String, ByVal documet_name As String, ByVal subject As String, ByVal content As String)
+    Public Sub send_mail(ByVal name As String, ByVal empid As String, ByVal mail As String, ByVal document_name As String, ByVal subject As String, ByVal content As String)
         Dim file_name As String = ""
         Dim ds_settings As DataSet = frm_settings.readXml
 
@@ -409,25 +407,24 @@ Module controlManipulation
             ' The sender address in settings row 0, column 0 also supplies the SMTP host: the text
             ' after the first "@" becomes the host name. A sender without "@" makes GetValue(1)
             ' throw, which is logged, and no mail is sent.
-            Dim assignarr_item As Array = ds_settings.Tables(0).Rows(0)(0).ToString().Split("@")
-            Dim attachemnt_filepath As String
-            Dim client As New Net.Mail.SmtpClient(assignarr_item.GetValue(1))
-            Dim TO_ID As String = mail
-            Dim message As New Net.Mail.MailMessage(ds_settings.Tables(0).Rows(0)(0).ToString(), TO_ID, subject, content)
+            Dim senderParts As Array = ds_settings.Tables(0).Rows(0)(0).ToString().Split("@")
+            Dim attachment_filepath As String
+            Dim client As New Net.Mail.SmtpClient(senderParts.GetValue(1))
+            Dim message As New Net.Mail.MailMessage(ds_settings.Tables(0).Rows(0)(0).ToString(), mail, subject, content)
             message.Priority = Net.Mail.MailPriority.High
             ' The attachment must already exist as CDGPDF\<mail>.pdf, using the full address
             ' passed in. If the file is missing, the exception is logged and nothing is sent or
             ' reported.
-            attachemnt_filepath = System.AppDomain.CurrentDomain.BaseDirectory & "CDGPDF\" & mail & ".pdf"
-            Dim attachemnt As Net.Mail.Attachment = New Net.Mail.Attachment(attachemnt_filepath)
-            message.Attachments.Add(attachemnt)
+            attachment_filepath = System.AppDomain.CurrentDomain.BaseDirectory & "CDGPDF\" & mail & ".pdf"
+            Dim attachment As Net.Mail.Attachment = New Net.Mail.Attachment(attachment_filepath)
+            message.Attachments.Add(attachment)
             client.Send(message)
 
             file_name = ""
 
             ' Runs only after Send returns, so report.xml lists only mails that were handed to the
             ' server.
-            write_report(name, empid, documet_name)
+            write_report(name, empid, document_name)
         Catch ex As Exception
             'logs error 
             UpdateLogFile("", "", ex.ToString)
