@@ -46,7 +46,7 @@ Partial Public Class frmDesigner
 
             menuItm = New ToolStripMenuItem
             menuItm.Text = "Underline"
-            AddHandler menuItm.Click, AddressOf contextUndelineClick
+            AddHandler menuItm.Click, AddressOf contextUnderlineClick
             designerContextMenuTxt.Items.Add(menuItm)
 
             menuItm = New ToolStripMenuItem
@@ -141,7 +141,7 @@ Partial Public Class frmDesigner
         Manipulation(6)
     End Sub
 
-    Protected Sub contextUndelineClick(ByVal sender As Object, ByVal e As EventArgs)
+    Protected Sub contextUnderlineClick(ByVal sender As Object, ByVal e As EventArgs)
         Manipulation(7)
     End Sub
 
@@ -328,14 +328,14 @@ Partial Public Class frmDesigner
 
     Public Sub SetAspectRatio()
         Try
-            Dim sourccontrol As Control = New Control
+            Dim sourceControl As Control = New Control
             Dim getPict As PictureBox = New PictureBox
-            sourccontrol = getActiveControlPanel()
+            sourceControl = getActiveControlPanel()
 
-            If sourccontrol Is Nothing = False Then
+            If sourceControl Is Nothing = False Then
                 ' If the focused control is not a PictureBox this cast throws, and the catch below
                 ' leaves the picture unchanged.
-                getPict = sourccontrol
+                getPict = sourceControl
 
                 ' The longer side of the natural size keeps its current length and the other side
                 ' is scaled to match. For example, a natural size of 400x200 at a width of 300
@@ -361,17 +361,17 @@ Partial Public Class frmDesigner
     Public Sub Manipulation(ByVal choice As Integer)
         Try
 
-            Dim sourccontrol As Control = New Control
+            Dim sourceControl As Control = New Control
             Dim rtb As RichTextBox = New RichTextBox
 
             ' With no focused control this is a no-op.
-            sourccontrol = getActiveControlPanel()
-            If sourccontrol Is Nothing = True Then
+            sourceControl = getActiveControlPanel()
+            If sourceControl Is Nothing = True Then
                 Exit Sub
             End If
             ' If the focused control is not a RichTextBox this cast throws, and the catch turns
             ' the menu click into a no-op.
-            rtb = sourccontrol
+            rtb = sourceControl
 
             ' The codes must match those passed by the context menu handlers above.
             Select Case choice
@@ -438,7 +438,7 @@ Partial Public Class frmDesigner
     End Sub
 
     Private Sub btnLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim sourccontrol As Control = New Control
+        Dim sourceControl As Control = New Control
         Dim rtb As RichTextBox = New RichTextBox
         rtb = getActiveControlPanel()
 
