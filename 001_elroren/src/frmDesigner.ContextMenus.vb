@@ -111,46 +111,46 @@ Partial Public Class frmDesigner
     End Sub
 
     Protected Sub backColorClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(1)
+        Manipulation(RichTextBoxControl.Font)
     End Sub
 
     Protected Sub contextFontClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(1)
+        Manipulation(RichTextBoxControl.Font)
     End Sub
 
     Protected Sub contextBulletClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(10)
+        Manipulation(RichTextBoxControl.Bullet)
     End Sub
 
     Protected Sub contextLeftClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(2)
+        Manipulation(RichTextBoxControl.Left)
     End Sub
 
     Protected Sub contextRightClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(4)
+        Manipulation(RichTextBoxControl.Right)
     End Sub
     Protected Sub contextCenterClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(3)
+        Manipulation(RichTextBoxControl.Center)
     End Sub
 
     Protected Sub contextBoldClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(5)
+        Manipulation(RichTextBoxControl.Bold)
     End Sub
 
     Protected Sub contextItalicClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(6)
+        Manipulation(RichTextBoxControl.Italic)
     End Sub
 
     Protected Sub contextUnderlineClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(7)
+        Manipulation(RichTextBoxControl.Underline)
     End Sub
 
     Protected Sub contextFontColorClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(11)
+        Manipulation(RichTextBoxControl.FontColor)
     End Sub
 
     Protected Sub contextBgColorClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(12)
+        Manipulation(RichTextBoxControl.BackColor)
     End Sub
 
     Protected Sub contextDelClick(ByVal sender As Object, ByVal e As EventArgs)
@@ -376,54 +376,54 @@ Partial Public Class frmDesigner
             ' The codes must match those passed by the context menu handlers above.
             Select Case choice
 
-                Case 1
+                Case RichTextBoxControl.Font
                     SetFont(rtb)
                     Exit Select
 
 
-                Case 2
+                Case RichTextBoxControl.Left
                     SetLeft(rtb)
                     Exit Select
-                Case 3
+                Case RichTextBoxControl.Center
                     SetCenter(rtb)
                     Exit Select
-                Case 4
+                Case RichTextBoxControl.Right
                     SetRight(rtb)
                     Exit Select
-                Case 5
+                Case RichTextBoxControl.Bold
                     SetBold(rtb)
                     Exit Select
-                Case 6
+                Case RichTextBoxControl.Italic
                     SetItalic(rtb)
                     Exit Select
-                Case 7
+                Case RichTextBoxControl.Underline
                     SetUnderline(rtb)
                     Exit Select
-                Case 8
+                Case RichTextBoxControl.Search
                     SearchText(rtb)
                     Exit Select
-                Case 9
+                Case RichTextBoxControl.Image
                     SetImage(rtb)
                     Exit Select
-                Case 10
+                Case RichTextBoxControl.Bullet
                     SetBullet(rtb)
                     Exit Select
 
-                Case 11
+                Case RichTextBoxControl.FontColor
                     SetFontColor(rtb)
                     Exit Select
 
-                Case 12
+                Case RichTextBoxControl.BackColor
                     SetBackColor(rtb)
                     Exit Select
 
-                Case 13 'strikeout
+                Case RichTextBoxControl.StrikeOut 'strikeout
                     SetStrikeOut(rtb)
                     Exit Select
-                Case 14 'font size
+                Case RichTextBoxControl.Size 'font size
                     SetFontSize(rtb)
                     Exit Select
-                Case 15 'font style
+                Case RichTextBoxControl.style 'font style
                     SetFontStyle(rtb)
                     Exit Select
 

@@ -302,48 +302,48 @@ Partial Public Class frmDesigner
     ''' </summary>
     Private Sub lblBold_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblBold.Click
         ' Each formatting button passes its own numeric code to Manipulation.
-        Manipulation(5)
+        Manipulation(RichTextBoxControl.Bold)
 
     End Sub
     ''' <summary>
     ''' Sets Italic Char Format of selected text within control
     ''' </summary>
     Private Sub lblItalic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblItalic.Click
-        Manipulation(6)
+        Manipulation(RichTextBoxControl.Italic)
     End Sub
 
     ''' <summary>
     ''' Sets Underline Char Format of selected text within control
     ''' </summary>
     Private Sub lblUnderLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblUnderLine.Click
-        Manipulation(7)
+        Manipulation(RichTextBoxControl.Underline)
     End Sub
     ''' <summary>
     ''' Algins Left  the selected text within control
     ''' </summary>
     Private Sub lblAlignL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblAlignL.Click
-        Manipulation(2)
+        Manipulation(RichTextBoxControl.Left)
     End Sub
 
     ''' <summary>
     ''' Aligns Center the selected text within control
     ''' </summary>
     Private Sub lblAlignC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblAlignC.Click
-        Manipulation(3)
+        Manipulation(RichTextBoxControl.Center)
     End Sub
 
 
     Private Sub lblBullet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblBullet.Click
-        Manipulation(10)
+        Manipulation(RichTextBoxControl.Bullet)
     End Sub
 
 
     Private Sub lblSq_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblSq.Click
-        Manipulation(12)
+        Manipulation(RichTextBoxControl.BackColor)
     End Sub
 
     Private Sub lblA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblA.Click
-        Manipulation(11)
+        Manipulation(RichTextBoxControl.FontColor)
     End Sub
     ''' <summary>
     ''' This event handler manipulates available tool icons in the designer.
@@ -523,7 +523,7 @@ Partial Public Class frmDesigner
 
 
     Private Sub lblAlignRight_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblAlignRight.Click
-        Manipulation(4)
+        Manipulation(RichTextBoxControl.Right)
     End Sub
 
     Private Sub lblNum_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblNum.Click
@@ -531,7 +531,7 @@ Partial Public Class frmDesigner
     End Sub
 
     Private Sub lblPic_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Manipulation(9)
+        Manipulation(RichTextBoxControl.Image)
     End Sub
 
     Private Sub lblAspectR_Click(ByVal sender As Object, ByVal e As System.EventArgs)

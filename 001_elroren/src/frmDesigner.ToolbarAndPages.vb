@@ -118,45 +118,45 @@ Partial Public Class frmDesigner
     ''' Underline 7, ToolStripButton1 9, bullet 10, font colour 11 and back colour 12.
     ''' </summary>
     Private Sub tbrCenter_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(3)
+        Call Manipulation(RichTextBoxControl.Center)
     End Sub
     Private Sub tbrFont_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(1)
+        Call Manipulation(RichTextBoxControl.Font)
     End Sub
 
     Private Sub tbrLeft_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(2)
+        Call Manipulation(RichTextBoxControl.Left)
     End Sub
 
     Private Sub tbrRight_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(4)
+        Call Manipulation(RichTextBoxControl.Right)
     End Sub
 
     Private Sub tbrBold_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(5)
+        Call Manipulation(RichTextBoxControl.Bold)
     End Sub
 
     Private Sub tbrItalic_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(6)
+        Call Manipulation(RichTextBoxControl.Italic)
     End Sub
 
     Private Sub tbrUnderline_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(7)
+        Call Manipulation(RichTextBoxControl.Underline)
     End Sub
     Private Sub ToolStripButton1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(9)
+        Call Manipulation(RichTextBoxControl.Image)
     End Sub
 
     Private Sub tbtnBullet_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(10)
+        Call Manipulation(RichTextBoxControl.Bullet)
     End Sub
 
     Private Sub fColorMenu_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(11)
+        Call Manipulation(RichTextBoxControl.FontColor)
     End Sub
 
     Private Sub TsBackColor_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(12)
+        Call Manipulation(RichTextBoxControl.BackColor)
     End Sub
 
     Private Sub lblAspect_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
