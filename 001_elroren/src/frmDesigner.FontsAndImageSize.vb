@@ -196,23 +196,23 @@ Partial Public Class frmDesigner
         ' The label image changes on press, hover and leave. The files are read from the
         ' Image\Default folder under the program folder.
         imgName = AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtcoo_359.jpg"
-        Dim imgPenColur As System.Drawing.Image
-        imgPenColur = Image.FromFile(imgName)
-        lblLinColour.Image = imgPenColur
+        Dim img As System.Drawing.Image
+        img = Image.FromFile(imgName)
+        lblLinColour.Image = img
     End Sub
     Private Sub lblLinColour_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblLinColour.MouseHover
         Dim imgName As String
         imgName = AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtcoh_359.jpg"
-        Dim imgPenColur As System.Drawing.Image
-        imgPenColur = Image.FromFile(imgName)
-        lblLinColour.Image = imgPenColur
+        Dim img As System.Drawing.Image
+        img = Image.FromFile(imgName)
+        lblLinColour.Image = img
     End Sub
     Private Sub lblLinColour_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblLinColour.MouseLeave
         Dim imgName As String
         imgName = AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc_359.jpg"
-        Dim imgPenColur As System.Drawing.Image
-        imgPenColur = Image.FromFile(imgName)
-        lblLinColour.Image = imgPenColur
+        Dim img As System.Drawing.Image
+        img = Image.FromFile(imgName)
+        lblLinColour.Image = img
 
     End Sub
     ''' <summary>
@@ -313,25 +313,25 @@ Partial Public Class frmDesigner
 
     Private Sub Label7_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label7.MouseClick
 
-        Dim imgPenColur As System.Drawing.Image
-        imgPenColur = My.Resources.cdgoo_196
-        Label7.Image = imgPenColur
+        Dim img As System.Drawing.Image
+        img = My.Resources.cdgoo_196
+        Label7.Image = img
 
     End Sub
 
     Private Sub Label7_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.MouseHover
         Dim imgName As String
         imgName = AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_66.jpg"
-        Dim imgPenColur As System.Drawing.Image
-        imgPenColur = My.Resources.cdgoh_196
-        Label7.Image = imgPenColur
+        Dim img As System.Drawing.Image
+        img = My.Resources.cdgoh_196
+        Label7.Image = img
     End Sub
     Private Sub Label7_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.MouseLeave
         Dim imgName As String
         imgName = AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_66.jpg"
-        Dim imgPenColur As System.Drawing.Image
-        imgPenColur = My.Resources.elroren_196
-        Label7.Image = imgPenColur
+        Dim img As System.Drawing.Image
+        img = My.Resources.elroren_196
+        Label7.Image = img
     End Sub
 
     Private Sub txtImageWd_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtImageWd.TextChanged

@@ -103,285 +103,285 @@ Partial Public Class frmDesigner
     End Sub
 
     Private Sub lblSq_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblSq.MouseLeave
-        Dim imgs1 As Image
-        Dim img1 As String
-        img1 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc_359.jpg"
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc_359.jpg"
         ' Image.FromFile keeps the file open while the image is in use. It throws if the file is
         ' missing from Image\Default under the base directory.
-        imgs1 = Image.FromFile(img1)
+        img = Image.FromFile(imageName)
         ' The replaced image is disposed, which also closes its file.
         If lblSq.Image IsNot Nothing Then lblSq.Image.Dispose()
-        lblSq.Image = imgs1
+        lblSq.Image = img
     End Sub
 
     Private Sub lblNum_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblNum.MouseLeave
-        Dim imgs2 As Image
-        Dim img2 As String
-        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc_358.jpg"
-        imgs2 = Image.FromFile(img2)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc_358.jpg"
+        img = Image.FromFile(imageName)
 
-        lblNum.Image = imgs2
+        lblNum.Image = img
     End Sub
 
 
     Private Sub lblBullet_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblBullet.MouseLeave
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc_357.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc_357.jpg"
+        img = Image.FromFile(imageName)
 
-        lblBullet.Image = imgs3
+        lblBullet.Image = img
     End Sub
     Private Sub lblA2d_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblA2d.MouseLeave
-        Dim imgs1 As Image
-        Dim img1 As String
-        img1 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc_340.jpg"
-        imgs1 = Image.FromFile(img1)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc_340.jpg"
+        img = Image.FromFile(imageName)
 
-        lblA2d.Image = imgs1
+        lblA2d.Image = img
     End Sub
 
     Private Sub lblA2_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblA2.MouseLeave
-        Dim imgs2 As Image
-        Dim img2 As String
-        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc_339.jpg"
-        imgs2 = Image.FromFile(img2)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc_339.jpg"
+        img = Image.FromFile(imageName)
 
-        lblA2.Image = imgs2
+        lblA2.Image = img
     End Sub
 
     Private Sub lblabc_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblabc.MouseLeave
-        Dim imgs2 As Image
-        Dim img2 As String
-        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc_337.jpg"
-        imgs2 = Image.FromFile(img2)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc_337.jpg"
+        img = Image.FromFile(imageName)
 
-        lblabc.Image = imgs2
+        lblabc.Image = img
     End Sub
 
     Private Sub lblText_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblText.MouseHover
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoh_56.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoh_56.jpg"
+        img = Image.FromFile(imageName)
 
-        lblText.Image = imgs3
+        lblText.Image = img
     End Sub
 
     Private Sub lblText_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblText.MouseLeave
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_56.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_56.jpg"
+        img = Image.FromFile(imageName)
 
-        lblText.Image = imgs3
+        lblText.Image = img
     End Sub
 
     Private Sub lblText_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblText.MouseClick
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoo_56.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoo_56.jpg"
+        img = Image.FromFile(imageName)
 
-        lblText.Image = imgs3
+        lblText.Image = img
 
         ' Besides swapping the image, this click switches the visible panel to pnlText.
         PanelVisibility(pnlText.Name)
     End Sub
 
     Private Sub lblLine_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblLine.MouseClick
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoo_57.jpg"
-        imgs3 = Image.FromFile(img3)
-        lblLine.Image = imgs3
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoo_57.jpg"
+        img = Image.FromFile(imageName)
+        lblLine.Image = img
 
     End Sub
 
     Private Sub lblLine_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblLine.MouseHover
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoh_57.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoh_57.jpg"
+        img = Image.FromFile(imageName)
 
-        lblLine.Image = imgs3
+        lblLine.Image = img
     End Sub
 
     Private Sub lblLine_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblLine.MouseLeave
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_57.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_57.jpg"
+        img = Image.FromFile(imageName)
 
-        lblLine.Image = imgs3
+        lblLine.Image = img
     End Sub
 
     Private Sub lblPointer_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblPointer.MouseClick
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoo_66.jpg"
-        imgs3 = Image.FromFile(img3)
-        lblPointer.Image = imgs3
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoo_66.jpg"
+        img = Image.FromFile(imageName)
+        lblPointer.Image = img
 
     End Sub
 
     Private Sub lblPointer_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblPointer.MouseHover
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_66.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_66.jpg"
+        img = Image.FromFile(imageName)
 
-        lblPointer.Image = imgs3
+        lblPointer.Image = img
     End Sub
 
     Private Sub lblPointer_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblPointer.MouseLeave
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_66.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_66.jpg"
+        img = Image.FromFile(imageName)
 
-        lblPointer.Image = imgs3
+        lblPointer.Image = img
     End Sub
 
     Private Sub lblTable_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblTable.MouseLeave
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_67.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_67.jpg"
+        img = Image.FromFile(imageName)
 
-        lblTable.Image = imgs3
+        lblTable.Image = img
     End Sub
 
     Private Sub lblTable_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblTable.MouseHover
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoh_67.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoh_67.jpg"
+        img = Image.FromFile(imageName)
 
-        lblTable.Image = imgs3
+        lblTable.Image = img
     End Sub
 
     Private Sub lblTable_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblTable.MouseClick
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoo_67.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoo_67.jpg"
+        img = Image.FromFile(imageName)
 
-        lblTable.Image = imgs3
+        lblTable.Image = img
 
     End Sub
 
     Private Sub lblPicture_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblPicture.MouseHover
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_76.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_76.jpg"
+        img = Image.FromFile(imageName)
 
-        lblPicture.Image = imgs3
+        lblPicture.Image = img
     End Sub
 
     Private Sub lblPicture_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblPicture.MouseLeave
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_76.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_76.jpg"
+        img = Image.FromFile(imageName)
 
-        lblPicture.Image = imgs3
+        lblPicture.Image = img
 
     End Sub
 
     Private Sub lblPicture_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblPicture.MouseClick
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoo_76.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoo_76.jpg"
+        img = Image.FromFile(imageName)
 
-        lblPicture.Image = imgs3
+        lblPicture.Image = img
     End Sub
 
     Private Sub lblHeader_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblHeader.MouseClick
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoo_77.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoo_77.jpg"
+        img = Image.FromFile(imageName)
 
-        lblHeader.Image = imgs3
+        lblHeader.Image = img
         ' Header and footer clicks both open the same pnlHeadFoot panel.
         PanelVisibility(pnlHeadFoot.Name)
     End Sub
 
     Private Sub lblHeader_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblHeader.MouseHover
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_77.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_77.jpg"
+        img = Image.FromFile(imageName)
 
-        lblHeader.Image = imgs3
+        lblHeader.Image = img
     End Sub
 
     Private Sub lblHeader_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblHeader.MouseLeave
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_77.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_77.jpg"
+        img = Image.FromFile(imageName)
 
-        lblHeader.Image = imgs3
+        lblHeader.Image = img
     End Sub
 
     Private Sub lblFooter_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblFooter.MouseClick
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoo_87.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoo_87.jpg"
+        img = Image.FromFile(imageName)
 
-        lblFooter.Image = imgs3
+        lblFooter.Image = img
         PanelVisibility(pnlHeadFoot.Name)
 
     End Sub
 
     Private Sub lblFooter_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblFooter.MouseHover
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_87.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_87.jpg"
+        img = Image.FromFile(imageName)
 
-        lblFooter.Image = imgs3
+        lblFooter.Image = img
     End Sub
 
     Private Sub lblFooter_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblFooter.MouseLeave
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_87.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_87.jpg"
+        img = Image.FromFile(imageName)
 
-        lblFooter.Image = imgs3
+        lblFooter.Image = img
     End Sub
 
     Private Sub lblDate_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblDate.MouseHover
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoh_86.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoh_86.jpg"
+        img = Image.FromFile(imageName)
 
-        lblDate.Image = imgs3
+        lblDate.Image = img
     End Sub
 
     Private Sub lblDate_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblDate.MouseLeave
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_86.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_86.jpg"
+        img = Image.FromFile(imageName)
 
-        lblDate.Image = imgs3
+        lblDate.Image = img
     End Sub
 
     Private Sub lblDate_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblDate.MouseClick
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoo_86.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/cdgoo_86.jpg"
+        img = Image.FromFile(imageName)
 
-        lblDate.Image = imgs3
+        lblDate.Image = img
     End Sub
 
     Private Sub lblPoin_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -389,17 +389,17 @@ Partial Public Class frmDesigner
     End Sub
 
     Private Sub lblPoin_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_96.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_96.jpg"
+        img = Image.FromFile(imageName)
     End Sub
 
     Private Sub lblPoin_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_96.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_96.jpg"
+        img = Image.FromFile(imageName)
     End Sub
 
     Public Sub pnlPageDes_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pnlPageDes.Paint
@@ -409,12 +409,12 @@ Partial Public Class frmDesigner
     End Sub
 
     Private Sub lblAlignRight_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblAlignRight.MouseLeave
-        Dim imgs3 As Image
-        Dim img3 As String
-        img3 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc1_354.jpg"
-        imgs3 = Image.FromFile(img3)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc1_354.jpg"
+        img = Image.FromFile(imageName)
 
-        lblAlignRight.Image = imgs3
+        lblAlignRight.Image = img
     End Sub
 
     ''' <summary>
@@ -568,40 +568,40 @@ Partial Public Class frmDesigner
     End Sub
 
     Private Sub lblBeforeP_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblBeforeP.MouseHover
-        Dim imgs2 As Image
-        Dim img2 As String
-        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_gui_finaloh_73.jpg"
-        imgs2 = Image.FromFile(img2)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_gui_finaloh_73.jpg"
+        img = Image.FromFile(imageName)
 
-        lblBeforeP.Image = imgs2
+        lblBeforeP.Image = img
 
     End Sub
 
     Private Sub lblBeforeP_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblBeforeP.MouseLeave
-        Dim imgs2 As Image
-        Dim img2 As String
-        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_gui_final_73.jpg"
-        imgs2 = Image.FromFile(img2)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_gui_final_73.jpg"
+        img = Image.FromFile(imageName)
 
-        lblBeforeP.Image = imgs2
+        lblBeforeP.Image = img
     End Sub
 
     Private Sub lblAfterP_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblAfterP.MouseHover
-        Dim imgs2 As Image
-        Dim img2 As String
-        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_gui_finaloh_74.jpg"
-        imgs2 = Image.FromFile(img2)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_gui_finaloh_74.jpg"
+        img = Image.FromFile(imageName)
 
-        lblAfterP.Image = imgs2
+        lblAfterP.Image = img
     End Sub
 
     Private Sub lblAfterP_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblAfterP.MouseLeave
-        Dim imgs2 As Image
-        Dim img2 As String
-        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_gui_final_74.jpg"
-        imgs2 = Image.FromFile(img2)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image/Default/elroren_gui_final_74.jpg"
+        img = Image.FromFile(imageName)
 
-        lblAfterP.Image = imgs2
+        lblAfterP.Image = img
     End Sub
 
     Private Sub lblCoverP_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblCoverP.MouseClick
@@ -671,27 +671,27 @@ Partial Public Class frmDesigner
     End Sub
 
     Private Sub lblMapcsv_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblMapcsv.MouseClick
-        Dim img2 As String
-        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_200oo.jpg"
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_200oo.jpg"
 
     End Sub
 
     Private Sub lblMapcsv_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblMapcsv.MouseHover
-        Dim imgs2 As Image
-        Dim img2 As String
-        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_200oh.jpg"
-        imgs2 = Image.FromFile(img2)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_200oh.jpg"
+        img = Image.FromFile(imageName)
 
-        lblMapcsv.Image = imgs2
+        lblMapcsv.Image = img
     End Sub
 
     Private Sub lblMapcsv_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblMapcsv.MouseLeave
-        Dim imgs2 As Image
-        Dim img2 As String
-        img2 = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_gui_final_200.jpg"
-        imgs2 = Image.FromFile(img2)
+        Dim img As Image
+        Dim imageName As String
+        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_gui_final_200.jpg"
+        img = Image.FromFile(imageName)
 
-        lblMapcsv.Image = imgs2
+        lblMapcsv.Image = img
     End Sub
 
     Private Sub lblA2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblA2.Click
