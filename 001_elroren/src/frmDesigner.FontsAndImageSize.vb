@@ -369,45 +369,45 @@ Partial Public Class frmDesigner
     ''' </summary>
     Public Function GetCellHtml(ByVal ctrlNode As XmlNode, ByVal index As Integer) As String
         Try
-            Dim CellChk As Boolean = False
+            Dim cellFound As Boolean = False
             Dim str As String = ""
             Dim xHeight As String = ""
             Dim xWidth As String = ""
-            Dim CellVal As XmlNode
-            CellVal = ctrlNode.SelectSingleNode("Cell")
+            Dim cellNode As XmlNode
+            cellNode = ctrlNode.SelectSingleNode("Cell")
 
             ' The column count comes from the saved Columns node. Cell elements that are not
             ' matched for this row and column are skipped.
             For j As Integer = 0 To ctrlNode.SelectSingleNode("Columns").InnerText - 1
-                For Each cellElement As XmlNode In CellVal.ChildNodes
+                For Each cellElement As XmlNode In cellNode.ChildNodes
                     xHeight = 0
                     xWidth = 0
 
                     ' The row and col attributes are text. They are converted for the comparison,
                     ' so they must hold whole numbers.
                     If index = (cellElement.Attributes("row").InnerText) And j = (cellElement.Attributes("col").InnerText) Then
-                        CellChk = True
+                        cellFound = True
 
                         If cellElement.Name = "Value" Then
 
 
-                            Dim str1 As String = ""
-                            Dim str3 As String
-                            Dim str4 As String
-                            Dim str5 As String
-                            str4 = cellElement.Attributes("font").InnerText
-                            str5 = cellElement.Attributes("style").InnerText.ToString.Replace(Chr(34), "")
-                            str3 = cellElement.Attributes("size").InnerText
-                            str1 = cellElement.InnerText
+                            Dim cellText As String = ""
+                            Dim cellSize As String
+                            Dim cellFont As String
+                            Dim cellStyle As String
+                            cellFont = cellElement.Attributes("font").InnerText
+                            cellStyle = cellElement.Attributes("style").InnerText.Replace(Chr(34), "")
+                            cellSize = cellElement.Attributes("size").InnerText
+                            cellText = cellElement.InnerText
                             ' An empty style or style "3" uses the table's own Font and Size, and an
                             ' empty style the table's Style too. Any other style uses the cell's own
                             ' font, size and style attributes.
-                            If str5 = "" Or str5 = CStr(3) Then
+                            If cellStyle = "" Or cellStyle = "3" Then
                                 ' The HTML size is the point size divided by 4.5 and rounded by
                                 ' CInt. For example, 18 gives 4 and 9 gives 2.
-                                str = str & "<td valign='middle' width='" & cellElement.Attributes("width").InnerText & "' height='" & cellElement.Attributes("height").InnerText & "'>" & "<font face='" & ctrlNode.SelectSingleNode("Font").InnerText & "' color='" & "#000000" & "' size='" & CInt(ctrlNode.SelectSingleNode("Size").InnerText / 4.5) & "'>" & Save_Dialog.GetFontStyle(IIf(str5 = "", Save_Dialog.GetFontValue(ctrlNode.SelectSingleNode("Style").InnerText), str5), str1) & "</font>" & "</td>"
+                                str = str & "<td valign='middle' width='" & cellElement.Attributes("width").InnerText & "' height='" & cellElement.Attributes("height").InnerText & "'>" & "<font face='" & ctrlNode.SelectSingleNode("Font").InnerText & "' color='" & "#000000" & "' size='" & CInt(ctrlNode.SelectSingleNode("Size").InnerText / 4.5) & "'>" & Save_Dialog.GetFontStyle(IIf(cellStyle = "", Save_Dialog.GetFontValue(ctrlNode.SelectSingleNode("Style").InnerText), cellStyle), cellText) & "</font>" & "</td>"
                             Else
-                                str = str & "<td valign='middle' width='" & cellElement.Attributes("width").InnerText & "' height='" & cellElement.Attributes("height").InnerText & "'>" & "<font face='" & str4 & "' color='" & "#000000" & "' size='" & CInt(str3 / 4.5) & "'>" & Save_Dialog.GetFontStyle(str5, str1) & "</font>" & "</td>"
+                                str = str & "<td valign='middle' width='" & cellElement.Attributes("width").InnerText & "' height='" & cellElement.Attributes("height").InnerText & "'>" & "<font face='" & cellFont & "' color='" & "#000000" & "' size='" & CInt(cellSize / 4.5) & "'>" & Save_Dialog.GetFontStyle(cellStyle, cellText) & "</font>" & "</td>"
                             End If
 
 
@@ -433,14 +433,14 @@ Partial Public Class frmDesigner
                 ' When no element matched, an empty cell gets an equal share of the table. For
                 ' example, Height 300 with 3 Rows gives 100, and Width 400 with 4 Columns gives
                 ' 100.
-                If CellChk = False Then
+                If cellFound = False Then
                     xHeight = CInt(ctrlNode.SelectSingleNode("Height").InnerText) / CInt(ctrlNode.SelectSingleNode("Rows").InnerText)
                     xWidth = CInt(ctrlNode.SelectSingleNode("Width").InnerText) / CInt(ctrlNode.SelectSingleNode("Columns").InnerText)
                     str = str & "<td valign='middle' width='" & xWidth & "' height='" & xHeight & "'>" & "&nbsp;" & "</td>"
                 End If
                 ' This is reset for every column, so one match does not hide an empty column after
                 ' it.
-                CellChk = False
+                cellFound = False
             Next
             Return str
 
