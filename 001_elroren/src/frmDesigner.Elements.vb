@@ -107,20 +107,20 @@ Partial Public Class frmDesigner
     End Function
 
     ''' <summary>
-    ''' This event handler is called upon ever value change of DateTime Calender.
+    ''' This event handler is called upon ever value change of DatePicker.
     ''' This event handler finds Text based DateTime control, then sets its Value as Text
     ''' </summary>
-    Private Sub Calender1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Calender1.ValueChanged
+    Private Sub DatePicker_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DatePicker.ValueChanged
         ' Custom format is needed for the CustomFormat chosen in formatSelection to take effect on
-        ' Calender1.Text.
-        Calender1.Format = DateTimePickerFormat.Custom
+        ' DatePicker.Text.
+        DatePicker.Format = DateTimePickerFormat.Custom
         ' currentControl must be set, and its first child must be a RichTextBox. Any other child
         ' type throws on the cast below.
         If (currentControl.Controls.Count <> 0) Then
             Dim dateText As RichTextBox = New RichTextBox
             dateText = currentControl.Controls.Item(0)
             dateText.Clear()
-            dateText.Text = Calender1.Text
+            dateText.Text = DatePicker.Text
         End If
     End Sub
 
@@ -140,7 +140,7 @@ Partial Public Class frmDesigner
     Private Sub formatSelection(ByVal Index As Integer)
         ' Index must be a valid position in cmbDateFormat.Items, or this throws
         ' ArgumentOutOfRangeException.
-        Calender1.CustomFormat = cmbDateFormat.Items(Index)
+        DatePicker.CustomFormat = cmbDateFormat.Items(Index)
     End Sub
 
     ''' <summary>

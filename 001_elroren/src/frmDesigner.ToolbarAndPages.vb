@@ -478,7 +478,7 @@ Partial Public Class frmDesigner
     ''' This acts only when the first child of currentControl sits in a parent named "date". The
     ''' selected day is rewritten in FormatDate.
     ''' </summary>
-    Private Sub Calender_DateChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles Calender.DateChanged
+    Private Sub Calendar_DateChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles Calendar.DateChanged
 
         If currentControl.Controls.Count <> 0 Then
             Dim ctrl As New Control
@@ -489,7 +489,7 @@ Partial Public Class frmDesigner
             If ctrl.Parent.Name = "date" Then
                 DateControl = ctrl
                 DateControl.Clear()
-                Dim dateStr As String = SetDateFormat(Calender.SelectionStart, FormatDate)
+                Dim dateStr As String = SetDateFormat(Calendar.SelectionStart, FormatDate)
                 ctrl.Text = dateStr.ToString()
             End If
         End If
@@ -518,20 +518,20 @@ Partial Public Class frmDesigner
         dateAdded = False
         lblDate.DoDragDrop(lblDate, DragDropEffects.Copy)
         PanelVisibility(pnlDate.Name)
-        Dim CalenderPoint As Point = New Point
-        CalenderPoint.X = 60
-        CalenderPoint.Y = 30
-        cmbDateFormat.Location = CalenderPoint
+        Dim comboPoint As Point = New Point
+        comboPoint.X = 60
+        comboPoint.Y = 30
+        cmbDateFormat.Location = comboPoint
         pnlDate.Controls.Add(cmbDateFormat)
 
 
         Dim point As Point = New Point
         point.X = 60
         point.Y = 50
-        Calender.ForeColor = System.Drawing.Color.Orange
-        Calender.BackColor = System.Drawing.Color.LightYellow
-        Calender.Location = point
-        pnlDate.Controls.Add(Calender)
+        Calendar.ForeColor = System.Drawing.Color.Orange
+        Calendar.BackColor = System.Drawing.Color.LightYellow
+        Calendar.Location = point
+        pnlDate.Controls.Add(Calendar)
     End Sub
 
     Public Sub pnlHeader_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pnlHeader.Click

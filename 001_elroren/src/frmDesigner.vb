@@ -103,8 +103,8 @@ Partial Public Class frmDesigner
     ''' Because these are created at construction, any Handles clauses bind to them from the start.
     ''' </summary>
     Friend WithEvents cmbDateFormat As New System.Windows.Forms.ComboBox
-    Friend WithEvents Calender As New System.Windows.Forms.MonthCalendar
-    Friend WithEvents Calender1 As New System.Windows.Forms.DateTimePicker
+    Friend WithEvents Calendar As New System.Windows.Forms.MonthCalendar
+    Friend WithEvents DatePicker As New System.Windows.Forms.DateTimePicker
     Dim rowIndex As Integer
     Public chkHeader As Boolean = False
     Public chkFooter As Boolean = False
