@@ -299,21 +299,21 @@ Partial Public Class frmDesigner
             Else
                 ' Every stored header and footer is removed from every page. A control that is not
                 ' a child of that page is simply not found, and afterwards both lists are emptied.
-                Dim pnl As HeaderUserControl, header_ As Control
+                Dim pnl As HeaderUserControl, page As Control
                 pnl = New HeaderUserControl
-                header_ = New HeaderUserControl
+                page = New HeaderUserControl
                 For j As Integer = 0 To header.Count - 1
                     pnl = header.Item(j)
                     For k As Integer = 1 To pagePanels.Count - 1
-                        header_ = pagePanels.Item(k)
-                        header_.Controls.Remove(pnl)
+                        page = pagePanels.Item(k)
+                        page.Controls.Remove(pnl)
                     Next
                 Next
                 For j As Integer = 0 To footer.Count - 1
                     pnl = footer.Item(j)
                     For k As Integer = 1 To pagePanels.Count - 1
-                        header_ = pagePanels.Item(k)
-                        header_.Controls.Remove(pnl)
+                        page = pagePanels.Item(k)
+                        page.Controls.Remove(pnl)
                     Next
                 Next
                 header.Clear()
