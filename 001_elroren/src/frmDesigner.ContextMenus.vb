@@ -184,14 +184,12 @@ Partial Public Class frmDesigner
     ''' </summary>
     Public Function getActiveControlPanel() As Control
         Try
-            Dim dummy = New UserControl1
 
             For Each ctrlItm As Control In currentPanel.Controls
                 ' Types are matched by name. Table controls are searched two levels down, and
                 ' any other control only one level down.
                 If ctrlItm.GetType().Name = "tableUserControl" Then
-                    Dim UsrCtrl = New tableUserControl
-                    UsrCtrl = DirectCast(ctrlItm, tableUserControl)
+                    Dim UsrCtrl = DirectCast(ctrlItm, tableUserControl)
                     For Each actcrd As Control In UsrCtrl.Controls
                         For Each cellcc As Control In actcrd.Controls
                             If cellcc.Focused Then
@@ -201,8 +199,7 @@ Partial Public Class frmDesigner
                     Next
 
                 ElseIf ctrlItm.GetType().Name = "imageUserControl" Then
-                    Dim UsrCtrl = New imageUserControl
-                    UsrCtrl = DirectCast(ctrlItm, imageUserControl)
+                    Dim UsrCtrl = DirectCast(ctrlItm, imageUserControl)
                     ' The picture box is the direct child; a click on it focuses the image control.
                     For Each actcrd As Control In UsrCtrl.Controls
                         If actcrd.Focused Or UsrCtrl.Focused Then
@@ -328,9 +325,8 @@ Partial Public Class frmDesigner
 
     Public Sub SetAspectRatio()
         Try
-            Dim sourceControl As Control = New Control
-            Dim getPict As PictureBox = New PictureBox
-            sourceControl = getActiveControlPanel()
+            Dim sourceControl As Control = getActiveControlPanel()
+            Dim getPict As PictureBox
 
             If sourceControl Is Nothing = False Then
                 ' If the focused control is not a PictureBox this cast throws, and the catch below
@@ -361,8 +357,8 @@ Partial Public Class frmDesigner
     Public Sub Manipulation(ByVal choice As Integer)
         Try
 
-            Dim sourceControl As Control = New Control
-            Dim rtb As RichTextBox = New RichTextBox
+            Dim sourceControl As Control
+            Dim rtb As RichTextBox
 
             ' With no focused control this is a no-op.
             sourceControl = getActiveControlPanel()
@@ -438,9 +434,7 @@ Partial Public Class frmDesigner
     End Sub
 
     Private Sub btnLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim sourceControl As Control = New Control
-        Dim rtb As RichTextBox = New RichTextBox
-        rtb = getActiveControlPanel()
+        Dim rtb As RichTextBox = getActiveControlPanel()
 
         rtb.SelectionBullet = True
 

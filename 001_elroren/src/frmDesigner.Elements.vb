@@ -72,9 +72,8 @@ Partial Public Class frmDesigner
     ''' This method allows the user to set the current selected image control to stetch.
     ''' </summary>
     Public Sub SetStretch()
-        Dim activeControl As Control = New Control
-        Dim pic As PictureBox = New PictureBox
-        activeControl = getActiveControlPanel()
+        Dim activeControl As Control = getActiveControlPanel()
+        Dim pic As PictureBox
         If Not activeControl Is Nothing Then
             ' The active control must be a PictureBox. Any other control type throws
             ' InvalidCastException here. Nothing returned skips the whole block.
@@ -117,8 +116,7 @@ Partial Public Class frmDesigner
         ' currentControl must be set, and its first child must be a RichTextBox. Any other child
         ' type throws on the cast below.
         If (currentControl.Controls.Count <> 0) Then
-            Dim dateText As RichTextBox = New RichTextBox
-            dateText = currentControl.Controls.Item(0)
+            Dim dateText As RichTextBox = currentControl.Controls.Item(0)
             dateText.Clear()
             dateText.Text = DatePicker.Text
         End If

@@ -68,7 +68,7 @@ Partial Public Class frmDesigner
         Try
 
             ' Empty text is allowed so the box can be cleared while typing.
-            If txtPageNo.Text.ToString = "" Then
+            If txtPageNo.Text = "" Then
                 Exit Try
             Else
                 ' Text that is not a number makes CInt throw. It falls into the same message as a

@@ -512,8 +512,7 @@ Partial Public Class frmDesigner
 
     Private Sub lblSuperScript_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
-            Dim objrtf As New Windows.Forms.RichTextBox
-            objrtf = getActiveControlPanel()
+            Dim objrtf As Windows.Forms.RichTextBox = getActiveControlPanel()
 
             If (objrtf.SelectionCharOffset <> 0) Then
                 Dim newFont As New Font(objrtf.SelectionFont.FontFamily, objrtf.SelectionFont.Size * 3 / 2, objrtf.SelectionFont.Style, GraphicsUnit.Point)
@@ -522,7 +521,6 @@ Partial Public Class frmDesigner
             Else
                 Dim newFont As New Font(objrtf.SelectionFont.FontFamily, objrtf.SelectionFont.Size / 3 * 2, objrtf.SelectionFont.Style, GraphicsUnit.Point)
                 objrtf.SelectionFont = newFont
-                Dim x As Integer = (objrtf.SelectionCharOffset + 1) * 5
                 objrtf.SelectionCharOffset = (objrtf.SelectionCharOffset + 1) * 6
             End If
         Catch ex As Exception
@@ -532,8 +530,7 @@ Partial Public Class frmDesigner
     End Sub
 
     Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim objrtf As New Windows.Forms.RichTextBox
-        objrtf = getActiveControlPanel()
+        Dim objrtf As Windows.Forms.RichTextBox = getActiveControlPanel()
 
         If (objrtf.SelectionCharOffset <> 0) Then
 
@@ -699,8 +696,7 @@ Partial Public Class frmDesigner
         ' SelectionFont is Nothing when the selection spans more than one font. The exception this
         ' causes is swallowed, and the text is left unchanged.
         Try
-            Dim objrtf As New Windows.Forms.RichTextBox
-            objrtf = getActiveControlPanel()
+            Dim objrtf As Windows.Forms.RichTextBox = getActiveControlPanel()
 
             ' Any non-zero offset, raised or lowered, counts as already formatted. The size grows
             ' back by 3/2 and the offset is cleared, so clicking this on subscript text removes
@@ -715,7 +711,6 @@ Partial Public Class frmDesigner
                 ' a second click restores 8 * 3 / 2 = 12 pt.
                 Dim newFont As New Font(objrtf.SelectionFont.FontFamily, objrtf.SelectionFont.Size / 3 * 2, objrtf.SelectionFont.Style, GraphicsUnit.Point)
                 objrtf.SelectionFont = newFont
-                Dim x As Integer = (objrtf.SelectionCharOffset + 1) * 5
                 objrtf.SelectionCharOffset = (objrtf.SelectionCharOffset + 1) * 6
             End If
         Catch ex As Exception
@@ -725,8 +720,7 @@ Partial Public Class frmDesigner
 
     Private Sub lblA2d_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblA2d.Click
         Try
-            Dim objrtf As New Windows.Forms.RichTextBox
-            objrtf = getActiveControlPanel()
+            Dim objrtf As Windows.Forms.RichTextBox = getActiveControlPanel()
 
             ' Shares the toggle with lblA2_Click. Any non-zero offset, including a superscript, is
             ' reset to 0 and the size grows by 3/2.

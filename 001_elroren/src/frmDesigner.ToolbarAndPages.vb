@@ -481,16 +481,15 @@ Partial Public Class frmDesigner
     Private Sub Calendar_DateChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles Calendar.DateChanged
 
         If currentControl.Controls.Count <> 0 Then
-            Dim ctrl As New Control
-            ctrl = currentControl.Controls.Item(0)
+            Dim ctrl As Control = currentControl.Controls.Item(0)
 
-            Dim DateControl As New RichTextBox
+            Dim DateControl As RichTextBox
 
             If ctrl.Parent.Name = "date" Then
                 DateControl = ctrl
                 DateControl.Clear()
                 Dim dateStr As String = SetDateFormat(Calendar.SelectionStart, FormatDate)
-                ctrl.Text = dateStr.ToString()
+                ctrl.Text = dateStr
             End If
         End If
 
@@ -504,8 +503,7 @@ Partial Public Class frmDesigner
     ''' </summary>
     Public Function SetDateFormat(ByVal dt As DateTime, ByVal fmt As String) As String
         Dim dtString As String
-        Dim tempDt As DateTime = dt
-        dtString = Format(tempDt, fmt)
+        dtString = Format(dt, fmt)
         Return dtString
 
     End Function
