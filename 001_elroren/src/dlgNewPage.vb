@@ -1,11 +1,11 @@
 Public Class dlgNewPage
 
-    Dim pnlPAge As New Panel
+    Dim pnlPage As New Panel
     Dim conMenu As New ContextMenuStrip
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
-        addPAge("")
+        addPage("")
         Me.Close()
     End Sub
 
@@ -61,12 +61,9 @@ Public Class dlgNewPage
             End If
             conMenu.Show(sender, New Point(e.X, e.Y))
         End If
-
-        Dim index As Integer = getCurPanelIndex()
-        Dim f = frmDesigner.pagePanels.Count - 1
     End Sub
 
-    Private Sub PageMouseDw(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PageMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
 
         frmDesigner.currentPanel = sender
         frmDesigner.currentPanel.Focus()
@@ -107,7 +104,7 @@ Public Class dlgNewPage
     ''' at Top 250. Stacking stops at the first empty slot.
     ''' </summary>
     Public Sub resumeLocation()
-        Dim pnl As New Panel
+        Dim pnl As Panel
         If (frmDesigner.pagePanels(0) Is Nothing) Then
             frmDesigner.pagePanels(1).top = frmDesigner.lblLoc.Top
             For i As Integer = 2 To frmDesigner.pagePanels.Count - 1 Step 1
@@ -140,7 +137,7 @@ Public Class dlgNewPage
     ''' of pagePanels, or goes in front of a cover already there; "Before" and "After" go before or
     ''' after the current page; "" (OK) goes where the radio buttons say, Main Page being the cover.
     ''' </summary>
-    Public Sub addPAge(ByVal str As String)
+    Public Sub addPage(ByVal str As String)
         Try
             If str = "" Then
                 If rdBefore.Checked Then
@@ -151,44 +148,44 @@ Public Class dlgNewPage
                     str = "After"
                 End If
             End If
-            pnlPAge = New Panel
-            pnlPAge.AllowDrop = True
-            pnlPAge.BackColor = frmDesigner.pnlPageDes.BackColor
-            pnlPAge.BorderStyle = BorderStyle.FixedSingle
-            pnlPAge.Left = frmDesigner.pnlPageDes.Left
-            pnlPAge.Size = frmDesigner.pnlPageDes.Size
-            AddHandler pnlPAge.DragEnter, AddressOf frmDesigner.pnlPageDes_DragEnter
-            AddHandler pnlPAge.DragDrop, AddressOf frmDesigner.pnlPageDes_DragDrop
-            AddHandler pnlPAge.MouseClick, AddressOf frmDesigner.pnlPageDes_MouseClick
-            AddHandler pnlPAge.Click, AddressOf frmDesigner.pnlPageDes_Click
-            AddHandler pnlPAge.GotFocus, AddressOf frmDesigner.pnlPageDes_GotFocus
-            AddHandler pnlPAge.Paint, AddressOf frmDesigner.pnlPageDes_Paint
-            AddHandler pnlPAge.MouseUp, AddressOf PageMouseUp1
-            AddHandler pnlPAge.MouseDown, AddressOf PageMouseDw
-            AddHandler pnlPAge.MouseClick, AddressOf pnlClick
+            pnlPage = New Panel
+            pnlPage.AllowDrop = True
+            pnlPage.BackColor = frmDesigner.pnlPageDes.BackColor
+            pnlPage.BorderStyle = BorderStyle.FixedSingle
+            pnlPage.Left = frmDesigner.pnlPageDes.Left
+            pnlPage.Size = frmDesigner.pnlPageDes.Size
+            AddHandler pnlPage.DragEnter, AddressOf frmDesigner.pnlPageDes_DragEnter
+            AddHandler pnlPage.DragDrop, AddressOf frmDesigner.pnlPageDes_DragDrop
+            AddHandler pnlPage.MouseClick, AddressOf frmDesigner.pnlPageDes_MouseClick
+            AddHandler pnlPage.Click, AddressOf frmDesigner.pnlPageDes_Click
+            AddHandler pnlPage.GotFocus, AddressOf frmDesigner.pnlPageDes_GotFocus
+            AddHandler pnlPage.Paint, AddressOf frmDesigner.pnlPageDes_Paint
+            AddHandler pnlPage.MouseUp, AddressOf PageMouseUp1
+            AddHandler pnlPage.MouseDown, AddressOf PageMouseDown
+            AddHandler pnlPage.MouseClick, AddressOf pnlClick
 
             Dim index As Integer = getCurPanelIndex()
             If str = "Cover" Then
                 If frmDesigner.pagePanels(0) Is Nothing Then
-                    frmDesigner.pagePanels(0) = pnlPAge
+                    frmDesigner.pagePanels(0) = pnlPage
                 Else
-                    frmDesigner.pagePanels.Insert(0, pnlPAge)
+                    frmDesigner.pagePanels.Insert(0, pnlPage)
                 End If
                 index = 0
             ElseIf str = "Before" Then
-                frmDesigner.pagePanels.Insert(index, pnlPAge)
+                frmDesigner.pagePanels.Insert(index, pnlPage)
             Else
                 index = index + 1
-                frmDesigner.pagePanels.Insert(index, pnlPAge)
+                frmDesigner.pagePanels.Insert(index, pnlPage)
             End If
-            frmDesigner.pnlContainer.Controls.Add(pnlPAge)
+            frmDesigner.pnlContainer.Controls.Add(pnlPage)
             resumeLocation()
             ' As in addHeaderAndFooter, slot 0 never gets a header or footer.
             If index > 0 Then
                 If frmDesigner.setHeader Then frmDesigner.addHeaderFooterForPanel(index, "Header")
                 If frmDesigner.setFooter Then frmDesigner.addHeaderFooterForPanel(index, "Footer")
             End If
-            pnlClick(pnlPAge, Nothing)
+            pnlClick(pnlPage, Nothing)
         Catch ex As Exception
 
         End Try

@@ -551,17 +551,17 @@ Partial Public Class frmDesigner
     End Sub
 
     Private Sub lblAfterP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblAfterP.Click
-        ' The three new-page buttons differ only in the string passed to addPAge.
-        dlgNewPage.addPAge("After")
+        ' The three new-page buttons differ only in the string passed to addPage.
+        dlgNewPage.addPage("After")
 
     End Sub
 
     Private Sub lblBeforeP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblBeforeP.Click
-        dlgNewPage.addPAge("Before")
+        dlgNewPage.addPage("Before")
     End Sub
 
     Private Sub lblCoverP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblCoverP.Click
-        dlgNewPage.addPAge("Cover")
+        dlgNewPage.addPage("Cover")
     End Sub
 
     Private Sub lblBeforeP_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblBeforeP.MouseHover

@@ -382,16 +382,16 @@ Public Class frm_mdides
 
 #End Region
     Private Sub CoverPageToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CoverPageToolStripMenuItem.Click
-        dlgNewPage.addPAge("Cover")
+        dlgNewPage.addPage("Cover")
     End Sub
     Private Sub BeforeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BeforeToolStripMenuItem.Click
 
-        dlgNewPage.addPAge("Before")
+        dlgNewPage.addPage("Before")
     End Sub
 
     Private Sub AfterToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AfterToolStripMenuItem.Click
 
-        dlgNewPage.addPAge("After")
+        dlgNewPage.addPage("After")
     End Sub
 
     Private Sub ExitToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitToolStripMenuItem1.Click
