@@ -102,11 +102,11 @@ Public Partial Class ThumbnailViewer
             Me.Invoke(setThumbnailDel, New Object() {image})
         Else
             LargeImageList.Images.Add(image)
-            Dim imagIndex As Integer = LargeImageList.Images.Count - 1
+            Dim imageIndex As Integer = LargeImageList.Images.Count - 1
             ' Image 0 is the shared default thumb, so the Nth added thumbnail (image index N)
             ' belongs to item N-1. This holds only while the worker sends one image per item, in
             ' item order.
-            Me.Items(imagIndex - 1).ImageIndex = imagIndex 'ubound is 0 based
+            Me.Items(imageIndex - 1).ImageIndex = imageIndex 'ubound is 0 based
         End If
     End Sub
 
@@ -163,7 +163,6 @@ Public Partial Class ThumbnailViewer
         '-------------------------------------------
         bm.MakeTransparent(Color.Black)
 
-        Dim penBorder As New Pen(penColor, 1)
         grThumb.Dispose()
         bm.Dispose()
 
