@@ -21,7 +21,7 @@ Public Class ThumbnailDialog
             Dim return_value As String = MessageBox.Show("Are you sure to delete selected Template", "Message", MessageBoxButtons.YesNo)
             ' 6 is DialogResult.Yes. The Tag holds only a file name, so FolderName must end with a
             ' path separator.
-            If return_value = 6 Then
+            If return_value = DialogResult.Yes Then
                 Dim path As String = Me.ThumbnailViewer1.FolderName & Me.ThumbnailViewer1.SelectedItems(0).Tag
                 If path <> "" Then
                     System.IO.File.Delete(path)
