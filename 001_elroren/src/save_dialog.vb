@@ -3,7 +3,7 @@ Imports System.Xml
 Imports elroren.util
 Imports elroren.util.controlManipulation
 Public Class save_dialog
-    Dim img As Integer
+    Dim imgCount As Integer
     Declare Function BitBlt Lib "gdi32" (ByVal hDestDC As IntPtr, ByVal x As Int32, _
                      ByVal y As Int32, ByVal nWidth As Int32, _
                      ByVal nHeight As Int32, ByVal hSrcDC As IntPtr, _
@@ -343,10 +343,10 @@ Public Class save_dialog
                         ' Bitmap.ToString returns its type name, so this is how image cells are
                         ' told apart from text cells.
                         If grid.Rows(rows).Cells(cols).Value.ToString = "System.Drawing.Bitmap" Then
-                            Dim bmp1 As Bitmap
-                            bmp1 = grid.Rows(rows).Cells(cols).Value
+                            Dim bmp As Bitmap
+                            bmp = grid.Rows(rows).Cells(cols).Value
                             Dim ms As MemoryStream = New MemoryStream()
-                            bmp1.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+                            bmp.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
                             Dim byteImage() As Byte = ms.ToArray()
                             Dim strImg As String
                             strImg = ByteArrayToString(byteImage)
@@ -409,9 +409,9 @@ Public Class save_dialog
         Dim isHdr As Boolean
         Dim count As Integer = 0
         Dim line As String = String.Empty
-        Dim arr1 As Array
-        Dim arr As Array = Nothing
-        arr1 = Nothing
+        Dim fields As Array
+        Dim headerFields As Array = Nothing
+        fields = Nothing
         isHdr = False
         Dim strw As System.Xml.XmlTextWriter = Nothing
         Dim reader As System.IO.StreamReader = Nothing
@@ -435,7 +435,7 @@ Public Class save_dialog
                 If Not isHdr Then
                     ' The first line is the header; its fields, with quotes removed, become the
                     ' element names of every row.
-                    arr = controlManipulation.splitCsvLine(line)
+                    headerFields = controlManipulation.splitCsvLine(line)
                     isHdr = True
                 Else
                     writer.WriteStartElement("Row")
@@ -444,13 +444,13 @@ Public Class save_dialog
                     ' Fields are split on commas outside quotes. A row with more fields than the
                     ' header makes GetValue throw into the catch; a row with fewer just omits
                     ' elements.
-                    arr1 = controlManipulation.splitCsvLine(line)
+                    fields = controlManipulation.splitCsvLine(line)
                     Dim j As Integer
-                    For j = 0 To arr1.Length - 1
+                    For j = 0 To fields.Length - 1
                         Dim xmlTag As String
-                        xmlTag = arr.GetValue(j).ToString.Replace("""", "")
+                        xmlTag = headerFields.GetValue(j).ToString.Replace("""", "")
                         'Writes the name and inner text of the element.
-                        writer.WriteElementString(xmlTag.Replace("""", ""), arr1.GetValue(j))
+                        writer.WriteElementString(xmlTag.Replace("""", ""), fields.GetValue(j))
                     Next
                     writer.WriteEndElement()
                     count = count + 1
@@ -560,7 +560,7 @@ Public Class save_dialog
             Dim isData As Boolean = False
             Dim k As Integer
             Dim recHt As String
-            Dim recHt1 As String
+            Dim recWd As String
             Dim hWritten As String = ""
             Dim cellnode As XmlNode
             cellnode = ctrlNode.SelectSingleNode("Cell")
@@ -568,7 +568,7 @@ Public Class save_dialog
                 Dim cellNodes As XmlNode
                 For Each cellNodes In cellnode.ChildNodes
                     recHt = 0
-                    recHt1 = 0
+                    recWd = 0
                     ' Here index is the design table row and rowIndex is the data row used for
                     ' mapped values. Only the first child matching this row and column is used
                     ' because of Exit For.
@@ -599,15 +599,15 @@ Public Class save_dialog
                             End If
                         Else
                             recHt = cellNodes.Attributes("height").InnerText
-                            recHt1 = cellNodes.Attributes("width").InnerText
+                            recWd = cellNodes.Attributes("width").InnerText
                             Dim oMemoryStream As New MemoryStream(StringToByteArray(cellNodes.InnerText))
-                            Dim images As New Bitmap(oMemoryStream)
-                            Dim imgWrittern As String
+                            Dim bmpImg As New Bitmap(oMemoryStream)
+                            Dim imgWritten As String
                             ' Each image gets its own file, e.g. test0.jpg and test1.jpg.
-                            imgWrittern = defaultDataPath + "test" & img & ".jpg"
-                            images.Save(imgWrittern)
-                            img = img + 1
-                            hWritten = hWritten & "<td valign='middle'><img src='" & imgWrittern & "' width=" & recHt1 & " height=" & recHt & "></td>"
+                            imgWritten = defaultDataPath + "test" & imgCount & ".jpg"
+                            bmpImg.Save(imgWritten)
+                            imgCount = imgCount + 1
+                            hWritten = hWritten & "<td valign='middle'><img src='" & imgWritten & "' width=" & recWd & " height=" & recHt & "></td>"
                         End If
                         Exit For
                     End If
@@ -616,8 +616,8 @@ Public Class save_dialog
                     ' A missing cell gets an even share of the table, e.g. Height 100 with 4 Rows
                     ' gives 25.
                     recHt = CInt(ctrlNode.SelectSingleNode("Height").InnerText) / CInt(ctrlNode.SelectSingleNode("Rows").InnerText)
-                    recHt1 = CInt(ctrlNode.SelectSingleNode("Width").InnerText) / CInt(ctrlNode.SelectSingleNode("Columns").InnerText)
-                    hWritten = hWritten & "<td valign='middle' width='" & recHt1 & "' height='" & recHt & "'>&nbsp;</td>"
+                    recWd = CInt(ctrlNode.SelectSingleNode("Width").InnerText) / CInt(ctrlNode.SelectSingleNode("Columns").InnerText)
+                    hWritten = hWritten & "<td valign='middle' width='" & recWd & "' height='" & recHt & "'>&nbsp;</td>"
                 End If
                 isData = False
             Next
@@ -632,7 +632,7 @@ Public Class save_dialog
     Private Function GetHtml(ByVal _rtfSource As RichTextBox) As String
         Dim html As String = "<div>"
         Dim CurColor As Color = Color.Black
-        Dim PrevColor As Color = Color.Black
+        Dim PrevBackColor As Color = Color.Black
         Dim PrevFont As Font = _rtfSource.Font
         Dim PrevAlignment As HorizontalAlignment = HorizontalAlignment.Left
 
@@ -651,11 +651,11 @@ Public Class save_dialog
             End If
             If ctr = 0 Then
                 html &= "<span style=""background-color:" & HtmlColorFromColor(_rtfSource.SelectionBackColor) & """>"
-                PrevColor = _rtfSource.SelectionBackColor
-            ElseIf _rtfSource.SelectionBackColor <> PrevColor Then
+                PrevBackColor = _rtfSource.SelectionBackColor
+            ElseIf _rtfSource.SelectionBackColor <> PrevBackColor Then
                 html &= "</span>"
                 html &= "<span style=""background-color:" & HtmlColorFromColor(_rtfSource.SelectionBackColor) & """>"
-                PrevColor = _rtfSource.SelectionBackColor
+                PrevBackColor = _rtfSource.SelectionBackColor
             End If
             If ctr = 0 Then
                 html &= "<span style=""font:" & Me.HtmlFontStyleFromFont(_rtfSource.SelectionFont) & """>"
