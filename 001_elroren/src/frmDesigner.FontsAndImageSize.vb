@@ -419,13 +419,13 @@ Partial Public Class frmDesigner
                             ' into bytes and then into a bitmap.
                             Dim memStream As New IO.MemoryStream(Save_Dialog.StringToByteArray(cellElement.InnerText))
                             Dim bmpImg As New Bitmap(memStream)
-                            ' The img counter is shared by all calls and goes up after each save.
+                            ' The imgCount counter is shared by all calls and goes up after each save.
                             ' This gives every image in the page its own file name, such as 0.jpg
                             ' and 1.jpg.
-                            Dim fileName As String = defaultDataPath & img & ".jpg"
+                            Dim fileName As String = defaultDataPath & imgCount & ".jpg"
                             bmpImg.Save(fileName)
                             str = str & "<td valign='middle'>" & "<img src='" & fileName & "' width=" & xWidth & " height=" & xHeight & ">" & "</td>"
-                            img = img + 1
+                            imgCount = imgCount + 1
                         End If
                         Exit For
                     End If

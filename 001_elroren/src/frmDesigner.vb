@@ -175,6 +175,6 @@ Partial Public Class frmDesigner
     Public SetFooterCon As Boolean = True
     Public FormatDate As String
     Public NoPicture As Boolean = False
-    Private img As Integer = 0
+    Private imgCount As Integer = 0
 
 End Class
