@@ -38,8 +38,7 @@ Public Class save_dialog
 #Region "Header Method"
     Public Sub load_headers()
         ' Part for headers list in dataset
-        Dim h_list As New ArrayList
-        h_list = get_headers()
+        Dim h_list As ArrayList = get_headers()
         frmDesigner.lst_headers.Items.Clear()
         ' get_headers returns Nothing when loading fails, so both checks are needed before reading
         ' Count.
@@ -72,7 +71,7 @@ Public Class save_dialog
                             ' A rich text box counts as a header when its first two children hold
                             ' the same text and the first does not start with "txt".
                             If childnode.ChildNodes(0).InnerText = childnode.ChildNodes(1).InnerText And Not childnode.ChildNodes(0).InnerText.StartsWith("txt", StringComparison.CurrentCultureIgnoreCase) Then
-                                header_list.Add(childnode.ChildNodes.Item(1).InnerText.ToString)
+                                header_list.Add(childnode.ChildNodes.Item(1).InnerText)
                             End If
                         End If
                         If childnode.Name = "Table" Then
@@ -107,7 +106,6 @@ Public Class save_dialog
 
     Public Sub draw_thumbnail(ByVal filename As String)
 
-        Dim im As Integer = 0
         Try
             drawToThumbnail(frmDesigner.currentPanel)
         Catch ex As Exception
@@ -118,16 +116,8 @@ Public Class save_dialog
     'To export thumbnails
     Public Sub drawToThumbnail(ByVal panel As Control)
         Dim canvas As Bitmap = New Bitmap(panel.Width, panel.Height)
-        Dim temp_bitmap As Bitmap = New Bitmap(My.Resources.template_landscape)
-        Dim ctl As Control
-        Dim location As Point
         Dim thumbNail As Image
-        location = New Point()
-        ctl = New Control
         Try
-            location.X = 0
-            location.Y = 0
-
             panel.DrawToBitmap(canvas, New Rectangle(0, 0, panel.Width, panel.Height))
 
             ' The panel is drawn at full size and then scaled to half the portrait template. E.g.
@@ -201,8 +191,7 @@ Public Class save_dialog
     Public Sub WritePanel(ByVal strw As XmlTextWriter, ByVal conID As Integer, ByVal prCtr As Control, ByVal objCtr As Control)
         ' Write the contents 
 
-        Dim pnl As New Panel
-        pnl = objCtr
+        Dim pnl As Panel = objCtr
         strw.WriteStartElement("Panel")
         strw.WriteStartAttribute("id")
         strw.WriteValue(conID)
@@ -293,8 +282,7 @@ Public Class save_dialog
 
     Public Sub WriteTable(ByVal strw As XmlTextWriter, ByVal objCtr As Control, ByVal conID As Integer, ByVal prCtr As Control)
         Try
-            Dim grid As New DataGridView
-            grid = objCtr
+            Dim grid As DataGridView = objCtr
             strw.WriteStartElement("Table")
             strw.WriteStartAttribute("id")
             strw.WriteValue(conID)
@@ -580,7 +568,7 @@ Public Class save_dialog
                             Dim mstyle As String
                             Dim msize As String
                             mfont = cellNodes.Attributes("font").InnerText
-                            mstyle = cellNodes.Attributes("style").InnerText.ToString.Replace("""", "")
+                            mstyle = cellNodes.Attributes("style").InnerText.Replace("""", "")
                             msize = cellNodes.Attributes("size").InnerText
                             If cellNodes.Attributes("mapp").InnerText <> "" Then
                                 mvalue = assign_datavalue(ds, cellNodes.Attributes("mapp").InnerText, rowIndex)
@@ -757,9 +745,9 @@ Public Class save_dialog
             strNewHTML = strNewHTML & "<i>"
         End If
         strNewHTML = strNewHTML & Box.Text.Substring(0, 1)
-        lngRTFBoldPlace = Box.Rtf.ToString.IndexOf("'B7")
-        arrParts = Box.Rtf.ToString.Split("'")
-        lngRTFParaPlace = Box.Rtf.ToString.IndexOf("\par")
+        lngRTFBoldPlace = Box.Rtf.IndexOf("'B7")
+        arrParts = Box.Rtf.Split("'")
+        lngRTFParaPlace = Box.Rtf.IndexOf("\par")
         ' The index i is 1-based for Mid, while Select uses i - 1.
         For i = 2 To Box.Text.Length
             Box.Select(i - 1, 1)
