@@ -238,8 +238,8 @@ Public Class frmProperties
     Sub displayGrid(ByVal filePath As String)
 
         Dim ds As DataSet = New DataSet()
-        Dim cols(1) As String
-        Dim rows(1) As String
+        Dim tableSize(1) As String
+        Dim textAreaSize(1) As String
 
         Try
             Try
@@ -268,8 +268,6 @@ Public Class frmProperties
                 ' stopping the other fields from loading.
                 Try
 
-                    Dim dirInfo As New IO.DirectoryInfo(filePathImage)
-
                     Dim dirs As String() = IO.Directory.GetDirectories(filePathImage)
 
                     cmbSkin.Items.Clear()
@@ -277,8 +275,8 @@ Public Class frmProperties
                     For i As Integer = 0 To dirs.Length - 1
 
                         ' Skin names are the last path segment of each subfolder of Image.
-                        Dim FileNamePublicImageArray As String() = dirs(i).Split("\"c)
-                        cmbSkin.Items.Add(FileNamePublicImageArray(FileNamePublicImageArray.Length - 1))
+                        Dim pathParts As String() = dirs(i).Split("\"c)
+                        cmbSkin.Items.Add(pathParts(pathParts.Length - 1))
                     Next
 
 
@@ -301,14 +299,14 @@ Public Class frmProperties
                 cmbPage.SelectedIndex = cmbPage.FindStringExact(ds.Tables(0).Rows(0).Item(3).ToString())
 
                 ' TABLE and TEXT_AREA are stored as "AxB", for example "3x4". Without an "x",
-                ' cols(1) throws and the outer Catch logs it. The fields after it are not loaded
+                ' tableSize(1) throws and the outer Catch logs it. The fields after it are not loaded
                 ' and Me.Show is not reached.
-                cols = ds.Tables(0).Rows(0).Item(4).ToString.Split("x"c)
-                tbTable1.Text = cols(0)
-                tbTable2.Text = cols(1)
-                rows = ds.Tables(0).Rows(0).Item(5).ToString.Split("x"c)
-                tbTextArea1.Text = rows(0)
-                tbTextArea2.Text = rows(1)
+                tableSize = ds.Tables(0).Rows(0).Item(4).ToString.Split("x"c)
+                tbTable1.Text = tableSize(0)
+                tbTable2.Text = tableSize(1)
+                textAreaSize = ds.Tables(0).Rows(0).Item(5).ToString.Split("x"c)
+                tbTextArea1.Text = textAreaSize(0)
+                tbTextArea2.Text = textAreaSize(1)
                 tbHeaderHeight.Text = ds.Tables(0).Rows(0).Item(6).ToString()
 
                 tbFooterHeight.Text = ds.Tables(0).Rows(0).Item(7).ToString()
@@ -345,8 +343,8 @@ Public Class frmProperties
             filePathLogs = System.AppDomain.CurrentDomain.BaseDirectory & "Logs\"
 
             Dim dir As New IO.DirectoryInfo(filePathLogs)
-            ' Obtain a reference to each file in filePath.
-            Dim filePath() As IO.FileInfo = dir.GetFiles()
+            ' Obtain a reference to each file in filePathLogs.
+            Dim logFiles() As IO.FileInfo = dir.GetFiles()
 
             ' Sort the files from oldest to newest by last write time.
 
@@ -354,16 +352,16 @@ Public Class frmProperties
             Dim ix2 As Integer
             Dim fiTemp As System.IO.FileInfo
 
-            ' Comparing every pair and swapping when filePath(ix) is older leaves the array in
+            ' Comparing every pair and swapping when logFiles(ix) is older leaves the array in
             ' ascending LastWriteTime order.
-            For ix = 0 To filePath.Length - 1
-                For ix2 = 0 To filePath.Length - 1
+            For ix = 0 To logFiles.Length - 1
+                For ix2 = 0 To logFiles.Length - 1
                     If Not ix = ix2 Then
-                        Dim diff As TimeSpan = filePath(ix).LastWriteTime.Subtract(filePath(ix2).LastWriteTime)
+                        Dim diff As TimeSpan = logFiles(ix).LastWriteTime.Subtract(logFiles(ix2).LastWriteTime)
                         If CLng(diff.TotalMilliseconds) < 0 Then
-                            fiTemp = filePath(ix)
-                            filePath(ix) = filePath(ix2)
-                            filePath(ix2) = fiTemp
+                            fiTemp = logFiles(ix)
+                            logFiles(ix) = logFiles(ix2)
+                            logFiles(ix2) = fiTemp
                         End If
                     End If
 
@@ -373,16 +371,16 @@ Public Class frmProperties
             ' Files are sorted oldest first, so deleting from index 0 removes the oldest. With 8
             ' files and a limit of 5, indexes 0 to 2 go and 5 remain. If tbLogs is not an integer,
             ' CInt throws and nothing is deleted.
-            If CInt(tbLogs.Text) < filePath.Length Then
+            If CInt(tbLogs.Text) < logFiles.Length Then
 
-                For ix = 0 To filePath.Length - CInt(tbLogs.Text) - 1
+                For ix = 0 To logFiles.Length - CInt(tbLogs.Text) - 1
                     Dim fileDeleteLog As IO.FileInfo
-                    fileDeleteLog = New IO.FileInfo(filePathLogs & "\" & filePath(ix).Name)
+                    fileDeleteLog = New IO.FileInfo(filePathLogs & "\" & logFiles(ix).Name)
 
                     fileDeleteLog.Delete()
                 Next
 
-                MsgBox("" & filePath.Length - CInt(tbLogs.Text) & "Logs were deleted")
+                MsgBox("" & logFiles.Length - CInt(tbLogs.Text) & "Logs were deleted")
 
             End If
 
