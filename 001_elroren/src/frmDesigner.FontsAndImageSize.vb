@@ -116,12 +116,12 @@ Partial Public Class frmDesigner
     Private Sub lblabc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblabc.Click
         Manipulation(RichTextBoxControl.StrikeOut)
     End Sub
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbsize.SelectedIndexChanged
+    Private Sub cmbsize_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbsize.SelectedIndexChanged
         Manipulation(RichTextBoxControl.Size)
     End Sub
 
 
-    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbstyle.SelectedIndexChanged
+    Private Sub cmbstyle_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbstyle.SelectedIndexChanged
         Manipulation(RichTextBoxControl.style)
 
     End Sub
