@@ -320,15 +320,11 @@ Partial Public Class frmDesigner
     End Sub
 
     Private Sub Label7_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.MouseHover
-        Dim imgName As String
-        imgName = AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_66.jpg"
         Dim img As System.Drawing.Image
         img = My.Resources.cdgoh_196
         Label7.Image = img
     End Sub
     Private Sub Label7_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.MouseLeave
-        Dim imgName As String
-        imgName = AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_66.jpg"
         Dim img As System.Drawing.Image
         img = My.Resources.elroren_196
         Label7.Image = img

@@ -668,8 +668,6 @@ Partial Public Class frmDesigner
     End Sub
 
     Private Sub lblMapcsv_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblMapcsv.MouseClick
-        Dim imageName As String
-        imageName = System.AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_200oo.jpg"
 
     End Sub
 
