@@ -246,7 +246,7 @@ Partial Public Class frmDesigner
                 boolWidth = False
                 Return False
             Else
-                If boolHeight = True And boolHeight = True Then
+                If boolHeight = True And boolWidth = True Then
                     Return True
 
                 End If
