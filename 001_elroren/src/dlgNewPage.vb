@@ -14,7 +14,7 @@ Public Class dlgNewPage
         Me.Close()
     End Sub
 
-    Public Sub PageMouseUp(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub DeletePage(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim ans As String = MessageBox.Show("Are you sure to delete selected Page", "ELROREN", MessageBoxButtons.YesNo)
         Dim index As Integer = -1
         If (ans = MsgBoxResult.Yes) Then
@@ -46,7 +46,7 @@ Public Class dlgNewPage
         End If
     End Sub
 
-    Private Sub PageMouseUp1(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PageMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         If e.Button = Windows.Forms.MouseButtons.Right Then
             frmDesigner.currentPanel = sender
             ' The menu is built only once, so repeated right-clicks do not add duplicate Delete
@@ -57,7 +57,7 @@ Public Class dlgNewPage
                 delCMitem.Text = "Delete"
                 conMenu.Items.Add(delCMitem)
 
-                AddHandler delCMitem.Click, AddressOf PageMouseUp
+                AddHandler delCMitem.Click, AddressOf DeletePage
             End If
             conMenu.Show(sender, New Point(e.X, e.Y))
         End If
@@ -160,7 +160,7 @@ Public Class dlgNewPage
             AddHandler pnlPage.Click, AddressOf frmDesigner.pnlPageDes_Click
             AddHandler pnlPage.GotFocus, AddressOf frmDesigner.pnlPageDes_GotFocus
             AddHandler pnlPage.Paint, AddressOf frmDesigner.pnlPageDes_Paint
-            AddHandler pnlPage.MouseUp, AddressOf PageMouseUp1
+            AddHandler pnlPage.MouseUp, AddressOf PageMouseUp
             AddHandler pnlPage.MouseDown, AddressOf PageMouseDown
             AddHandler pnlPage.MouseClick, AddressOf pnlClick
 
@@ -198,7 +198,7 @@ Public Class dlgNewPage
             delCMitem.Text = "Delete"
             conMenu.Items.Add(delCMitem)
 
-            AddHandler delCMitem.Click, AddressOf PageMouseUp
+            AddHandler delCMitem.Click, AddressOf DeletePage
         End If
     End Sub
 End Class

@@ -32,8 +32,8 @@ Partial Public Class frmDesigner
     End Sub
 
     ''' <summary>
-    ''' A right click on the first page shows its menu, as dlgNewPage.PageMouseUp1 does for added
-    ''' pages. Its Delete goes to PageMouseUp, which never removes pnlPageDes itself.
+    ''' A right click on the first page shows its menu, as dlgNewPage.PageMouseUp does for added
+    ''' pages. Its Delete goes to DeletePage, which never removes pnlPageDes itself.
     ''' </summary>
     Private Sub pnlPageDes_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pnlPageDes.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Right Then
@@ -45,7 +45,7 @@ Partial Public Class frmDesigner
                 delCMitem.Text = "Delete"
                 conMenu.Items.Add(delCMitem)
 
-                AddHandler delCMitem.Click, AddressOf PageMouseUp
+                AddHandler delCMitem.Click, AddressOf DeletePage
             End If
             conMenu.Show(sender, New Point(e.X, e.Y))
         End If

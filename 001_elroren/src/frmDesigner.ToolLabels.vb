@@ -632,12 +632,12 @@ Partial Public Class frmDesigner
     End Sub
 
     ''' <summary>
-    ''' Handles lblDelPage.Click despite its name. Any exception from PageMouseUp is discarded
+    ''' Handles lblDelPage.Click despite its name. Any exception from DeletePage is discarded
     ''' without a message.
     ''' </summary>
     Private Sub lblNewP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblDelPage.Click
         Try
-            dlgNewPage.PageMouseUp(sender, e)
+            dlgNewPage.DeletePage(sender, e)
         Catch ex As Exception
 
         End Try

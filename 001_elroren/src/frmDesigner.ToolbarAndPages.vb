@@ -184,7 +184,7 @@ Partial Public Class frmDesigner
     ''' The base page pnlPageDes is never removed. The index is read before RemoveAt shifts the
     ''' list, and it is then used to renumber the remaining pages.
     ''' </summary>
-    Public Sub PageMouseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub DeletePage(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim curIndex As Integer = -1
         If currentPanel.Name = "pnlPageDes" Then
         Else
