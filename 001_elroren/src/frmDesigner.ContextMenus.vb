@@ -266,11 +266,11 @@ Partial Public Class frmDesigner
             For Each ctrlRow In pnlContainer.Controls
                 For Each ctrlText In ctrlRow.Controls
                     If ctrlText.GetType().ToString = "System.Windows.Forms.DataGridView" Then
-                        Dim labl As DataGridView = ctrlText
-                        For kk = 0 To labl.SelectedCells.Count - 1
-                            labl.SelectedCells.Item(kk).Value = strHeader
-                            labl.SelectedCells.Item(kk).Tag = strHeader
-                            labl.SelectedCells.Item(kk).Selected = False
+                        Dim grid As DataGridView = ctrlText
+                        For kk = 0 To grid.SelectedCells.Count - 1
+                            grid.SelectedCells.Item(kk).Value = strHeader
+                            grid.SelectedCells.Item(kk).Tag = strHeader
+                            grid.SelectedCells.Item(kk).Selected = False
 
                             Exit Sub
                         Next
@@ -305,12 +305,12 @@ Partial Public Class frmDesigner
                 ' The tag and name come from column 1 of the header grid. A later call removes
                 ' this control only if strHeader equals that text.
                 Dim UsrCtrl = New UserControl1
-                Dim getVar As RichTextBox = UsrCtrl.Controls(0)
+                Dim richText As RichTextBox = UsrCtrl.Controls(0)
                 ' If the cell value is Nothing, ToString throws here and the error is logged
                 ' below.
-                getVar.Text = dgvCsvHeaders.Rows(rowIndx).Cells(1).Value.ToString
+                richText.Text = dgvCsvHeaders.Rows(rowIndx).Cells(1).Value.ToString
                 UsrCtrl.Tag = dgvCsvHeaders.Rows(rowIndx).Cells(1).Value.ToString
-                getVar.ReadOnly = True
+                richText.ReadOnly = True
                 UsrCtrl.Name = dgvCsvHeaders.Rows(rowIndx).Cells(1).Value.ToString
 
                 UsrCtrl.DoDragDrop(UsrCtrl, DragDropEffects.None)
