@@ -289,9 +289,6 @@ Partial Public Class frmDesigner
 
         Else
 
-
-            Dim design As String = defaultDesignPath & Me.Text & ".xml"
-
             ' The CDGPDF folder is made if it is missing, before the PDF is opened from it.
             If Directory.Exists(defaultDataPath & "\CDGPDF") = False Then
                 Directory.CreateDirectory(defaultDataPath & "\CDGPDF")
