@@ -46,7 +46,7 @@ Partial Public Class frmDesigner
 
             menuItm = New ToolStripMenuItem
             menuItm.Text = "Underline"
-            AddHandler menuItm.Click, AddressOf contextUndelineClick
+            AddHandler menuItm.Click, AddressOf contextUnderlineClick
             designerContextMenuTxt.Items.Add(menuItm)
 
             menuItm = New ToolStripMenuItem
@@ -111,46 +111,46 @@ Partial Public Class frmDesigner
     End Sub
 
     Protected Sub backColorClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(1)
+        Manipulation(RichTextBoxControl.Font)
     End Sub
 
     Protected Sub contextFontClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(1)
+        Manipulation(RichTextBoxControl.Font)
     End Sub
 
     Protected Sub contextBulletClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(10)
+        Manipulation(RichTextBoxControl.Bullet)
     End Sub
 
     Protected Sub contextLeftClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(2)
+        Manipulation(RichTextBoxControl.Left)
     End Sub
 
     Protected Sub contextRightClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(4)
+        Manipulation(RichTextBoxControl.Right)
     End Sub
     Protected Sub contextCenterClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(3)
+        Manipulation(RichTextBoxControl.Center)
     End Sub
 
     Protected Sub contextBoldClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(5)
+        Manipulation(RichTextBoxControl.Bold)
     End Sub
 
     Protected Sub contextItalicClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(6)
+        Manipulation(RichTextBoxControl.Italic)
     End Sub
 
-    Protected Sub contextUndelineClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(7)
+    Protected Sub contextUnderlineClick(ByVal sender As Object, ByVal e As EventArgs)
+        Manipulation(RichTextBoxControl.Underline)
     End Sub
 
     Protected Sub contextFontColorClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(11)
+        Manipulation(RichTextBoxControl.FontColor)
     End Sub
 
     Protected Sub contextBgColorClick(ByVal sender As Object, ByVal e As EventArgs)
-        Manipulation(12)
+        Manipulation(RichTextBoxControl.BackColor)
     End Sub
 
     Protected Sub contextDelClick(ByVal sender As Object, ByVal e As EventArgs)
@@ -184,14 +184,12 @@ Partial Public Class frmDesigner
     ''' </summary>
     Public Function getActiveControlPanel() As Control
         Try
-            Dim dummy = New UserControl1
 
             For Each ctrlItm As Control In currentPanel.Controls
                 ' Types are matched by name. Table controls are searched two levels down, and
                 ' any other control only one level down.
                 If ctrlItm.GetType().Name = "tableUserControl" Then
-                    Dim UsrCtrl = New tableUserControl
-                    UsrCtrl = DirectCast(ctrlItm, tableUserControl)
+                    Dim UsrCtrl = DirectCast(ctrlItm, tableUserControl)
                     For Each actcrd As Control In UsrCtrl.Controls
                         For Each cellcc As Control In actcrd.Controls
                             If cellcc.Focused Then
@@ -201,8 +199,7 @@ Partial Public Class frmDesigner
                     Next
 
                 ElseIf ctrlItm.GetType().Name = "imageUserControl" Then
-                    Dim UsrCtrl = New imageUserControl
-                    UsrCtrl = DirectCast(ctrlItm, imageUserControl)
+                    Dim UsrCtrl = DirectCast(ctrlItm, imageUserControl)
                     ' The picture box is the direct child; a click on it focuses the image control.
                     For Each actcrd As Control In UsrCtrl.Controls
                         If actcrd.Focused Or UsrCtrl.Focused Then
@@ -269,11 +266,11 @@ Partial Public Class frmDesigner
             For Each ctrlRow In pnlContainer.Controls
                 For Each ctrlText In ctrlRow.Controls
                     If ctrlText.GetType().ToString = "System.Windows.Forms.DataGridView" Then
-                        Dim labl As DataGridView = ctrlText
-                        For kk = 0 To labl.SelectedCells.Count - 1
-                            labl.SelectedCells.Item(kk).Value = strHeader
-                            labl.SelectedCells.Item(kk).Tag = strHeader
-                            labl.SelectedCells.Item(kk).Selected = False
+                        Dim grid As DataGridView = ctrlText
+                        For kk = 0 To grid.SelectedCells.Count - 1
+                            grid.SelectedCells.Item(kk).Value = strHeader
+                            grid.SelectedCells.Item(kk).Tag = strHeader
+                            grid.SelectedCells.Item(kk).Selected = False
 
                             Exit Sub
                         Next
@@ -308,12 +305,12 @@ Partial Public Class frmDesigner
                 ' The tag and name come from column 1 of the header grid. A later call removes
                 ' this control only if strHeader equals that text.
                 Dim UsrCtrl = New UserControl1
-                Dim getVar As RichTextBox = UsrCtrl.Controls(0)
+                Dim richText As RichTextBox = UsrCtrl.Controls(0)
                 ' If the cell value is Nothing, ToString throws here and the error is logged
                 ' below.
-                getVar.Text = dgvCsvHeaders.Rows(rowIndx).Cells(1).Value.ToString
+                richText.Text = dgvCsvHeaders.Rows(rowIndx).Cells(1).Value.ToString
                 UsrCtrl.Tag = dgvCsvHeaders.Rows(rowIndx).Cells(1).Value.ToString
-                getVar.ReadOnly = True
+                richText.ReadOnly = True
                 UsrCtrl.Name = dgvCsvHeaders.Rows(rowIndx).Cells(1).Value.ToString
 
                 UsrCtrl.DoDragDrop(UsrCtrl, DragDropEffects.None)
@@ -328,14 +325,13 @@ Partial Public Class frmDesigner
 
     Public Sub SetAspectRatio()
         Try
-            Dim sourccontrol As Control = New Control
-            Dim getPict As PictureBox = New PictureBox
-            sourccontrol = getActiveControlPanel()
+            Dim sourceControl As Control = getActiveControlPanel()
+            Dim getPict As PictureBox
 
-            If sourccontrol Is Nothing = False Then
+            If sourceControl Is Nothing = False Then
                 ' If the focused control is not a PictureBox this cast throws, and the catch below
                 ' leaves the picture unchanged.
-                getPict = sourccontrol
+                getPict = sourceControl
 
                 ' The longer side of the natural size keeps its current length and the other side
                 ' is scaled to match. For example, a natural size of 400x200 at a width of 300
@@ -361,69 +357,69 @@ Partial Public Class frmDesigner
     Public Sub Manipulation(ByVal choice As Integer)
         Try
 
-            Dim sourccontrol As Control = New Control
-            Dim rtb As RichTextBox = New RichTextBox
+            Dim sourceControl As Control
+            Dim rtb As RichTextBox
 
             ' With no focused control this is a no-op.
-            sourccontrol = getActiveControlPanel()
-            If sourccontrol Is Nothing = True Then
+            sourceControl = getActiveControlPanel()
+            If sourceControl Is Nothing = True Then
                 Exit Sub
             End If
             ' If the focused control is not a RichTextBox this cast throws, and the catch turns
             ' the menu click into a no-op.
-            rtb = sourccontrol
+            rtb = sourceControl
 
             ' The codes must match those passed by the context menu handlers above.
             Select Case choice
 
-                Case 1
+                Case RichTextBoxControl.Font
                     SetFont(rtb)
                     Exit Select
 
 
-                Case 2
+                Case RichTextBoxControl.Left
                     SetLeft(rtb)
                     Exit Select
-                Case 3
+                Case RichTextBoxControl.Center
                     SetCenter(rtb)
                     Exit Select
-                Case 4
+                Case RichTextBoxControl.Right
                     SetRight(rtb)
                     Exit Select
-                Case 5
+                Case RichTextBoxControl.Bold
                     SetBold(rtb)
                     Exit Select
-                Case 6
+                Case RichTextBoxControl.Italic
                     SetItalic(rtb)
                     Exit Select
-                Case 7
+                Case RichTextBoxControl.Underline
                     SetUnderline(rtb)
                     Exit Select
-                Case 8
+                Case RichTextBoxControl.Search
                     SearchText(rtb)
                     Exit Select
-                Case 9
+                Case RichTextBoxControl.Image
                     SetImage(rtb)
                     Exit Select
-                Case 10
+                Case RichTextBoxControl.Bullet
                     SetBullet(rtb)
                     Exit Select
 
-                Case 11
+                Case RichTextBoxControl.FontColor
                     SetFontColor(rtb)
                     Exit Select
 
-                Case 12
+                Case RichTextBoxControl.BackColor
                     SetBackColor(rtb)
                     Exit Select
 
-                Case 13 'strikeout
+                Case RichTextBoxControl.StrikeOut 'strikeout
                     SetStrikeOut(rtb)
                     Exit Select
-                Case 14 'font size
+                Case RichTextBoxControl.Size 'font size
                     SetFontSize(rtb)
                     Exit Select
-                Case 15 'font style
+                Case RichTextBoxControl.style 'font style
                     SetFontStyle(rtb)
                     Exit Select
 
@@ -438,9 +434,7 @@ Partial Public Class frmDesigner
     End Sub
 
     Private Sub btnLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim sourccontrol As Control = New Control
-        Dim rtb As RichTextBox = New RichTextBox
-        rtb = getActiveControlPanel()
+        Dim rtb As RichTextBox = getActiveControlPanel()
 
         rtb.SelectionBullet = True
 

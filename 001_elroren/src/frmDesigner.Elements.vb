@@ -72,9 +72,8 @@ Partial Public Class frmDesigner
     ''' This method allows the user to set the current selected image control to stetch.
     ''' </summary>
     Public Sub SetStretch()
-        Dim activeControl As Control = New Control
-        Dim pic As PictureBox = New PictureBox
-        activeControl = getActiveControlPanel()
+        Dim activeControl As Control = getActiveControlPanel()
+        Dim pic As PictureBox
         If Not activeControl Is Nothing Then
             ' The active control must be a PictureBox. Any other control type throws
             ' InvalidCastException here. Nothing returned skips the whole block.
@@ -107,20 +106,19 @@ Partial Public Class frmDesigner
     End Function
 
     ''' <summary>
-    ''' This event handler is called upon ever value change of DateTime Calender.
+    ''' This event handler is called upon ever value change of DatePicker.
     ''' This event handler finds Text based DateTime control, then sets its Value as Text
     ''' </summary>
-    Private Sub Calender1_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Calender1.ValueChanged
+    Private Sub DatePicker_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DatePicker.ValueChanged
         ' Custom format is needed for the CustomFormat chosen in formatSelection to take effect on
-        ' Calender1.Text.
-        Calender1.Format = DateTimePickerFormat.Custom
+        ' DatePicker.Text.
+        DatePicker.Format = DateTimePickerFormat.Custom
         ' currentControl must be set, and its first child must be a RichTextBox. Any other child
         ' type throws on the cast below.
         If (currentControl.Controls.Count <> 0) Then
-            Dim dateText As RichTextBox = New RichTextBox
-            dateText = currentControl.Controls.Item(0)
+            Dim dateText As RichTextBox = currentControl.Controls.Item(0)
             dateText.Clear()
-            dateText.Text = Calender1.Text
+            dateText.Text = DatePicker.Text
         End If
     End Sub
 
@@ -140,7 +138,7 @@ Partial Public Class frmDesigner
     Private Sub formatSelection(ByVal Index As Integer)
         ' Index must be a valid position in cmbDateFormat.Items, or this throws
         ' ArgumentOutOfRangeException.
-        Calender1.CustomFormat = cmbDateFormat.Items(Index)
+        DatePicker.CustomFormat = cmbDateFormat.Items(Index)
     End Sub
 
     ''' <summary>
@@ -302,48 +300,48 @@ Partial Public Class frmDesigner
     ''' </summary>
     Private Sub lblBold_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblBold.Click
         ' Each formatting button passes its own numeric code to Manipulation.
-        Manipulation(5)
+        Manipulation(RichTextBoxControl.Bold)
 
     End Sub
     ''' <summary>
     ''' Sets Italic Char Format of selected text within control
     ''' </summary>
     Private Sub lblItalic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblItalic.Click
-        Manipulation(6)
+        Manipulation(RichTextBoxControl.Italic)
     End Sub
 
     ''' <summary>
     ''' Sets Underline Char Format of selected text within control
     ''' </summary>
     Private Sub lblUnderLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblUnderLine.Click
-        Manipulation(7)
+        Manipulation(RichTextBoxControl.Underline)
     End Sub
     ''' <summary>
     ''' Algins Left  the selected text within control
     ''' </summary>
     Private Sub lblAlignL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblAlignL.Click
-        Manipulation(2)
+        Manipulation(RichTextBoxControl.Left)
     End Sub
 
     ''' <summary>
     ''' Aligns Center the selected text within control
     ''' </summary>
     Private Sub lblAlignC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblAlignC.Click
-        Manipulation(3)
+        Manipulation(RichTextBoxControl.Center)
     End Sub
 
 
     Private Sub lblBullet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblBullet.Click
-        Manipulation(10)
+        Manipulation(RichTextBoxControl.Bullet)
     End Sub
 
 
     Private Sub lblSq_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblSq.Click
-        Manipulation(12)
+        Manipulation(RichTextBoxControl.BackColor)
     End Sub
 
     Private Sub lblA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblA.Click
-        Manipulation(11)
+        Manipulation(RichTextBoxControl.FontColor)
     End Sub
     ''' <summary>
     ''' This event handler manipulates available tool icons in the designer.
@@ -523,7 +521,7 @@ Partial Public Class frmDesigner
 
 
     Private Sub lblAlignRight_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblAlignRight.Click
-        Manipulation(4)
+        Manipulation(RichTextBoxControl.Right)
     End Sub
 
     Private Sub lblNum_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblNum.Click
@@ -531,7 +529,7 @@ Partial Public Class frmDesigner
     End Sub
 
     Private Sub lblPic_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Manipulation(9)
+        Manipulation(RichTextBoxControl.Image)
     End Sub
 
     Private Sub lblAspectR_Click(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -68,7 +68,7 @@ Partial Public Class frmDesigner
         Try
 
             ' Empty text is allowed so the box can be cleared while typing.
-            If txtPageNo.Text.ToString = "" Then
+            If txtPageNo.Text = "" Then
                 Exit Try
             Else
                 ' Text that is not a number makes CInt throw. It falls into the same message as a
@@ -116,12 +116,12 @@ Partial Public Class frmDesigner
     Private Sub lblabc_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblabc.Click
         Manipulation(RichTextBoxControl.StrikeOut)
     End Sub
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbsize.SelectedIndexChanged
+    Private Sub cmbsize_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbsize.SelectedIndexChanged
         Manipulation(RichTextBoxControl.Size)
     End Sub
 
 
-    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbstyle.SelectedIndexChanged
+    Private Sub cmbstyle_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbstyle.SelectedIndexChanged
         Manipulation(RichTextBoxControl.style)
 
     End Sub
@@ -196,23 +196,23 @@ Partial Public Class frmDesigner
         ' The label image changes on press, hover and leave. The files are read from the
         ' Image\Default folder under the program folder.
         imgName = AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtcoo_359.jpg"
-        Dim imgPenColur As System.Drawing.Image
-        imgPenColur = Image.FromFile(imgName)
-        lblLinColour.Image = imgPenColur
+        Dim img As System.Drawing.Image
+        img = Image.FromFile(imgName)
+        lblLinColour.Image = img
     End Sub
     Private Sub lblLinColour_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblLinColour.MouseHover
         Dim imgName As String
         imgName = AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtcoh_359.jpg"
-        Dim imgPenColur As System.Drawing.Image
-        imgPenColur = Image.FromFile(imgName)
-        lblLinColour.Image = imgPenColur
+        Dim img As System.Drawing.Image
+        img = Image.FromFile(imgName)
+        lblLinColour.Image = img
     End Sub
     Private Sub lblLinColour_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblLinColour.MouseLeave
         Dim imgName As String
         imgName = AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgtc_359.jpg"
-        Dim imgPenColur As System.Drawing.Image
-        imgPenColur = Image.FromFile(imgName)
-        lblLinColour.Image = imgPenColur
+        Dim img As System.Drawing.Image
+        img = Image.FromFile(imgName)
+        lblLinColour.Image = img
 
     End Sub
     ''' <summary>
@@ -246,7 +246,7 @@ Partial Public Class frmDesigner
                 boolWidth = False
                 Return False
             Else
-                If boolHeight = True And boolHeight = True Then
+                If boolHeight = True And boolWidth = True Then
                     Return True
 
                 End If
@@ -289,9 +289,6 @@ Partial Public Class frmDesigner
 
         Else
 
-
-            Dim design As String = defaultDesignPath & Me.Text & ".xml"
-
             ' The CDGPDF folder is made if it is missing, before the PDF is opened from it.
             If Directory.Exists(defaultDataPath & "\CDGPDF") = False Then
                 Directory.CreateDirectory(defaultDataPath & "\CDGPDF")
@@ -313,25 +310,21 @@ Partial Public Class frmDesigner
 
     Private Sub Label7_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Label7.MouseClick
 
-        Dim imgPenColur As System.Drawing.Image
-        imgPenColur = My.Resources.cdgoo_196
-        Label7.Image = imgPenColur
+        Dim img As System.Drawing.Image
+        img = My.Resources.cdgoo_196
+        Label7.Image = img
 
     End Sub
 
     Private Sub Label7_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.MouseHover
-        Dim imgName As String
-        imgName = AppDomain.CurrentDomain.BaseDirectory & "Image\Default\cdgoh_66.jpg"
-        Dim imgPenColur As System.Drawing.Image
-        imgPenColur = My.Resources.cdgoh_196
-        Label7.Image = imgPenColur
+        Dim img As System.Drawing.Image
+        img = My.Resources.cdgoh_196
+        Label7.Image = img
     End Sub
     Private Sub Label7_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label7.MouseLeave
-        Dim imgName As String
-        imgName = AppDomain.CurrentDomain.BaseDirectory & "Image\Default\elroren_66.jpg"
-        Dim imgPenColur As System.Drawing.Image
-        imgPenColur = My.Resources.elroren_196
-        Label7.Image = imgPenColur
+        Dim img As System.Drawing.Image
+        img = My.Resources.elroren_196
+        Label7.Image = img
     End Sub
 
     Private Sub txtImageWd_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtImageWd.TextChanged
@@ -369,45 +362,45 @@ Partial Public Class frmDesigner
     ''' </summary>
     Public Function GetCellHtml(ByVal ctrlNode As XmlNode, ByVal index As Integer) As String
         Try
-            Dim CellChk As Boolean = False
+            Dim cellFound As Boolean = False
             Dim str As String = ""
             Dim xHeight As String = ""
             Dim xWidth As String = ""
-            Dim CellVal As XmlNode
-            CellVal = ctrlNode.SelectSingleNode("Cell")
+            Dim cellNode As XmlNode
+            cellNode = ctrlNode.SelectSingleNode("Cell")
 
             ' The column count comes from the saved Columns node. Cell elements that are not
             ' matched for this row and column are skipped.
             For j As Integer = 0 To ctrlNode.SelectSingleNode("Columns").InnerText - 1
-                For Each cellElement As XmlNode In CellVal.ChildNodes
+                For Each cellElement As XmlNode In cellNode.ChildNodes
                     xHeight = 0
                     xWidth = 0
 
                     ' The row and col attributes are text. They are converted for the comparison,
                     ' so they must hold whole numbers.
                     If index = (cellElement.Attributes("row").InnerText) And j = (cellElement.Attributes("col").InnerText) Then
-                        CellChk = True
+                        cellFound = True
 
                         If cellElement.Name = "Value" Then
 
 
-                            Dim str1 As String = ""
-                            Dim str3 As String
-                            Dim str4 As String
-                            Dim str5 As String
-                            str4 = cellElement.Attributes("font").InnerText
-                            str5 = cellElement.Attributes("style").InnerText.ToString.Replace(Chr(34), "")
-                            str3 = cellElement.Attributes("size").InnerText
-                            str1 = cellElement.InnerText
+                            Dim cellText As String = ""
+                            Dim cellSize As String
+                            Dim cellFont As String
+                            Dim cellStyle As String
+                            cellFont = cellElement.Attributes("font").InnerText
+                            cellStyle = cellElement.Attributes("style").InnerText.Replace(Chr(34), "")
+                            cellSize = cellElement.Attributes("size").InnerText
+                            cellText = cellElement.InnerText
                             ' An empty style or style "3" uses the table's own Font and Size, and an
                             ' empty style the table's Style too. Any other style uses the cell's own
                             ' font, size and style attributes.
-                            If str5 = "" Or str5 = CStr(3) Then
+                            If cellStyle = "" Or cellStyle = "3" Then
                                 ' The HTML size is the point size divided by 4.5 and rounded by
                                 ' CInt. For example, 18 gives 4 and 9 gives 2.
-                                str = str & "<td valign='middle' width='" & cellElement.Attributes("width").InnerText & "' height='" & cellElement.Attributes("height").InnerText & "'>" & "<font face='" & ctrlNode.SelectSingleNode("Font").InnerText & "' color='" & "#000000" & "' size='" & CInt(ctrlNode.SelectSingleNode("Size").InnerText / 4.5) & "'>" & Save_Dialog.GetFontStyle(IIf(str5 = "", Save_Dialog.GetFontValue(ctrlNode.SelectSingleNode("Style").InnerText), str5), str1) & "</font>" & "</td>"
+                                str = str & "<td valign='middle' width='" & cellElement.Attributes("width").InnerText & "' height='" & cellElement.Attributes("height").InnerText & "'>" & "<font face='" & ctrlNode.SelectSingleNode("Font").InnerText & "' color='" & "#000000" & "' size='" & CInt(ctrlNode.SelectSingleNode("Size").InnerText / 4.5) & "'>" & Save_Dialog.GetFontStyle(IIf(cellStyle = "", Save_Dialog.GetFontValue(ctrlNode.SelectSingleNode("Style").InnerText), cellStyle), cellText) & "</font>" & "</td>"
                             Else
-                                str = str & "<td valign='middle' width='" & cellElement.Attributes("width").InnerText & "' height='" & cellElement.Attributes("height").InnerText & "'>" & "<font face='" & str4 & "' color='" & "#000000" & "' size='" & CInt(str3 / 4.5) & "'>" & Save_Dialog.GetFontStyle(str5, str1) & "</font>" & "</td>"
+                                str = str & "<td valign='middle' width='" & cellElement.Attributes("width").InnerText & "' height='" & cellElement.Attributes("height").InnerText & "'>" & "<font face='" & cellFont & "' color='" & "#000000" & "' size='" & CInt(cellSize / 4.5) & "'>" & Save_Dialog.GetFontStyle(cellStyle, cellText) & "</font>" & "</td>"
                             End If
 
 
@@ -419,13 +412,13 @@ Partial Public Class frmDesigner
                             ' into bytes and then into a bitmap.
                             Dim memStream As New IO.MemoryStream(Save_Dialog.StringToByteArray(cellElement.InnerText))
                             Dim bmpImg As New Bitmap(memStream)
-                            ' The img counter is shared by all calls and goes up after each save.
+                            ' The imgCount counter is shared by all calls and goes up after each save.
                             ' This gives every image in the page its own file name, such as 0.jpg
                             ' and 1.jpg.
-                            Dim fileName As String = defaultDataPath & img & ".jpg"
+                            Dim fileName As String = defaultDataPath & imgCount & ".jpg"
                             bmpImg.Save(fileName)
                             str = str & "<td valign='middle'>" & "<img src='" & fileName & "' width=" & xWidth & " height=" & xHeight & ">" & "</td>"
-                            img = img + 1
+                            imgCount = imgCount + 1
                         End If
                         Exit For
                     End If
@@ -433,14 +426,14 @@ Partial Public Class frmDesigner
                 ' When no element matched, an empty cell gets an equal share of the table. For
                 ' example, Height 300 with 3 Rows gives 100, and Width 400 with 4 Columns gives
                 ' 100.
-                If CellChk = False Then
+                If cellFound = False Then
                     xHeight = CInt(ctrlNode.SelectSingleNode("Height").InnerText) / CInt(ctrlNode.SelectSingleNode("Rows").InnerText)
                     xWidth = CInt(ctrlNode.SelectSingleNode("Width").InnerText) / CInt(ctrlNode.SelectSingleNode("Columns").InnerText)
                     str = str & "<td valign='middle' width='" & xWidth & "' height='" & xHeight & "'>" & "&nbsp;" & "</td>"
                 End If
                 ' This is reset for every column, so one match does not hide an empty column after
                 ' it.
-                CellChk = False
+                cellFound = False
             Next
             Return str
 

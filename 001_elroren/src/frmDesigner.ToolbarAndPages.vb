@@ -118,45 +118,45 @@ Partial Public Class frmDesigner
     ''' Underline 7, ToolStripButton1 9, bullet 10, font colour 11 and back colour 12.
     ''' </summary>
     Private Sub tbrCenter_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(3)
+        Call Manipulation(RichTextBoxControl.Center)
     End Sub
     Private Sub tbrFont_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(1)
+        Call Manipulation(RichTextBoxControl.Font)
     End Sub
 
     Private Sub tbrLeft_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(2)
+        Call Manipulation(RichTextBoxControl.Left)
     End Sub
 
     Private Sub tbrRight_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(4)
+        Call Manipulation(RichTextBoxControl.Right)
     End Sub
 
     Private Sub tbrBold_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(5)
+        Call Manipulation(RichTextBoxControl.Bold)
     End Sub
 
     Private Sub tbrItalic_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(6)
+        Call Manipulation(RichTextBoxControl.Italic)
     End Sub
 
     Private Sub tbrUnderline_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(7)
+        Call Manipulation(RichTextBoxControl.Underline)
     End Sub
     Private Sub ToolStripButton1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(9)
+        Call Manipulation(RichTextBoxControl.Image)
     End Sub
 
     Private Sub tbtnBullet_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(10)
+        Call Manipulation(RichTextBoxControl.Bullet)
     End Sub
 
     Private Sub fColorMenu_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(11)
+        Call Manipulation(RichTextBoxControl.FontColor)
     End Sub
 
     Private Sub TsBackColor_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call Manipulation(12)
+        Call Manipulation(RichTextBoxControl.BackColor)
     End Sub
 
     Private Sub lblAspect_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -184,7 +184,7 @@ Partial Public Class frmDesigner
     ''' The base page pnlPageDes is never removed. The index is read before RemoveAt shifts the
     ''' list, and it is then used to renumber the remaining pages.
     ''' </summary>
-    Public Sub PageMouseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub DeletePage(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim curIndex As Integer = -1
         If currentPanel.Name = "pnlPageDes" Then
         Else
@@ -299,21 +299,21 @@ Partial Public Class frmDesigner
             Else
                 ' Every stored header and footer is removed from every page. A control that is not
                 ' a child of that page is simply not found, and afterwards both lists are emptied.
-                Dim pnl As HeaderUserControl, header_ As Control
+                Dim pnl As HeaderUserControl, page As Control
                 pnl = New HeaderUserControl
-                header_ = New HeaderUserControl
+                page = New HeaderUserControl
                 For j As Integer = 0 To header.Count - 1
                     pnl = header.Item(j)
                     For k As Integer = 1 To pagePanels.Count - 1
-                        header_ = pagePanels.Item(k)
-                        header_.Controls.Remove(pnl)
+                        page = pagePanels.Item(k)
+                        page.Controls.Remove(pnl)
                     Next
                 Next
                 For j As Integer = 0 To footer.Count - 1
                     pnl = footer.Item(j)
                     For k As Integer = 1 To pagePanels.Count - 1
-                        header_ = pagePanels.Item(k)
-                        header_.Controls.Remove(pnl)
+                        page = pagePanels.Item(k)
+                        page.Controls.Remove(pnl)
                     Next
                 Next
                 header.Clear()
@@ -478,19 +478,18 @@ Partial Public Class frmDesigner
     ''' This acts only when the first child of currentControl sits in a parent named "date". The
     ''' selected day is rewritten in FormatDate.
     ''' </summary>
-    Private Sub Calender_DateChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles Calender.DateChanged
+    Private Sub Calendar_DateChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles Calendar.DateChanged
 
         If currentControl.Controls.Count <> 0 Then
-            Dim ctrl As New Control
-            ctrl = currentControl.Controls.Item(0)
+            Dim ctrl As Control = currentControl.Controls.Item(0)
 
-            Dim DateControl As New RichTextBox
+            Dim DateControl As RichTextBox
 
             If ctrl.Parent.Name = "date" Then
                 DateControl = ctrl
                 DateControl.Clear()
-                Dim dateStr As String = SetDateFormat(Calender.SelectionStart, FormatDate)
-                ctrl.Text = dateStr.ToString()
+                Dim dateStr As String = SetDateFormat(Calendar.SelectionStart, FormatDate)
+                ctrl.Text = dateStr
             End If
         End If
 
@@ -504,8 +503,7 @@ Partial Public Class frmDesigner
     ''' </summary>
     Public Function SetDateFormat(ByVal dt As DateTime, ByVal fmt As String) As String
         Dim dtString As String
-        Dim tempDt As DateTime = dt
-        dtString = Format(tempDt, fmt)
+        dtString = Format(dt, fmt)
         Return dtString
 
     End Function
@@ -518,20 +516,20 @@ Partial Public Class frmDesigner
         dateAdded = False
         lblDate.DoDragDrop(lblDate, DragDropEffects.Copy)
         PanelVisibility(pnlDate.Name)
-        Dim CalenderPoint As Point = New Point
-        CalenderPoint.X = 60
-        CalenderPoint.Y = 30
-        cmbDateFormat.Location = CalenderPoint
+        Dim comboPoint As Point = New Point
+        comboPoint.X = 60
+        comboPoint.Y = 30
+        cmbDateFormat.Location = comboPoint
         pnlDate.Controls.Add(cmbDateFormat)
 
 
         Dim point As Point = New Point
         point.X = 60
         point.Y = 50
-        Calender.ForeColor = System.Drawing.Color.Orange
-        Calender.BackColor = System.Drawing.Color.LightYellow
-        Calender.Location = point
-        pnlDate.Controls.Add(Calender)
+        Calendar.ForeColor = System.Drawing.Color.Orange
+        Calendar.BackColor = System.Drawing.Color.LightYellow
+        Calendar.Location = point
+        pnlDate.Controls.Add(Calendar)
     End Sub
 
     Public Sub pnlHeader_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pnlHeader.Click

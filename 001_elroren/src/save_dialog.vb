@@ -3,7 +3,7 @@ Imports System.Xml
 Imports elroren.util
 Imports elroren.util.controlManipulation
 Public Class save_dialog
-    Dim img As Integer
+    Dim imgCount As Integer
     Declare Function BitBlt Lib "gdi32" (ByVal hDestDC As IntPtr, ByVal x As Int32, _
                      ByVal y As Int32, ByVal nWidth As Int32, _
                      ByVal nHeight As Int32, ByVal hSrcDC As IntPtr, _
@@ -38,8 +38,7 @@ Public Class save_dialog
 #Region "Header Method"
     Public Sub load_headers()
         ' Part for headers list in dataset
-        Dim h_list As New ArrayList
-        h_list = get_headers()
+        Dim h_list As ArrayList = get_headers()
         frmDesigner.lst_headers.Items.Clear()
         ' get_headers returns Nothing when loading fails, so both checks are needed before reading
         ' Count.
@@ -72,7 +71,7 @@ Public Class save_dialog
                             ' A rich text box counts as a header when its first two children hold
                             ' the same text and the first does not start with "txt".
                             If childnode.ChildNodes(0).InnerText = childnode.ChildNodes(1).InnerText And Not childnode.ChildNodes(0).InnerText.StartsWith("txt", StringComparison.CurrentCultureIgnoreCase) Then
-                                header_list.Add(childnode.ChildNodes.Item(1).InnerText.ToString)
+                                header_list.Add(childnode.ChildNodes.Item(1).InnerText)
                             End If
                         End If
                         If childnode.Name = "Table" Then
@@ -107,7 +106,6 @@ Public Class save_dialog
 
     Public Sub draw_thumbnail(ByVal filename As String)
 
-        Dim im As Integer = 0
         Try
             drawToThumbnail(frmDesigner.currentPanel)
         Catch ex As Exception
@@ -118,16 +116,8 @@ Public Class save_dialog
     'To export thumbnails
     Public Sub drawToThumbnail(ByVal panel As Control)
         Dim canvas As Bitmap = New Bitmap(panel.Width, panel.Height)
-        Dim temp_bitmap As Bitmap = New Bitmap(My.Resources.template_landscape)
-        Dim ctl As Control
-        Dim location As Point
         Dim thumbNail As Image
-        location = New Point()
-        ctl = New Control
         Try
-            location.X = 0
-            location.Y = 0
-
             panel.DrawToBitmap(canvas, New Rectangle(0, 0, panel.Width, panel.Height))
 
             ' The panel is drawn at full size and then scaled to half the portrait template. E.g.
@@ -201,8 +191,7 @@ Public Class save_dialog
     Public Sub WritePanel(ByVal strw As XmlTextWriter, ByVal conID As Integer, ByVal prCtr As Control, ByVal objCtr As Control)
         ' Write the contents 
 
-        Dim pnl As New Panel
-        pnl = objCtr
+        Dim pnl As Panel = objCtr
         strw.WriteStartElement("Panel")
         strw.WriteStartAttribute("id")
         strw.WriteValue(conID)
@@ -293,8 +282,7 @@ Public Class save_dialog
 
     Public Sub WriteTable(ByVal strw As XmlTextWriter, ByVal objCtr As Control, ByVal conID As Integer, ByVal prCtr As Control)
         Try
-            Dim grid As New DataGridView
-            grid = objCtr
+            Dim grid As DataGridView = objCtr
             strw.WriteStartElement("Table")
             strw.WriteStartAttribute("id")
             strw.WriteValue(conID)
@@ -343,10 +331,10 @@ Public Class save_dialog
                         ' Bitmap.ToString returns its type name, so this is how image cells are
                         ' told apart from text cells.
                         If grid.Rows(rows).Cells(cols).Value.ToString = "System.Drawing.Bitmap" Then
-                            Dim bmp1 As Bitmap
-                            bmp1 = grid.Rows(rows).Cells(cols).Value
+                            Dim bmp As Bitmap
+                            bmp = grid.Rows(rows).Cells(cols).Value
                             Dim ms As MemoryStream = New MemoryStream()
-                            bmp1.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+                            bmp.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
                             Dim byteImage() As Byte = ms.ToArray()
                             Dim strImg As String
                             strImg = ByteArrayToString(byteImage)
@@ -409,9 +397,9 @@ Public Class save_dialog
         Dim isHdr As Boolean
         Dim count As Integer = 0
         Dim line As String = String.Empty
-        Dim arr1 As Array
-        Dim arr As Array = Nothing
-        arr1 = Nothing
+        Dim fields As Array
+        Dim headerFields As Array = Nothing
+        fields = Nothing
         isHdr = False
         Dim strw As System.Xml.XmlTextWriter = Nothing
         Dim reader As System.IO.StreamReader = Nothing
@@ -435,7 +423,7 @@ Public Class save_dialog
                 If Not isHdr Then
                     ' The first line is the header; its fields, with quotes removed, become the
                     ' element names of every row.
-                    arr = controlManipulation.splitCsvLine(line)
+                    headerFields = controlManipulation.splitCsvLine(line)
                     isHdr = True
                 Else
                     writer.WriteStartElement("Row")
@@ -444,13 +432,13 @@ Public Class save_dialog
                     ' Fields are split on commas outside quotes. A row with more fields than the
                     ' header makes GetValue throw into the catch; a row with fewer just omits
                     ' elements.
-                    arr1 = controlManipulation.splitCsvLine(line)
+                    fields = controlManipulation.splitCsvLine(line)
                     Dim j As Integer
-                    For j = 0 To arr1.Length - 1
+                    For j = 0 To fields.Length - 1
                         Dim xmlTag As String
-                        xmlTag = arr.GetValue(j).ToString.Replace("""", "")
+                        xmlTag = headerFields.GetValue(j).ToString.Replace("""", "")
                         'Writes the name and inner text of the element.
-                        writer.WriteElementString(xmlTag.Replace("""", ""), arr1.GetValue(j))
+                        writer.WriteElementString(xmlTag.Replace("""", ""), fields.GetValue(j))
                     Next
                     writer.WriteEndElement()
                     count = count + 1
@@ -560,7 +548,7 @@ Public Class save_dialog
             Dim isData As Boolean = False
             Dim k As Integer
             Dim recHt As String
-            Dim recHt1 As String
+            Dim recWd As String
             Dim hWritten As String = ""
             Dim cellnode As XmlNode
             cellnode = ctrlNode.SelectSingleNode("Cell")
@@ -568,7 +556,7 @@ Public Class save_dialog
                 Dim cellNodes As XmlNode
                 For Each cellNodes In cellnode.ChildNodes
                     recHt = 0
-                    recHt1 = 0
+                    recWd = 0
                     ' Here index is the design table row and rowIndex is the data row used for
                     ' mapped values. Only the first child matching this row and column is used
                     ' because of Exit For.
@@ -580,7 +568,7 @@ Public Class save_dialog
                             Dim mstyle As String
                             Dim msize As String
                             mfont = cellNodes.Attributes("font").InnerText
-                            mstyle = cellNodes.Attributes("style").InnerText.ToString.Replace("""", "")
+                            mstyle = cellNodes.Attributes("style").InnerText.Replace("""", "")
                             msize = cellNodes.Attributes("size").InnerText
                             If cellNodes.Attributes("mapp").InnerText <> "" Then
                                 mvalue = assign_datavalue(ds, cellNodes.Attributes("mapp").InnerText, rowIndex)
@@ -599,15 +587,15 @@ Public Class save_dialog
                             End If
                         Else
                             recHt = cellNodes.Attributes("height").InnerText
-                            recHt1 = cellNodes.Attributes("width").InnerText
+                            recWd = cellNodes.Attributes("width").InnerText
                             Dim oMemoryStream As New MemoryStream(StringToByteArray(cellNodes.InnerText))
-                            Dim images As New Bitmap(oMemoryStream)
-                            Dim imgWrittern As String
+                            Dim bmpImg As New Bitmap(oMemoryStream)
+                            Dim imgWritten As String
                             ' Each image gets its own file, e.g. test0.jpg and test1.jpg.
-                            imgWrittern = defaultDataPath + "test" & img & ".jpg"
-                            images.Save(imgWrittern)
-                            img = img + 1
-                            hWritten = hWritten & "<td valign='middle'><img src='" & imgWrittern & "' width=" & recHt1 & " height=" & recHt & "></td>"
+                            imgWritten = defaultDataPath + "test" & imgCount & ".jpg"
+                            bmpImg.Save(imgWritten)
+                            imgCount = imgCount + 1
+                            hWritten = hWritten & "<td valign='middle'><img src='" & imgWritten & "' width=" & recWd & " height=" & recHt & "></td>"
                         End If
                         Exit For
                     End If
@@ -616,8 +604,8 @@ Public Class save_dialog
                     ' A missing cell gets an even share of the table, e.g. Height 100 with 4 Rows
                     ' gives 25.
                     recHt = CInt(ctrlNode.SelectSingleNode("Height").InnerText) / CInt(ctrlNode.SelectSingleNode("Rows").InnerText)
-                    recHt1 = CInt(ctrlNode.SelectSingleNode("Width").InnerText) / CInt(ctrlNode.SelectSingleNode("Columns").InnerText)
-                    hWritten = hWritten & "<td valign='middle' width='" & recHt1 & "' height='" & recHt & "'>&nbsp;</td>"
+                    recWd = CInt(ctrlNode.SelectSingleNode("Width").InnerText) / CInt(ctrlNode.SelectSingleNode("Columns").InnerText)
+                    hWritten = hWritten & "<td valign='middle' width='" & recWd & "' height='" & recHt & "'>&nbsp;</td>"
                 End If
                 isData = False
             Next
@@ -632,7 +620,7 @@ Public Class save_dialog
     Private Function GetHtml(ByVal _rtfSource As RichTextBox) As String
         Dim html As String = "<div>"
         Dim CurColor As Color = Color.Black
-        Dim PrevColor As Color = Color.Black
+        Dim PrevBackColor As Color = Color.Black
         Dim PrevFont As Font = _rtfSource.Font
         Dim PrevAlignment As HorizontalAlignment = HorizontalAlignment.Left
 
@@ -651,11 +639,11 @@ Public Class save_dialog
             End If
             If ctr = 0 Then
                 html &= "<span style=""background-color:" & HtmlColorFromColor(_rtfSource.SelectionBackColor) & """>"
-                PrevColor = _rtfSource.SelectionBackColor
-            ElseIf _rtfSource.SelectionBackColor <> PrevColor Then
+                PrevBackColor = _rtfSource.SelectionBackColor
+            ElseIf _rtfSource.SelectionBackColor <> PrevBackColor Then
                 html &= "</span>"
                 html &= "<span style=""background-color:" & HtmlColorFromColor(_rtfSource.SelectionBackColor) & """>"
-                PrevColor = _rtfSource.SelectionBackColor
+                PrevBackColor = _rtfSource.SelectionBackColor
             End If
             If ctr = 0 Then
                 html &= "<span style=""font:" & Me.HtmlFontStyleFromFont(_rtfSource.SelectionFont) & """>"
@@ -757,9 +745,9 @@ Public Class save_dialog
             strNewHTML = strNewHTML & "<i>"
         End If
         strNewHTML = strNewHTML & Box.Text.Substring(0, 1)
-        lngRTFBoldPlace = Box.Rtf.ToString.IndexOf("'B7")
-        arrParts = Box.Rtf.ToString.Split("'")
-        lngRTFParaPlace = Box.Rtf.ToString.IndexOf("\par")
+        lngRTFBoldPlace = Box.Rtf.IndexOf("'B7")
+        arrParts = Box.Rtf.Split("'")
+        lngRTFParaPlace = Box.Rtf.IndexOf("\par")
         ' The index i is 1-based for Mid, while Select uses i - 1.
         For i = 2 To Box.Text.Length
             Box.Select(i - 1, 1)
