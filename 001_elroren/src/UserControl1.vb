@@ -466,7 +466,7 @@ Partial Public Class UserControl1
             Next
             For Each myControl As System.Windows.Forms.Control In frmDesigner.currentPanel.Controls
                 If myControl.GetType.FullName = "elroren.HeaderUserControl" Then
-                    Dim headerCon As HeaderUserControl
+                    Dim headerCon As New HeaderUserControl
                     headerCon = myControl
                     If Not myControl.Focused Then
                         myControl.Refresh()
