@@ -35,10 +35,10 @@ Public Class frm_details
         gridDetails.Columns.Clear()
 
         'Assign datagridtextbox as grid
-        Dim col1 As New DataGridViewTextBoxColumn() 'For the email column
-        Dim col2 As New DataGridViewTextBoxColumn()  'For the file name column
-        gridDetails.Columns.Add(col1)
-        gridDetails.Columns.Add(col2)
+        Dim fileNameCol As New DataGridViewTextBoxColumn() 'For the file name column
+        Dim emailCol As New DataGridViewTextBoxColumn()  'For the email column
+        gridDetails.Columns.Add(fileNameCol)
+        gridDetails.Columns.Add(emailCol)
         gridDetails.Columns(0).HeaderText = "File Name" 'Name the first column as File Name
         gridDetails.Columns(1).HeaderText = "Email Address" 'Name the second column as Email Address
         ' Assign SortMode Not Sortable loop.
